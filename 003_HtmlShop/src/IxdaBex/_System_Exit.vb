@@ -1,0 +1,56 @@
+Option Explicit On
+
+Imports HtmlShop
+Imports IxdaBex
+
+
+Namespace Global.IxdaBex
+Partial Class _System_Exit
+    Inherits System.Web.UI.Page
+
+    Public IxdaBex_Host_Class_Object
+    Public AdminUserName
+    Public AdminLoginCount
+    Public AdminUserFlag
+    Public AdminLoginCode
+
+    Public ASPX_System_CheckAdmin As IxdaBex._System_CheckAdmin
+
+
+    '初始化模板包含文件
+    Public Sub IxdaBex_InitIncludeFiles()
+
+        '初始化Admin判断函数库
+        ASPX_System_CheckAdmin = New IxdaBex._System_CheckAdmin()
+        ASPX_System_CheckAdmin.IxdaBex_Host_Class_Object = IxdaBex_Host_Class_Object
+        ASPX_System_CheckAdmin.IxdaBex_InitIncludeFiles()
+
+    End Sub
+
+    '卸载模板包含文件
+    Public Sub IxdaBex_UnloadIncludeFiles()
+
+        '卸载Admin判断函数
+        ASPX_System_CheckAdmin.IxdaBex_UnloadIncludeFiles()
+        ASPX_System_CheckAdmin = Nothing
+
+
+    End Sub
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Must be set before IxdaBex_InitIncludeFiles, which copies it into the helper; set
+        ' later, the helper would receive Nothing.
+        IxdaBex_Host_Class_Object = Me
+        IxdaBex_InitIncludeFiles()
+        IxdaBex_Page_Init()
+
+    End Sub
+    Public Function ReplaceBadChar(ByRef strChar)
+
+        ' Works only between IxdaBex_InitIncludeFiles and IxdaBex_UnloadIncludeFiles; outside
+        ' that, the helper is Nothing and this call throws.
+        Return ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
+
+    End Function
+
+End Class
+End Namespace

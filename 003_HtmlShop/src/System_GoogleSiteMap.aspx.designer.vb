@@ -1,0 +1,2 @@
+Partial Public Class _System_GoogleSiteMap
+End Class

@@ -1,0 +1,152 @@
+Imports System.Web
+Imports System.Web.SessionState
+
+''' <summary>
+''' Holds the shop's site-wide settings. Each instance is bound to the web request that was current
+''' when it was created.
+''' </summary>
+Public Class _System_Const
+    ''' <summary>
+    ''' Fields declared without "As" are Object, so any value type can be stored and nothing checks
+    ''' the type until it is used.
+    ''' </summary>
+    Public HtmlShop_Host_Class_Object                                               '  .NET类调用时的实例化对象
+    Public IsSqlDataBase                                                            '  数据库类型。0为access版，1为sql版，2为mysql版
+    Public DEF_FSOname                                                              '  定义FSO名称
+    Public DEF_SQLserver                                                            '  定义SQLServer名称
+    Public DEF_SQLdatabase                                                          '  定义SQLServer数据库
+    Public DEF_SQLusername                                                          '  定义SQLServer用户名
+    Public DEF_SQLpassword                                                          '  定义SQLServer密码
+    Public DEF_ShopDatabase                                                         '  定义后台数据
+    Public DEF_QShopWebKey                                                          '  定义SessionKey，默认为QShopID
+    Public DEF_KeyID                                                                '  定义唯一标识ID
+    Public EnableSiteManageCode                                                     '  是否启用站点管理密码
+    Public SiteManageCode                                                           '  站点管理密码
+    Public weburl                                                                   '  网站域名
+    Public HomePage                                                                 '  网站首页
+    Public HTMLname                                                                 '  定义Html文件扩展名
+    Public TemplateON                                                               '  定义当前使用模板
+    ''' <summary>
+    ''' The number is the upper bound, not the count, so the indices run 0 to 4: five grades.
+    ''' </summary>
+    Public GradeName(4)                                                             '  定义会员等级
+    ''' <summary>
+    ''' Indices 0 to 3, four price numbers.
+    ''' </summary>
+    Public PriceName(3)                                                             '  定义显示价格号
+    ''' <summary>
+    ''' Indices 0 to 2, three titles.
+    ''' </summary>
+    Public Magazine(2)                                                              '  定义杂志标题
+    ''' <summary>
+    ''' The rate is read as tenths of the price, so 95 applied to 200 gives 200 × 95 / 100 = 190.
+    ''' </summary>
+    Public Discount0                                                                '  设置会员购物折扣率。例：95为9.5折
+    Public PriceNo0                                                                 '  设置会员默认显示价格号
+    Public PriceShow0                                                               '  自动计算会员其它等级的价格
+    Public SP                                                                       '  货币符号
+    Public epaymin                                                                  '  定义充值最小金额。等于0是无此功能
+    Public DepositOutMin                                                            '  定义提取最小金额。等于0是无此功能
+    Public epay_key
+    Public epay_v_mid
+    Public alipay_key
+    Public alipay_email
+    Public alipay_yck
+    Public alipay_partner
+    Public HDFKcity                                                                 '  货到付款限制区域 
+    Public HDFKcityAll
+    Public lookpage                                                                 '  定义显示每页商品数
+    Public looknewspage                                                             '  定义显示信息每页数
+    Public PnoNews                                                                  '  定义显示新闻篇数
+    Public ClassSeoFolder                                                           '  定义栏目分类目录
+    Public ProductFolder                                                            '  定义内容信息目录
+    Public NewFolder                                                                '  定义新闻信息目录
+    Public OtherHtmlName                                                            '  定义其它性文件名
+    Public NewProHtmlName                                                           '  定义新闻信息ID文件名
+    Public ClassSeoISPY                                                             '  定义是否生成栏目分类拼音目录
+    Public ClassSeoOK                                                               '  定义是否生成栏目已完成标识
+    Public LookPic                                                                  '  定义可否查看小图
+    Public LookPicture                                                              '  定义可否查看大图
+    Public OtherPicw                                                                '  定义缩图宽度
+    Public OtherPich                                                                '  定义缩图高度
+
+    ''' <summary>
+    ''' Fields declared with Dim in a class are Private, so only this class can read them.
+    ''' </summary>
+    Dim SignatureValue
+    Dim KeyCode
+    Dim VendorInfo
+    Dim DisplayOption
+    Dim AdminLoginName
+    Dim FileList
+    Dim FileUploadInNewFolder
+    Dim FileNameSaveAsDateString
+    Dim AdminStyleSwitch
+    Dim TempCode
+    Dim AdminMySiteStart
+    Dim AdminSecondMenu
+    Dim SiteOpen
+    Dim SiteCloseReason
+    Dim SiteClose
+    Dim SiteAllOpen
+    Dim XLOrderChina
+    Dim XLLadingCount
+    Dim XLOutCount
+    Dim ProductBeianID
+    Dim ProductPic
+    Dim ProductPicName
+    Dim ProductPic1
+    Dim ProductPic2
+    Dim ProductClass
+    Dim RequestTemp
+    Dim HtmlText
+    Dim MyNum
+    Dim MyBand
+    Dim FileNameValue
+    Dim TempData1
+    Dim TempData2
+    Dim OrderType1
+    Dim OrderType2
+    Dim PicValue1
+    Dim FileValue
+    Dim FilePath
+    Dim LookID
+    Dim LookDB
+    Dim ViewDB
+    Dim TempValue1
+    Dim TempValue2
+    Dim TempValue3
+    Dim TempValue4
+    Dim TempValue5
+    Dim TempValue6
+    Dim TempValue7
+    ''' <summary>
+    ''' These hold the request objects captured by the constructor. An instance kept past its
+    ''' request still points at that old request.
+    ''' </summary>
+    Dim CurrentResponse As HttpResponse
+    Dim CurrentRequest As HttpRequest
+    Dim CurrentApplication As HttpApplicationState
+    Dim CurrentServer As HttpServerUtility
+    Dim CurrentSession As HttpSessionState
+
+    '-- Include Sub Begin --
+    Public Sub HtmlShop_InitIncludeFiles()
+    End Sub
+
+    Public Sub HtmlShop_UnloadIncludeFiles()
+    End Sub
+    ''' <summary>
+    ''' Build only while a request is running. Outside one, HttpContext.Current is Nothing and the
+    ''' first line throws NullReferenceException.
+    ''' </summary>
+    Public Sub New()
+        CurrentResponse = HttpContext.Current.Response
+        CurrentRequest = HttpContext.Current.Request
+        CurrentApplication = HttpContext.Current.Application
+        CurrentServer = HttpContext.Current.Server
+        ' Session is Nothing when the handler has no session state, so check CurrentSession before
+        ' using it.
+        CurrentSession = HttpContext.Current.Session
+    End Sub
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class _System_OrderEdit
+    
+
+End Class

@@ -1,0 +1,2 @@
+Partial Public Class _System_SaveComments
+End Class

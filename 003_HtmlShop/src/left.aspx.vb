@@ -1,0 +1,38 @@
+Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+
+Partial Class _System_Left
+	Inherits System.Web.UI.Page
+
+
+    Public HtmlShop_Host_Class_Object
+    Public AdminUserName
+    Public AdminLoginCount
+    Public AdminUserFlag
+    Public AdminLoginCode
+    Public ASPX_System_CheckAdmin As _System_CheckAdmin
+    Public Sub HtmlShop_InitIncludeFiles()
+        ASPX_System_CheckAdmin = New _System_CheckAdmin()
+        ASPX_System_CheckAdmin.HtmlShop_Host_Class_Object = HtmlShop_Host_Class_Object
+        ASPX_System_CheckAdmin.HtmlShop_InitIncludeFiles()
+	End Sub
+    Public Sub HtmlShop_UnloadIncludeFiles()
+        ASPX_System_CheckAdmin.HtmlShop_UnloadIncludeFiles()
+        ASPX_System_CheckAdmin = Nothing
+	End Sub
+    Protected Sub Page_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ' Set before HtmlShop_InitIncludeFiles, which copies this reference into the helper; in
+        ' reverse order the helper gets Nothing.
+        HtmlShop_Host_Class_Object = Me
+        HtmlShop_InitIncludeFiles()
+        HtmlShop_Page_Init()
+	End Sub
+    ''' <summary>
+    ''' Works only between init and unload; outside that window the helper field is Nothing and this
+    ''' call throws.
+    ''' </summary>
+    Public Function ReplaceBadChar(ByRef strChar As Object) As Object
+        ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
+    End Function
+End Class
