@@ -1,6 +1,6 @@
 Imports System.Web
 
-Class _System_FunctionGlobal
+Public Class _System_FunctionGlobal
 
     public HtmlShop_Host_Class_Object
     public sub HtmlShop_InitIncludeFiles 

@@ -42,7 +42,8 @@ Namespace eWebEditorServer
 
         Private Function ReadConfigFile(ByVal virtualPath As Object) As String
             Dim filePath, content As String, reader As StreamReader
-            filePath = server.Server(virtualPath)
+            ' The path is read from the application root, wherever the application is mounted.
+            filePath = server.MapPath("~" & virtualPath)
             ' Encoding.Default is the server's ANSI code page, so the file must be saved in it.
             reader = New StreamReader(filePath, System.Text.Encoding.Default)
             content = reader.ReadToEnd()

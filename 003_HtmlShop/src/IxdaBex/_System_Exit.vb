@@ -14,16 +14,16 @@ Partial Class _System_Exit
     Public AdminUserFlag
     Public AdminLoginCode
 
-    Public ASPX_System_CheckAdmin As IxdaBex._System_CheckAdmin
+    Public ASPX_System_CheckAdmin As HtmlShop._System_CheckAdmin
 
 
     '初始化模板包含文件
     Public Sub IxdaBex_InitIncludeFiles()
 
         '初始化Admin判断函数库
-        ASPX_System_CheckAdmin = New IxdaBex._System_CheckAdmin()
-        ASPX_System_CheckAdmin.IxdaBex_Host_Class_Object = IxdaBex_Host_Class_Object
-        ASPX_System_CheckAdmin.IxdaBex_InitIncludeFiles()
+        ASPX_System_CheckAdmin = New HtmlShop._System_CheckAdmin()
+        ASPX_System_CheckAdmin.HtmlShop_Host_Class_Object = IxdaBex_Host_Class_Object
+        ASPX_System_CheckAdmin.HtmlShop_InitIncludeFiles()
 
     End Sub
 
@@ -31,7 +31,7 @@ Partial Class _System_Exit
     Public Sub IxdaBex_UnloadIncludeFiles()
 
         '卸载Admin判断函数
-        ASPX_System_CheckAdmin.IxdaBex_UnloadIncludeFiles()
+        ASPX_System_CheckAdmin.HtmlShop_UnloadIncludeFiles()
         ASPX_System_CheckAdmin = Nothing
 
 

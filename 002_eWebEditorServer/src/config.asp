@@ -1,0 +1,3 @@
+Name=eWebEditor
+Style= (peArr:coolblue)
+Style= (peArr:standard)

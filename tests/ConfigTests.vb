@@ -1,0 +1,32 @@
+Imports System.IO
+Imports System.Web
+
+Public Class ConfigTests
+    ''' <summary>Runs myConfig inside an ASP.NET host whose web root holds the shipped config.asp.</summary>
+    Public Class HostedConfig
+        Inherits MarshalByRefObject
+        Public Function Read() As Object()
+            HttpContext.Current = New HttpContext(New Hosting.SimpleWorkerRequest("upload.aspx", "", New StringWriter()))
+            Dim config As New eWebEditorServer.myConfig()
+            Return New Object() {config.getConfigString("Name"), config.getConfigArray("Style"), config.getConfigString("Style")}
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub ReadsKeyAndArrayFromShippedConfig()
+        Dim here = AppDomain.CurrentDomain.BaseDirectory
+        Dim web = Path.Combine(Path.GetTempPath(), "ewebeditor-config-test")
+        Directory.CreateDirectory(Path.Combine(web, "bin"))
+        File.Copy(Path.Combine(here, "..", "..", "002_eWebEditorServer", "src", "config.asp"), Path.Combine(web, "config.asp"), True)
+        For Each dll In {"App.dll", "HtmlShop.Tests.dll"}
+            File.Copy(Path.Combine(here, dll), Path.Combine(web, "bin", dll), True)
+        Next
+        Dim host = CType(Hosting.ApplicationHost.CreateApplicationHost(GetType(HostedConfig), "/ewebeditor", web), HostedConfig)
+        Dim result = host.Read()
+        Assert.Equal("eWebEditor", result(0))
+        Dim styles = CType(result(1), Object())
+        Assert.Equal({Nothing, "coolblue", "standard"}, styles)
+        ' Of two lines with the same key, the string getter keeps the last.
+        Assert.Equal(" (peArr:standard)", result(2))
+    End Sub
+End Class
