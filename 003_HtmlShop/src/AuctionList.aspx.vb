@@ -279,10 +279,10 @@ Partial Public Class _System_AuctionList
     End Property
     Public Property DEF_ElreLorWebKey() As Object
         Get
-            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
         End Get
         Set(ByVal value As Object)
-            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey = value
+            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey = value
         End Set
     End Property
     Public Property DEF_KeyID() As Object

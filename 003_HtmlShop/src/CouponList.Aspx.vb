@@ -226,10 +226,10 @@ End Set
 End Property
 Public Property DEF_ElreLorWebKey()
 Get
-DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
 End Get
 Set(ByVal value As Object)
-ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey = value
+ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey = value
 End Set
 End Property
 Public Property DEF_KeyID()

@@ -241,10 +241,10 @@ End Property
 ''' </summary>
 Public Property DEF_ElreLorWebKey As object
   Set(value As object)
-    ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey = value
+    ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey = value
   End Set
   Get
-    Return ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+    Return ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
   End Get
 End Property
 Public Property DEF_KeyID As object

@@ -207,10 +207,10 @@ End Set
 End Property
 Public Property DEF_ElreLorWebKey() As Object
 Get
-DEF_ElreLorWebKey=ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+DEF_ElreLorWebKey=ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
 End Get
 Set(ByVal Value As Object)
-ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey=Value
+ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey=Value
 End Set
 End Property
 Public Property DEF_KeyID() As Object

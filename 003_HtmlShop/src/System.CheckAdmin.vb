@@ -22,9 +22,34 @@ Public Class _System_CheckAdmin
     Dim Server As System.Web.HttpServerUtility
     Dim Session As System.Web.SessionState.HttpSessionState
 
+    ''' <summary>
+    ''' Reads the logged-in admin from the admin session and cookie that _System_CheckLogin sets,
+    ''' hands them to the host page, and sends a request without a valid login to the login page.
+    ''' </summary>
     Public Sub HtmlShop_InitIncludeFiles()
-
+        Dim names, adminCookie
+        names = New _System_SetCookies()
+        adminCookie = Request.Cookies(names.DEF_AdminCookies)
+        CheckResult = False
+        If Not adminCookie Is Nothing And Not Session Is Nothing Then
+            AdminUserName = adminCookie("AdminUserName")
+            AdminLoginCount = adminCookie("AdminLoginCount")
+            AdminUserFlag = adminCookie("AdminUserFlag")
+            AdminLoginCode = adminCookie("AdminLoginCode")
+            CheckResult = AdminUserName <> "" And Session(names.DEF_Adminsession) = AdminUserName
+        End If
+        If Not CheckResult Then
+            Response.Redirect("~/_System_CheckLogin.aspx")
+        End If
+        HtmlShop_Host_Class_Object.AdminUserName = AdminUserName
+        HtmlShop_Host_Class_Object.AdminLoginCount = AdminLoginCount
+        HtmlShop_Host_Class_Object.AdminUserFlag = AdminUserFlag
+        HtmlShop_Host_Class_Object.AdminLoginCode = AdminLoginCode
     End Sub
+
+    Public Function ReplaceBadChar(ByRef strChar)
+        ReplaceBadChar = New _System_Function().ReplaceBadChar(strChar)
+    End Function
     Public Sub HtmlShop_UnloadIncludeFiles()
 
     End Sub

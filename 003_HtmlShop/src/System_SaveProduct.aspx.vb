@@ -281,10 +281,10 @@ Partial Public Class _System_SaveProduct
 
     Public Overloads Property DEF_ElreLorWebKey()
         Get
-            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
         End Get
         Set(ByVal value)
-            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey = value
+            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey = value
         End Set
     End Property
 

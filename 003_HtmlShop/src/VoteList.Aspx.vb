@@ -255,10 +255,10 @@ Partial Public Class _System_VoteList
 
     Public Property DEF_ElreLorWebKey() As Object
         Get
-            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
         End Get
         Set(ByVal Value As Object)
-            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey = Value
+            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey = Value
         End Set
     End Property
 

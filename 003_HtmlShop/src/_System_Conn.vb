@@ -53,6 +53,22 @@ Public Class _System_Conn
             Call ASPX_System_SetCookies.HtmlShop_InitIncludeFiles()
         End If
 
+        connstr = "Server=" & DEF_SQLserver & ";Database=" & DEF_SQLdatabase & ";User ID=" & DEF_SQLusername & ";Password=" & DEF_SQLpassword & ";CharSet=utf8mb4"
+    End Sub
+
+    ''' <summary>
+    ''' Opens conn to the shop's database (the MySQL edition, IsSqlDataBase 2) with connstr.
+    ''' </summary>
+    Public Sub OpenConn()
+        conn = New MySqlConnector.MySqlConnection(connstr)
+        conn.Open()
+    End Sub
+
+    Public Sub CloseConn()
+        If Not conn Is Nothing Then
+            conn.Close()
+            conn = Nothing
+        End If
     End Sub
 
     ''' <summary>

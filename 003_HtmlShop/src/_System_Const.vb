@@ -131,7 +131,24 @@ Public Class _System_Const
     Dim CurrentSession As HttpSessionState
 
     '-- Include Sub Begin --
+    ''' <summary>
+    ''' Reads the site settings from HtmlShop.config in the web root: one "Name=Value" line a
+    ''' field; GradeName, PriceName and Magazine hold their entries separated by "|".
+    ''' </summary>
     Public Sub HtmlShop_InitIncludeFiles()
+        Dim lineText, pos, fieldName, fieldValue
+        For Each lineText In System.IO.File.ReadAllLines(CurrentServer.MapPath("~/HtmlShop.config"), System.Text.Encoding.UTF8)
+            pos = InStr(lineText, "=")
+            If pos > 1 Then
+                fieldName = Trim(Left(lineText, pos - 1))
+                fieldValue = Mid(lineText, pos + 1)
+                Select Case fieldName
+                    Case "GradeName", "PriceName", "Magazine"
+                        fieldValue = Split(fieldValue, "|")
+                End Select
+                CallByName(Me, fieldName, CallType.Let, fieldValue)
+            End If
+        Next
     End Sub
 
     Public Sub HtmlShop_UnloadIncludeFiles()

@@ -31,6 +31,20 @@ Public Sub New()
     Session = Web.HttpContext.Current.Session
 End Sub
 
+''' <summary>
+''' The latest intNum bids of auction intAid, highest first, as a DataTable (aid, username,
+''' Price, AddTime).
+''' </summary>
+Public Function GetAuctionRec(ByRef intAid, ByRef intNum)
+    Dim cmd, rs
+    cmd = New MySqlConnector.MySqlCommand("SELECT aid, username, Price, AddTime FROM HtmlShop_AuctionRec WHERE aid=@aid ORDER BY Price DESC, id DESC LIMIT @num", HtmlShop_Host_Class_Object.conn)
+    cmd.Parameters.AddWithValue("@aid", CLng(intAid))
+    cmd.Parameters.AddWithValue("@num", CLng(intNum))
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    GetAuctionRec = rs
+End Function
+
 Sub Response_Write(msg)
 ' Write errors are discarded, so callers never learn output failed.
 On Error Resume Next

@@ -233,10 +233,10 @@ Set (target)
  ''' </summary>
  Public Property DEF_ElreLorWebKey()
       Get
-            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey
+            DEF_ElreLorWebKey = ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey
         End Get
 Set (target)
-        	 ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_ElreLorWebKey= target
+        	 ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.DEF_QShopWebKey= target
         End Set
      End Property 
  Public Property DEF_KeyID()

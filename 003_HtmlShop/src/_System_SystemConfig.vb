@@ -120,4 +120,35 @@ Partial Public Class _System_SystemConfig
         ' not Nothing while it runs.
         Call HtmlShop_InitIncludeFiles()
     End Sub
+
+    ''' <summary>
+    ''' Loads the shop settings from the table HtmlShop_Config, one row a field; the rows MsgSet0
+    ''' to MsgSet10 hold the four parts of MsgSet(i, 0 to 3) separated by "|||". The constructor's
+    ''' call, before the host is set, finds no database to read and leaves the fields empty.
+    ''' </summary>
+    Sub HtmlShop_InitIncludeFiles()
+        If HtmlShop_Host_Class_Object Is Nothing Then Exit Sub
+        conn = New MySqlConnector.MySqlConnection(HtmlShop_Host_Class_Object.connstr)
+        conn.Open()
+        sql = New MySqlConnector.MySqlCommand("SELECT Name, Value FROM HtmlShop_Config", conn)
+        rs = sql.ExecuteReader()
+        Do While rs.Read()
+            t = rs("Name")
+            temp = rs("Value")
+            If Left(t, 6) = "MsgSet" Then
+                tempArr = Split(temp, "|||")
+                For j = 0 To UBound(tempArr)
+                    MsgSet(CInt(Mid(t, 7)), j) = tempArr(j)
+                Next
+            Else
+                CallByName(Me, t, CallType.Let, temp)
+            End If
+        Loop
+        rs.Close()
+        conn.Close()
+    End Sub
+
+    Sub HtmlShop_UnloadIncludeFiles()
+        conn = Nothing
+    End Sub
 End Class

@@ -42,7 +42,24 @@ Private httpRequest As Web.HttpRequest
 Private httpApplication As Web.HttpApplicationState
 Private httpServer As Web.HttpServerUtility
 Private httpSession As Web.SessionState.HttpSessionState
+''' <summary>
+''' The names of the shop's cookies and session values, all under the prefix Csbefore.
+''' </summary>
 Sub HtmlShop_InitIncludeFiles()
+servName = System.Web.HttpContext.Current.Request.Url.Host
+MyHost = servName
+Csbefore = "HtmlShop_"
+DEF_shopCookies = Csbefore & "Shop"
+DEF_CartCookies = Csbefore & "Cart"
+DEF_shopsession = Csbefore & "ShopSession"
+DEF_CommendCookies = Csbefore & "Commend"
+DEF_HitCookies = Csbefore & "Hit"
+DEF_POPerCookies = Csbefore & "POPer"
+DEF_BrowseCookies = Csbefore & "Browse"
+DEF_AdminCookies = Csbefore & "Admin"
+DEF_Adminsession = Csbefore & "AdminSession"
+DEF_Adminrank = Csbefore & "AdminRank"
+DEF_tempCookies = Csbefore & "Temp"
 End Sub
 Sub HtmlShop_UnloadIncludeFiles()
 End Sub
