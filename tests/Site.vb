@@ -44,6 +44,48 @@ Public Class Site
         Return Send(url, "POST", String.Join("&", parts))
     End Function
 
+    Public Function GetBytes(url As String) As Byte()
+        Dim req = CType(WebRequest.Create(Root & url), HttpWebRequest)
+        req.CookieContainer = cookies
+        Using resp = req.GetResponse(), ms As New IO.MemoryStream()
+            resp.GetResponseStream().CopyTo(ms)
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Reads the digits of the login form's check-code image as a person would: each 15-pixel
+    ''' cell is compared with the ten digits drawn the way the image draws them.
+    ''' </summary>
+    Public Function ReadCheckCode() As String
+        Dim image As New Drawing.Bitmap(New IO.MemoryStream(GetBytes("/System.CheckCode.aspx")))
+        Dim code = ""
+        For cell = 0 To 3
+            Dim best = -1, bestScore = Integer.MaxValue
+            For digit = 0 To 9
+                Using sample As New Drawing.Bitmap(60, 20), g = Drawing.Graphics.FromImage(sample)
+                    g.Clear(Drawing.Color.White)
+                    g.DrawString(CStr(digit), New Drawing.Font("DejaVu Sans", 11, Drawing.FontStyle.Bold), Drawing.Brushes.DarkBlue, cell * 15 + 1, 1)
+                    Dim score = 0
+                    For x = cell * 15 To cell * 15 + 14
+                        For y = 0 To 19
+                            If image.GetPixel(x, y).ToArgb() <> sample.GetPixel(x, y).ToArgb() Then score += 1
+                        Next
+                    Next
+                    If score < bestScore Then best = digit : bestScore = score
+                End Using
+            Next
+            code &= CStr(best)
+        Next
+        Return code
+    End Function
+
+    ''' <summary>Logs in through the login form; gives back the page it ends on.</summary>
+    Public Function Login(user As String, password As String) As String
+        GetPage("/_System_CheckLogin.aspx")
+        Return Post("/_System_CheckLogin.aspx", "Action", "Login", "UserName", user, "Password", password, "CheckCode", ReadCheckCode())
+    End Function
+
     ''' <summary>The hidden ASP.NET state fields of a page, to post its form back.</summary>
     Public Shared Function Hidden(html As String, name As String) As String
         Dim m = Text.RegularExpressions.Regex.Match(html, "name=""" & name & """[^>]*value=""([^""]*)""")

@@ -40,4 +40,13 @@ Partial Public Class _System_Index
         HtmlShop_InitIncludeFiles() '子程序調用
         HtmlShop_Page_Init() '子程序調用
     End Sub
+    ''' <summary>
+    ''' The admin frame: the top bar, the menu on the left and the main page.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Response.Write("<html><head><meta charset=""utf-8""><title>" & Str_Soft_Version & "</title></head>" & _
+            "<frameset rows=""50,*"" border=""0""><frame name=""head"" src=""_System_Head.aspx"" scrolling=""no"">" & _
+            "<frameset cols=""180,*"" border=""0""><frame name=""left"" src=""left.aspx""><frame name=""main"" src=""_System_Main.aspx""></frameset>" & _
+            "</frameset></html>")
+    End Sub
 End Class

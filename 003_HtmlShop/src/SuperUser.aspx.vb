@@ -1163,4 +1163,61 @@ Public Partial Class _System_SuperUser
         MD5 = Me.ASPX_System_MD5.MD5(sMessage)
     End Function
 
+    ''' <summary>
+    ''' The administrators: a list with paging, and per Action: Add (name, password, rights),
+    ''' Modify (a new password and/or rights) and Del.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k
+        OpenConn()
+        mUserName = ReplaceBadChar(Trim(Request("UserName")))
+        mFlag = Request.Form("Flag")
+        Select Case Request.Form("Action")
+            Case "Add"
+                If mUserName = "" Or Request.Form("Password") = "" Then CloseConn() : MessageError("请填写管理员名称和密码。")
+                If GetTabField("HtmlShop_Admin", "WHERE username='" & FormatSQL(mUserName) & "'", "id") <> "" Then CloseConn() : MessageError("管理员 " & mUserName & " 已存在。")
+                mSql = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Admin (username, password, flag) VALUES (@name, @password, @flag)", conn)
+                mSql.Parameters.AddWithValue("@password", MD5(CStr(Request.Form("Password"))))
+            Case "Modify"
+                mSql = New MySqlConnector.MySqlCommand(CStr("UPDATE HtmlShop_Admin SET flag=@flag" & IIf(Request.Form("Password") <> "", ", password=@password", "") & " WHERE username=@name"), conn)
+                mSql.Parameters.AddWithValue("@password", MD5(CStr(Request.Form("Password"))))
+            Case "Del"
+                mSql = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Admin WHERE username=@name", conn)
+        End Select
+        If Not mSql Is Nothing Then
+            mSql.Parameters.AddWithValue("@name", mUserName)
+            mSql.Parameters.AddWithValue("@flag", mFlag)
+            mSql.ExecuteNonQuery()
+        End If
+
+        pmcount = 20
+        mPage = SafeRequest("page", 2)
+        If Not IsNumeric(mPage) Then mPage = 1
+        If mPage < 1 Then mPage = 1
+        totalPut = CLng(GetTabField("HtmlShop_Admin", "", "COUNT(*)"))
+        mSql = New MySqlConnector.MySqlCommand("SELECT username, flag, LoginCount, LastLoginIP, LastLoginTime FROM HtmlShop_Admin ORDER BY id LIMIT @skip, @take", conn)
+        mSql.Parameters.AddWithValue("@skip", (mPage - 1) * pmcount)
+        mSql.Parameters.AddWithValue("@take", pmcount)
+        rs = New System.Data.DataTable()
+        rs.Load(mSql.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>管理员</title></head><body><h3>管理员</h3><table border=""1"">" & _
+            "<tr><th>管理员</th><th>权限</th><th>登录次数</th><th>最后登录</th><th>修改密码 / 权限</th><th>删除</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td>" & Server.HtmlEncode(k("username")) & "</td><td>" & k("flag") & "</td><td>" & k("LoginCount") & "</td><td>" & k("LastLoginIP") & " " & k("LastLoginTime").ToString() & "</td>" & _
+                "<td><form method=""post"" action=""SuperUser.aspx""><input type=""hidden"" name=""Action"" value=""Modify""><input type=""hidden"" name=""UserName"" value=""" & Server.HtmlEncode(k("username")) & """>" & _
+                "<input type=""password"" name=""Password"" size=""10""> " & FlagSelect(k("flag")) & " <input type=""submit"" value=""修改""></form></td>" & _
+                "<td><form method=""post"" action=""SuperUser.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""UserName"" value=""" & Server.HtmlEncode(k("username")) & """><input type=""submit"" value=""删除""></form></td></tr>")
+        Next
+        Response.Write("</table>")
+        ShowPage("SuperUser.aspx", totalPut, pmcount, True, True, "个管理员")
+        Response.Write("<h4>添加管理员</h4><form method=""post"" action=""SuperUser.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
+            "管理员 <input name=""UserName""> 密码 <input type=""password"" name=""Password""> " & FlagSelect("normal") & " <input type=""submit"" value=""添加""></form></body></html>")
+    End Sub
+
+    ' The rights an administrator can have: super (all) or normal.
+    Function FlagSelect(ByVal selected)
+        FlagSelect = "<select name=""Flag""><option value=""super""" & IIf(selected = "super", " selected", "") & ">超级管理员</option>" & _
+            "<option value=""normal""" & IIf(selected = "normal", " selected", "") & ">普通管理员</option></select>"
+    End Function
 End Class

@@ -1274,4 +1274,58 @@ Public HtmlShop_Host_Class_Object As Object
 	End Property
 #End Region
 
+	''' <summary>
+	''' The login form and its check: the admin's name, the MD5 of the password, the check code
+	''' and, where EnableSiteManageCode is 1, the site manage code. A good login sets the admin
+	''' session and cookie, counts the login, keeps the IP and goes to the admin frame.
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		temp = ""
+		If Request.Form("Action") = "Login" Then
+			mUserName = ReplaceBadChar(Trim(Request.Form("UserName")))
+			mPassword = Request.Form("Password")
+			t = Session("CheckCode")
+			Session.Remove("CheckCode")
+			If mUserName = "" Or mPassword = "" Then
+				temp = "请输入管理员名称和密码。"
+			ElseIf t = "" Or Request.Form("CheckCode") <> t Then
+				temp = "验证码错误。"
+			ElseIf EnableSiteManageCode = "1" And Request.Form("SiteManageCode") <> SiteManageCode Then
+				temp = "管理认证码错误。"
+			Else
+				OpenConn()
+				mSql = New MySqlConnector.MySqlCommand("SELECT flag, LoginCount FROM HtmlShop_Admin WHERE username=@name AND password=@password", conn)
+				mSql.Parameters.AddWithValue("@name", mUserName)
+				mSql.Parameters.AddWithValue("@password", MD5(mPassword))
+				rs = New System.Data.DataTable()
+				rs.Load(mSql.ExecuteReader())
+				If rs.Rows.Count = 0 Then
+					temp = "管理员名称或密码错误。"
+					CloseConn()
+				Else
+					mIPInfo = Request.UserHostAddress
+					AdminLoginCode = GetRandNum(8)
+					mSql = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Admin SET LoginCount=LoginCount+1, LastLoginIP=@ip, LastLoginTime=NOW() WHERE username=@name", conn)
+					mSql.Parameters.AddWithValue("@ip", mIPInfo)
+					mSql.Parameters.AddWithValue("@name", mUserName)
+					mSql.ExecuteNonQuery()
+					CloseConn()
+					Session(DEF_Adminsession) = mUserName
+					Session(DEF_Adminrank) = rs.Rows(0)("flag")
+					Response.Cookies(DEF_AdminCookies)("AdminUserName") = mUserName
+					Response.Cookies(DEF_AdminCookies)("AdminLoginCount") = rs.Rows(0)("LoginCount") + 1
+					Response.Cookies(DEF_AdminCookies)("AdminUserFlag") = rs.Rows(0)("flag")
+					Response.Cookies(DEF_AdminCookies)("AdminLoginCode") = AdminLoginCode
+					Response.Redirect("Index.aspx")
+				End If
+			End If
+		End If
+		Response.Write("<html><head><meta charset=""utf-8""><title>管理员登录</title></head><body><h3>管理员登录</h3>")
+		If temp <> "" Then Response.Write("<p class=""msg"">" & temp & "</p>")
+		Response.Write("<form method=""post"" action=""_System_CheckLogin.aspx"" target=""_top""><input type=""hidden"" name=""Action"" value=""Login"">" & _
+			"<p>管理员：<input name=""UserName"" value=""" & Server.HtmlEncode(mUserName) & """></p><p>密　码：<input type=""password"" name=""Password""></p>" & _
+			"<p>验证码：<input name=""CheckCode"" size=""4""> <img src=""System.CheckCode.aspx"" alt=""""></p>")
+		If EnableSiteManageCode = "1" Then Response.Write("<p>认证码：<input type=""password"" name=""SiteManageCode""></p>")
+		Response.Write("<p><input type=""submit"" value=""登录""></p></form></body></html>")
+	End Sub
 End Class

@@ -56,4 +56,10 @@ Partial Public Class _System_Head
 ' NullReferenceException.
 ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
+	' The top bar of the admin frame.
+	Public Sub HtmlShop_Page_Init()
+		Response.Write("<html><head><meta charset=""utf-8""></head><body>" & _
+			"<b>" & Server.HtmlEncode(AdminUserName) & "</b> | <a href=""_System_Main.aspx"" target=""main"">管理首页</a> | " & _
+			"<a href=""IxdaBex/_System_Exit.aspx"" target=""_top"">退出</a></body></html>")
+	End Sub
 End Class

@@ -62,4 +62,9 @@ Inherits System.Web.UI.Page
 
 '--------------------------------------------------
 
+    ' The welcome page of the admin frame.
+    Sub HtmlShop_Page_Init()
+        Response.Write("<html><head><meta charset=""utf-8""></head><body><h3>" & Str_Soft_Version & "</h3>" & _
+            "<p>欢迎您，" & Server.HtmlEncode(AdminUserName) & "！这是您第 " & AdminLoginCount & " 次登录。</p></body></html>")
+    End Sub
 End Class

@@ -3,7 +3,7 @@ Public Class _System_Version
     Public Str_Soft_Version
 
     Public Sub HtmlShop_InitIncludeFiles()
-
+        Str_Soft_Version = "HtmlShop 1.0"
     End Sub
 
     Public Sub HtmlShop_UnloadIncludeFiles()

@@ -166,8 +166,8 @@ Public Class _System_FunctionGlobal
     Public Function GetTabField(ByRef TabName, ByRef StrLimit, ByRef FieldName)
         Dim cmd
         cmd = New MySqlConnector.MySqlCommand(CStr("SELECT " & FieldName & " FROM " & TabName & " " & StrLimit), HtmlShop_Host_Class_Object.conn)
-        GetTabField = cmd.ExecuteScalar()
-        If IsNothing(GetTabField) Or IsDBNull(GetTabField) Then GetTabField = ""
+        ' As text, "" when there is no row or the value is NULL, so it compares with "" as in ASP.
+        GetTabField = "" & cmd.ExecuteScalar()
     End Function
 
     Public Function GetAllSortID(ByRef intClassID)

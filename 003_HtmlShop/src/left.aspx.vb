@@ -2,7 +2,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Partial Class _System_Left
+Partial Public Class _System_Left
 	Inherits System.Web.UI.Page
 
 
@@ -35,4 +35,14 @@ Partial Class _System_Left
     Public Function ReplaceBadChar(ByRef strChar As Object) As Object
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ' The menu of the admin frame: a link to every admin page.
+    Public Sub HtmlShop_Page_Init()
+        Dim menu, k
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
+        For k = 0 To UBound(menu) Step 2
+            Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")
+        Next
+        Response.Write("<li><a href=""IxdaBex/_System_Exit.aspx"" target=""_top"">退出</a></li></ul></body></html>")
+    End Sub
 End Class

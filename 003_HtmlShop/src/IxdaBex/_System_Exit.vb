@@ -5,7 +5,7 @@ Imports IxdaBex
 
 
 Namespace Global.IxdaBex
-Partial Class _System_Exit
+Partial Public Class _System_Exit
     Inherits System.Web.UI.Page
 
     Public IxdaBex_Host_Class_Object
@@ -52,5 +52,14 @@ Partial Class _System_Exit
 
     End Function
 
+    ' Logout: ends the admin session and cookie and goes back to the login page.
+    Public Sub IxdaBex_Page_Init()
+        Dim names
+        names = New HtmlShop._System_SetCookies()
+        Session.Remove(names.DEF_Adminsession)
+        Session.Remove(names.DEF_Adminrank)
+        Response.Cookies(names.DEF_AdminCookies).Expires = Now.AddDays(-1)
+        Response.Redirect("~/_System_CheckLogin.aspx")
+    End Sub
 End Class
 End Namespace
