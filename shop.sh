@@ -17,6 +17,10 @@ build() {
 
 start_db() {
   mkdir -p "$RUN"
+  if mariadb-admin --no-defaults -h 127.0.0.1 -u "$DB_USER" -p"$DB_PASS" ping >/dev/null 2>&1; then
+    echo "MariaDB is already running on 127.0.0.1"
+    return
+  fi
   if [ ! -d "$RUN/mysql/mysql" ]; then
     mariadb-install-db --no-defaults --datadir="$RUN/mysql" --user=root --auth-root-authentication-method=socket >"$RUN/mysql-install.log" 2>&1
   fi
