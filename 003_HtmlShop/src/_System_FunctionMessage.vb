@@ -19,6 +19,38 @@ Public Class _System_FunctionMessage
     End Sub
 
     ''' <summary>
+    ''' Fills the labels of a message template: {$UserName} the member, {$WebName} and {$WebUrl}
+    ''' the shop, {$Date} today.
+    ''' </summary>
+    Public Function MsgReplaceGlobal(ByRef strSubject, ByRef strUname)
+        MsgReplaceGlobal = Replace(Replace(Replace(Replace("" & strSubject, "{$UserName}", strUname), "{$WebName}", HtmlShop_Host_Class_Object.WebName), "{$WebUrl}", HtmlShop_Host_Class_Object.weburl), "{$Date}", Date.Today.ToString("yyyy-MM-dd"))
+    End Function
+
+    ''' <summary>
+    ''' Leaves a site message for the member strToUname (intType as HtmlShop_Message.mtype).
+    ''' </summary>
+    Public Function ShopSendMsg(ByRef strToUname, ByRef strTitle, ByRef strSubject, ByRef intType, ByRef strFromName)
+        workObject1 = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, FromName) VALUES (@owner, @mtype, @title, @content, @from)", HtmlShop_Host_Class_Object.conn)
+        workObject1.Parameters.AddWithValue("@owner", strToUname)
+        workObject1.Parameters.AddWithValue("@mtype", intType)
+        workObject1.Parameters.AddWithValue("@title", strTitle)
+        workObject1.Parameters.AddWithValue("@content", strSubject)
+        workObject1.Parameters.AddWithValue("@from", strFromName)
+        ShopSendMsg = workObject1.ExecuteNonQuery() = 1
+    End Function
+
+    ''' <summary>
+    ''' Sends an e-mail through _System_EMail with the shop's mail settings.
+    ''' </summary>
+    Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
+        workObject2 = New _System_EMail()
+        workObject2.HtmlShop_Host_Class_Object = HtmlShop_Host_Class_Object
+        workObject2.HtmlShop_InitIncludeFiles()
+        workObject2.Jmail(strToEmail, strTitle, strSubject)
+        ShopSendEmail = workObject2.errText = ""
+    End Function
+
+    ''' <summary>
     ''' Create only while an ASP.NET request is running, because HttpContext.Current is Nothing
     ''' otherwise and this constructor throws.
     ''' </summary>

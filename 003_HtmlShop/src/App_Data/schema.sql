@@ -215,7 +215,7 @@ CREATE TABLE IF NOT EXISTS HtmlShop_InOut (
 );
 
 -- Site messages: owner is the member, mtype 0 from the shop to the member and 1 from the member
--- to the shop, reviewid the message a reply answers (0 for none).
+-- to the shop, reviewid the message a reply answers (0 for none), FromName who sent it.
 CREATE TABLE IF NOT EXISTS HtmlShop_Message (
   id INT AUTO_INCREMENT PRIMARY KEY,
   owner VARCHAR(50) NOT NULL DEFAULT '',
@@ -223,6 +223,7 @@ CREATE TABLE IF NOT EXISTS HtmlShop_Message (
   title VARCHAR(200) NOT NULL DEFAULT '',
   content TEXT NOT NULL DEFAULT '',
   reviewid INT NOT NULL DEFAULT 0,
+  FromName VARCHAR(50) NOT NULL DEFAULT '',
   AddTime DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP
 );
 
