@@ -52,6 +52,7 @@ http {
   client_max_body_size 20m;
   server {
     listen 127.0.0.1:$WEB_PORT;
+    location = / { return 302 /Index.aspx; }
     location / {
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
       include /etc/nginx/fastcgi_params;
