@@ -1320,7 +1320,7 @@ Public HtmlShop_Host_Class_Object As Object
 				End If
 			End If
 		End If
-		Response.Write("<html><head><meta charset=""utf-8""><title>管理员登录</title></head><body><h3>管理员登录</h3>")
+		Response.Write("<html><head><meta charset=""utf-8""><title>管理员登录</title><script>if (top != self) top.location = self.location;</script></head><body><h3>管理员登录</h3>")
 		If temp <> "" Then Response.Write("<p class=""msg"">" & temp & "</p>")
 		Response.Write("<form method=""post"" action=""_System_CheckLogin.aspx"" target=""_top""><input type=""hidden"" name=""Action"" value=""Login"">" & _
 			"<p>管理员：<input name=""UserName"" value=""" & Server.HtmlEncode(mUserName) & """></p><p>密　码：<input type=""password"" name=""Password""></p>" & _
