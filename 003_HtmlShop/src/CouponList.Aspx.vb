@@ -855,4 +855,35 @@ End Function
 Public Function ReplaceBadChar(ByRef strChar)
 ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
+''' <summary>
+''' The coupons, MaxPerPage a page, newest first; Action Del deletes the ones ticked (SelectID).
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+Dim cmd, row
+OpenConn()
+If Request.Form("Action") = "Del" Then
+cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Coupon WHERE FIND_IN_SET(id, @ids)", conn)
+cmd.Parameters.AddWithValue("@ids", CStr(Request.Form("SelectID")))
+cmd.ExecuteNonQuery()
+End If
+page = Request("page")
+If Not IsNumeric(page) Then page = 1
+If page < 1 Then page = 1
+totalPut = CLng(GetTabField("HtmlShop_Coupon", "", "COUNT(*)"))
+cmd = New MySqlConnector.MySqlCommand("SELECT id, c_no, c_type, c_price, c_discount, c_used, c_date, AddTime FROM HtmlShop_Coupon ORDER BY id DESC LIMIT @skip, @take", conn)
+cmd.Parameters.AddWithValue("@skip", (CLng(page) - 1) * MaxPerPage)
+cmd.Parameters.AddWithValue("@take", MaxPerPage)
+rs = New System.Data.DataTable()
+rs.Load(cmd.ExecuteReader())
+CloseConn()
+Response.Write("<html><head><meta charset=""utf-8""><title>优惠券</title></head><body><h3>优惠券</h3><p><a href=""_System_Coupon.aspx"">生成优惠券</a></p>" & _
+"<form method=""post"" action=""" & strFileName & """><input type=""hidden"" name=""Action"" value=""Del""><table border=""1""><tr><th>选择</th><th>券号</th><th>优惠</th><th>已使用</th><th>有效期至</th><th>生成时间</th></tr>")
+For Each row In rs.Rows
+Response.Write("<tr><td><input type=""checkbox"" name=""SelectID"" value=""" & row("id") & """></td><td>" & row("c_no") & "</td><td>" & IIf(row("c_type") = 1, row("c_discount") & "%", "减 " & SP & FormatNumber(row("c_price"), 2)) & "</td>" & _
+"<td>" & IIf(row("c_used") = 1, "是", "否") & "</td><td>" & IIf(IsDBNull(row("c_date")), "不限", row("c_date").ToString()) & "</td><td>" & row("AddTime") & "</td></tr>")
+Next
+Response.Write("</table><input type=""submit"" value=""删除选中的优惠券""></form>")
+Response.Write(ShowPage(strFileName, totalPut, MaxPerPage, True, True, "张优惠券"))
+Response.Write("</body></html>")
+End Sub
 End Class

@@ -942,4 +942,82 @@ Public Function ReplaceBadChar(ByRef strChar)
 ReplaceBadChar=ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
 
+''' <summary>
+''' The orders, MaxPerPage a page, found by the form's filters: state, member, goods, consignee,
+''' province, city, address, phone, order dates, sums (PayAll), member grade (utype) and delivery
+''' way (dtype); with the sums of the page (PageSum) and of all the orders found (TotalSum).
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+temp = Split("新订单|已确认|已付款|已发货|已完成|已取消|已退货", "|")
+For i = 0 To UBound(temp)
+stateTXT(i) = temp(i)
+Next
+state = Trim(Request("state")) : namekey = Trim(Request("namekey")) : searchkey = Trim(Request("searchkey"))
+dname = Trim(Request("dname")) : dprovince = Trim(Request("dprovince")) : dcity = Trim(Request("dcity")) : daddress = Trim(Request("daddress")) : dtel = Trim(Request("dtel"))
+dstart = Trim(Request("dstart")) : dend = Trim(Request("dend")) : sum1 = Trim(Request("sum1")) : sum2 = Trim(Request("sum2")) : utype = Trim(Request("utype")) : dtype = Trim(Request("dtype"))
+OpenConn()
+rss = New MySqlConnector.MySqlCommand("", conn)
+temp = ""
+If IsNumeric(state) Then temp = temp & " AND state=@state" : rss.Parameters.AddWithValue("@state", state)
+If namekey <> "" Then temp = temp & " AND username LIKE @namekey" : rss.Parameters.AddWithValue("@namekey", "%" & namekey & "%")
+If searchkey <> "" Then temp = temp & " AND sid IN (SELECT sid FROM HtmlShop_OrderGoods WHERE ProName LIKE @searchkey OR ProNo LIKE @searchkey)" : rss.Parameters.AddWithValue("@searchkey", "%" & searchkey & "%")
+If dname <> "" Then temp = temp & " AND Dname LIKE @dname" : rss.Parameters.AddWithValue("@dname", "%" & dname & "%")
+If dprovince <> "" Then temp = temp & " AND Dprovince LIKE @dprovince" : rss.Parameters.AddWithValue("@dprovince", "%" & dprovince & "%")
+If dcity <> "" Then temp = temp & " AND Dcity LIKE @dcity" : rss.Parameters.AddWithValue("@dcity", "%" & dcity & "%")
+If daddress <> "" Then temp = temp & " AND Daddress LIKE @daddress" : rss.Parameters.AddWithValue("@daddress", "%" & daddress & "%")
+If dtel <> "" Then temp = temp & " AND Dtel LIKE @dtel" : rss.Parameters.AddWithValue("@dtel", "%" & dtel & "%")
+If IsDate(dstart) Then temp = temp & " AND AddTime>=@dstart" : rss.Parameters.AddWithValue("@dstart", CDate(dstart))
+If IsDate(dend) Then temp = temp & " AND AddTime<@dend" : rss.Parameters.AddWithValue("@dend", CDate(dend).AddDays(1))
+If IsNumeric(sum1) Then temp = temp & " AND PayAll>=@sum1" : rss.Parameters.AddWithValue("@sum1", CDbl(sum1))
+If IsNumeric(sum2) Then temp = temp & " AND PayAll<=@sum2" : rss.Parameters.AddWithValue("@sum2", CDbl(sum2))
+If IsNumeric(utype) Then temp = temp & " AND utype=@utype" : rss.Parameters.AddWithValue("@utype", utype)
+If IsNumeric(dtype) Then temp = temp & " AND dway=@dtype" : rss.Parameters.AddWithValue("@dtype", dtype)
+rss.CommandText = "SELECT COUNT(*), IFNULL(SUM(PayAll), 0) FROM HtmlShop_Order WHERE 1=1" & temp
+rs = New System.Data.DataTable()
+rs.Load(rss.ExecuteReader())
+totalPut = rs.Rows(0)(0) : TotalSum = rs.Rows(0)(1)
+CurrentPage = Request("page")
+If Not IsNumeric(CurrentPage) Then CurrentPage = 1
+If CurrentPage < 1 Then CurrentPage = 1
+rss.CommandText = "SELECT sid, username, Dname, AddTime, PayAll, DPway, state FROM HtmlShop_Order WHERE 1=1" & temp & " ORDER BY id DESC LIMIT @skip, @take"
+rss.Parameters.AddWithValue("@skip", (CLng(CurrentPage) - 1) * MaxPerPage)
+rss.Parameters.AddWithValue("@take", MaxPerPage)
+rs = New System.Data.DataTable()
+rs.Load(rss.ExecuteReader())
+grade = New System.Data.DataTable()
+grade.Load(New MySqlConnector.MySqlCommand("SELECT id, GradeName FROM HtmlShop_Grade ORDER BY id", conn).ExecuteReader())
+dway = New System.Data.DataTable()
+dway.Load(New MySqlConnector.MySqlCommand("SELECT deliveryid, DeliveryName FROM HtmlShop_Delivery ORDER BY deliveryid", conn).ExecuteReader())
+CloseConn()
+Response.Write("<html><head><meta charset=""utf-8""><title>订单管理</title></head><body><h3>订单管理</h3>" & _
+"<form method=""get"" action=""OrderEdit.aspx"">状态 <select name=""state""><option value="""">全部</option>")
+For i = 0 To 6
+Response.Write("<option value=""" & i & """" & IIf(state = CStr(i), " selected", "") & ">" & stateTXT(i) & "</option>")
+Next
+Response.Write("</select> 会员 <input name=""namekey"" size=""10"" value=""" & Server.HtmlEncode(namekey) & """> 商品 <input name=""searchkey"" size=""10"" value=""" & Server.HtmlEncode(searchkey) & """>" & _
+" 收货人 <input name=""dname"" size=""8"" value=""" & Server.HtmlEncode(dname) & """> 省份 <input name=""dprovince"" size=""6"" value=""" & Server.HtmlEncode(dprovince) & """>" & _
+" 城市 <input name=""dcity"" size=""6"" value=""" & Server.HtmlEncode(dcity) & """> 地址 <input name=""daddress"" size=""10"" value=""" & Server.HtmlEncode(daddress) & """>" & _
+" 电话 <input name=""dtel"" size=""10"" value=""" & Server.HtmlEncode(dtel) & """><br>下单日期 <input name=""dstart"" size=""10"" value=""" & Server.HtmlEncode(dstart) & """> 至 <input name=""dend"" size=""10"" value=""" & Server.HtmlEncode(dend) & """>" & _
+" 金额 <input name=""sum1"" size=""6"" value=""" & Server.HtmlEncode(sum1) & """> 至 <input name=""sum2"" size=""6"" value=""" & Server.HtmlEncode(sum2) & """>" & _
+" 会员等级 <select name=""utype""><option value="""">全部</option><option value=""0""" & IIf(utype = "0", " selected", "") & ">" & GradeName(0) & "</option>")
+For Each t In grade.Rows
+Response.Write("<option value=""" & t("id") & """" & IIf(utype = CStr(t("id")), " selected", "") & ">" & Server.HtmlEncode(t("GradeName")) & "</option>")
+Next
+Response.Write("</select> 配送方式 <select name=""dtype""><option value="""">全部</option>")
+For Each t In dway.Rows
+Response.Write("<option value=""" & t("deliveryid") & """" & IIf(dtype = CStr(t("deliveryid")), " selected", "") & ">" & Server.HtmlEncode(t("DeliveryName")) & "</option>")
+Next
+Response.Write("</select> <input type=""submit"" value=""查询""></form><table border=""1""><tr><th>订单号</th><th>会员</th><th>收货人</th><th>下单时间</th><th>金额</th><th>付款方式</th><th>状态</th><th>操作</th></tr>")
+PageSum = 0
+For Each t In rs.Rows
+PageSum = PageSum + t("PayAll")
+Response.Write("<tr><td><a href=""ViewOrder.aspx?sid=" & Server.UrlEncode(t("sid")) & """>" & Server.HtmlEncode(t("sid")) & "</a></td><td>" & Server.HtmlEncode(t("username")) & "</td><td>" & Server.HtmlEncode(t("Dname")) & "</td><td>" & t("AddTime") & "</td>" & _
+"<td>" & SP & FormatNumber(t("PayAll"), 2) & "</td><td>" & Server.HtmlEncode(t("DPway")) & "</td><td class=""state"">" & stateTXT(t("state")) & "</td>" & _
+"<td><a href=""ViewOrder.aspx?sid=" & Server.UrlEncode(t("sid")) & """>查看</a> <a href=""__.aspx?sid=" & Server.UrlEncode(t("sid")) & """>商品</a> <a href=""View_Bill.aspx?sid=" & Server.UrlEncode(t("sid")) & """ target=""_blank"">打印</a></td></tr>")
+Next
+Response.Write("</table><p>本页合计：" & SP & FormatNumber(PageSum, 2) & " 全部合计：" & SP & FormatNumber(TotalSum, 2) & "</p>")
+Response.Write(ShowPage("OrderEdit.aspx", totalPut, MaxPerPage, True, True, "个订单"))
+Response.Write("</body></html>")
+End Sub
+
 End Class

@@ -1213,4 +1213,88 @@ Partial Public Class _System_Save
   Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
     Return ASPX_System_FunctionMessage.ShopSendEmail(strToEmail, strTitle, strSubject)
   End Function
+  ''' <summary>
+  ''' Saves the admin's action (HtmlShop_Action) on an order (sid) and goes back to the order: State,
+  ''' Delivery (way and fee), Adjust, AdminSay, Consignee, Stock (the goods leave stock, card
+  ''' products get their cards), Award (score to the member, points to who brought the buyer),
+  ''' Drawback (the goods lines chosen), Cancel, and Msg (a site message to the member, and an
+  ''' e-mail where asked). PayAll becomes SumPay + dfee + adjust and the action goes in the log.
+  ''' </summary>
+  Public Sub HtmlShop_Page_Init()
+    HtmlShop_Action = Request.Form("HtmlShop_Action")
+    sid = Trim(Request.Form("sid"))
+    OpenConn()
+    rss = New MySqlConnector.MySqlCommand("SELECT * FROM HtmlShop_Order WHERE sid=@sid", conn)
+    rss.Parameters.AddWithValue("@sid", sid)
+    rs = New System.Data.DataTable()
+    rs.Load(rss.ExecuteReader())
+    If rs.Rows.Count = 0 Then CloseConn() : MessageError("没有订单 " & Server.HtmlEncode(sid) & "。")
+    username = rs.Rows(0)("username") : state = rs.Rows(0)("state") : dway = rs.Rows(0)("dway") : dfee = rs.Rows(0)("dfee") : adjust = rs.Rows(0)("adjust") : POPer = rs.Rows(0)("POPer")
+    temp = ""
+    Select Case HtmlShop_Action
+      Case "State"
+        state = Val(Request.Form("state"))
+        temp = "state=@state" & IIf(state = 3, ", SendTime=NOW()", "") & IIf(state = 4, ", DoneTime=NOW()", "")
+        If state = 4 Then UpdateOrderSold(sid)
+        t = "状态改为 " & Split("新订单|已确认|已付款|已发货|已完成|已取消|已退货", "|")(state)
+      Case "Delivery"
+        dway = Val(Request.Form("dway")) : dfee = Val(Request.Form("dfee"))
+        temp = "dway=@dway, dfee=@dfee"
+        t = "配送方式改为 " & GetTabField("HtmlShop_Delivery", "WHERE deliveryid=" & dway, "DeliveryName") & "，配送费 " & dfee
+      Case "Adjust"
+        adjust = Val(Request.Form("adjust"))
+        temp = "adjust=@adjust"
+        t = "调整金额 " & adjust
+      Case "AdminSay"
+        adminsay = Request.Form("adminsay")
+        temp = "adminsay=@adminsay"
+        t = "修改备注"
+      Case "Consignee"
+        Dname = Request.Form("Dname") : Dtel = Request.Form("Dtel") : Dpostcode = Request.Form("Dpostcode") : Daddress = Request.Form("Daddress")
+        temp = "Dname=@Dname, Dtel=@Dtel, Dpostcode=@Dpostcode, Daddress=@Daddress"
+        t = "修改收货信息"
+      Case "Stock"
+        UpdateOrderStock(sid)
+        t = "出库"
+      Case "Award"
+        addscore = Val(Request.Form("addscore")) : RecPoint = Val(Request.Form("RecPoint"))
+        Recommender = POPer
+        If Recommender = "" Then Recommender = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "Recommender")
+        If Not OrderSorePOP() Then CloseConn() : MessageError("订单 " & Server.HtmlEncode(sid) & " 已奖励过。")
+        t = "奖励会员积分 " & addscore & IIf(Recommender <> "", "，推荐人 " & Recommender & " 点数 " & RecPoint, "")
+      Case "Drawback"
+        goods = GetTabField("HtmlShop_OrderGoods", "WHERE sid='" & FormatSQL(sid) & "' AND FIND_IN_SET(id, '" & FormatSQL(CStr(Request.Form("goods"))) & "')", "GROUP_CONCAT(id)")
+        msg = OrderDrawback(goods, IIf(rs.Rows(0)("RealPay") > 0, username, ""))
+        If GetTabField("HtmlShop_OrderGoods", "WHERE sid='" & FormatSQL(sid) & "' AND ProDrawBack=0", "COUNT(*)") = "0" Then temp = "state=6"
+        t = "退货 " & FormatNumber(msg, 2)
+      Case "Cancel"
+        OrderCancel("", sid)
+        t = "取消订单"
+      Case "Msg"
+        msg1 = Request.Form("msg1") : msg2 = MsgReplaceGlobal(CStr(Request.Form("msg2")), username) : msg3 = Request.Form("msg3")
+        ShopSendMsg(username, msg1, msg2, 0, AdminUserName)
+        t = "给会员发消息：" & msg1
+        If msg3 = "1" Then t = t & IIf(ShopSendEmail(GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "email"), msg1, msg2), "，已发邮件", "，邮件未发出")
+      Case Else
+        CloseConn() : MessageError("请选择要执行的操作。")
+    End Select
+    If temp <> "" Then
+      rss = New MySqlConnector.MySqlCommand(CStr("UPDATE HtmlShop_Order SET " & temp & " WHERE sid=@sid"), conn)
+      rss.Parameters.AddWithValue("@state", state)
+      rss.Parameters.AddWithValue("@dway", dway)
+      rss.Parameters.AddWithValue("@dfee", dfee)
+      rss.Parameters.AddWithValue("@adjust", adjust)
+      rss.Parameters.AddWithValue("@adminsay", adminsay)
+      rss.Parameters.AddWithValue("@Dname", Dname)
+      rss.Parameters.AddWithValue("@Dtel", Dtel)
+      rss.Parameters.AddWithValue("@Dpostcode", Dpostcode)
+      rss.Parameters.AddWithValue("@Daddress", Daddress)
+      rss.Parameters.AddWithValue("@sid", sid)
+      rss.ExecuteNonQuery()
+    End If
+    PayAll = rs.Rows(0)("SumPay") + dfee + adjust
+    UPorderPayAll(sid, PayAll, 0, 0, AdminUserName & " " & t)
+    CloseConn()
+    Response.Redirect("ViewOrder.aspx?sid=" & Server.UrlEncode(sid))
+  End Sub
 End Class

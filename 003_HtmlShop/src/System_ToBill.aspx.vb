@@ -871,4 +871,39 @@ Partial Public Class _System_ToBill
     Public Function ReplaceBadChar(ByRef strChar)
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ''' <summary>
+    ''' Settles an order (sid) from its member's deposit: RealPay = SumPay + delivery fee + adjust
+    ''' comes off the deposit and into the account log, and the order becomes paid (state 2).
+    ''' Refused when the deposit is short or the order is paid or cancelled already.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, o, username
+        sid = Trim(Request("sid"))
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT username, state, SumPay, dfee, adjust FROM HtmlShop_Order WHERE sid=@sid", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        If rs.Rows.Count = 0 Then CloseConn() : MessageError("没有订单 " & Server.HtmlEncode(sid) & "。")
+        o = rs.Rows(0)
+        username = o("username") : state = o("state") : SumPay = o("SumPay") : Dnet = o("dfee") : adjust = o("adjust")
+        If state >= 2 Then CloseConn() : MessageError("订单 " & Server.HtmlEncode(sid) & " 已付款或已取消。")
+        RealPay = SumPay + Dnet + adjust
+        cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_User SET Deposit=Deposit-@pay WHERE username=@name AND Deposit>=@pay", conn)
+        cmd.Parameters.AddWithValue("@pay", RealPay)
+        cmd.Parameters.AddWithValue("@name", username)
+        If cmd.ExecuteNonQuery() = 0 Then CloseConn() : MessageError("会员 " & Server.HtmlEncode(username) & " 的预存款不足 " & SP & FormatNumber(RealPay, 2) & "。")
+        PayAll = RealPay : DPway = "预存款"
+        cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_InOut (owner, mtype, OutAmount, remark) VALUES (@name, 0, @pay, @remark); " & _
+            "UPDATE HtmlShop_Order SET PayAll=@pay, RealPay=@pay, DPway=@dpway, state=2, OrderLog=CONCAT(OrderLog, @log) WHERE sid=@sid", conn)
+        cmd.Parameters.AddWithValue("@name", username)
+        cmd.Parameters.AddWithValue("@pay", RealPay)
+        cmd.Parameters.AddWithValue("@remark", "订单 " & sid & " 结算")
+        cmd.Parameters.AddWithValue("@dpway", DPway)
+        cmd.Parameters.AddWithValue("@log", Now() & " " & AdminUserName & " 从预存款结算 " & FormatNumber(RealPay, 2) & vbCrLf)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        cmd.ExecuteNonQuery()
+        CloseConn()
+        Response.Redirect("ViewOrder.aspx?sid=" & Server.UrlEncode(sid))
+    End Sub
 End Class

@@ -1050,4 +1050,72 @@ Partial Public Class _System_ViewOrder
     
 #End Region
 
+    ''' <summary>
+    ''' One order (sid) whole: its goods at the member's price, the sums, delivery, payment, state and
+    ''' log, and the admin's actions on it, which post to System_Save.aspx (settling from the
+    ''' member's deposit posts to System_ToBill.aspx).
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim sid, o, g, cmd, ways, f
+        sid = Trim(Request("sid"))
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT * FROM HtmlShop_Order WHERE sid=@sid", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        If rs.Rows.Count = 0 Then CloseConn() : MessageError("没有订单 " & Server.HtmlEncode(sid) & "。")
+        o = rs.Rows(0)
+        cmd = New MySqlConnector.MySqlCommand("SELECT g.*, IFNULL(p.Score, 0) AS Score FROM HtmlShop_OrderGoods g LEFT JOIN HtmlShop_Product p ON p.pro_id=g.ProID WHERE g.sid=@sid ORDER BY g.id", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs1 = New System.Data.DataTable()
+        rs1.Load(cmd.ExecuteReader())
+        ways = New System.Data.DataTable()
+        ways.Load(New MySqlConnector.MySqlCommand("SELECT deliveryid, DeliveryName, DeliveryFee FROM HtmlShop_Delivery ORDER BY deliveryid", conn).ExecuteReader())
+        username = o("username")
+        df = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "Deposit")
+        CloseConn()
+        state = o("state") : SumPay = o("SumPay") : adjust = o("adjust") : PayAll = o("PayAll") : RealPay = o("RealPay") : DPway = o("DPway")
+        message = o("message") : adminsay = o("adminsay") : OrderLog = o("OrderLog")
+        Dnet = ""
+        For Each g In ways.Rows
+            If g("deliveryid") = o("dway") Then Dnet = g("DeliveryName")
+        Next
+        f = "<form method=""post"" action=""System_Save.aspx""><input type=""hidden"" name=""sid"" value=""" & Server.HtmlEncode(sid) & """>"
+        Response.Write("<html><head><meta charset=""utf-8""><title>订单 " & Server.HtmlEncode(sid) & "</title></head><body><h3>订单 " & Server.HtmlEncode(sid) & "</h3>" & _
+            "<p>会员：" & Server.HtmlEncode(username) & "（预存款 " & SP & df & "） 下单时间：" & o("AddTime") & " 状态：<b class=""state"">" & Split("新订单|已确认|已付款|已发货|已完成|已取消|已退货", "|")(state) & "</b>" & _
+            " <a href=""View_Bill.aspx?sid=" & Server.UrlEncode(sid) & """ target=""_blank"">打印订单</a></p>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Drawback""><table border=""1""><tr><th>退货</th><th>编号</th><th>商品</th><th>单价</th><th>数量</th><th>小计</th><th>购买信息</th><th>卡号 密码</th><th>发货</th></tr>")
+        sums1 = 0
+        For Each g In rs1.Rows
+            YourPrice = g("YourPrice") : ProNum = g("ProNum") : ProSecret = g("ProSecret") : ProSendType = g("ProSendType") : ProDrawBack = g("ProDrawBack")
+            sum1 = YourPrice * ProNum
+            sums1 = sums1 + g("Score") * ProNum
+            Response.Write("<tr><td>" & IIf(ProDrawBack = 1, "已退货", "<input type=""checkbox"" name=""goods"" value=""" & g("id") & """>") & "</td><td>" & Server.HtmlEncode(g("ProNo")) & "</td><td>" & Server.HtmlEncode(g("ProName")) & "</td>" & _
+                "<td>" & SP & FormatNumber(YourPrice, 2) & "</td><td>" & ProNum & "</td><td>" & SP & FormatNumber(sum1, 2) & "</td><td>" & dvHTMLEncode(g("ProNeedInfo")) & " " & dvHTMLEncode(g("ProAddInfo")) & "</td>" & _
+                "<td class=""cards"">" & dvHTMLEncode(ProSecret) & "</td><td>" & IIf(ProSendType = 1, "已发货", "未发货") & "</td></tr>")
+        Next
+        Response.Write("</table><input type=""submit"" value=""选中的商品退货""></form>" & _
+            "<p>商品金额：" & SP & FormatNumber(SumPay, 2) & " 配送费：" & SP & FormatNumber(o("dfee"), 2) & " 调整：" & SP & FormatNumber(adjust, 2) & " 应付：" & SP & FormatNumber(PayAll, 2) & " 已付：" & SP & FormatNumber(RealPay, 2) & " 付款方式：" & Server.HtmlEncode(DPway) & "</p>" & _
+            "<p>配送方式：" & Server.HtmlEncode(Dnet) & " 收货人：" & Server.HtmlEncode(o("Dname")) & " " & Server.HtmlEncode(o("Dprovince")) & " " & Server.HtmlEncode(o("Dcity")) & " " & Server.HtmlEncode(o("Daddress")) & " " & Server.HtmlEncode(o("Dpostcode")) & " 电话：" & Server.HtmlEncode(o("Dtel")) & "</p>" & _
+            "<p>买家留言：" & dvHTMLEncode(message) & "</p><p>管理员备注：" & dvHTMLEncode(adminsay) & "</p><p>订单日志：<br>" & dvHTMLEncode(OrderLog) & "</p><h4>处理订单</h4>")
+        Response.Write(f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""State"">状态 <select name=""state"">")
+        For i = 0 To 4
+            Response.Write("<option value=""" & i & """" & IIf(i = state, " selected", "") & ">" & Split("新订单|已确认|已付款|已发货|已完成", "|")(i) & "</option>")
+        Next
+        Response.Write("</select> <input type=""submit"" value=""修改状态""></form>" & f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Delivery"">配送方式 <select name=""dway"">")
+        For Each g In ways.Rows
+            Response.Write("<option value=""" & g("deliveryid") & """" & IIf(g("deliveryid") = o("dway"), " selected", "") & ">" & Server.HtmlEncode(g("DeliveryName")) & "（" & SP & FormatNumber(g("DeliveryFee"), 2) & "）</option>")
+        Next
+        Response.Write("</select> 配送费 <input name=""dfee"" size=""6"" value=""" & o("dfee") & """> <input type=""submit"" value=""修改配送""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Adjust"">调整金额 <input name=""adjust"" size=""6"" value=""" & adjust & """> <input type=""submit"" value=""调整""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""AdminSay"">备注 <input name=""adminsay"" size=""40"" value=""" & Server.HtmlEncode(adminsay) & """> <input type=""submit"" value=""保存备注""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Consignee"">收货人 <input name=""Dname"" size=""8"" value=""" & Server.HtmlEncode(o("Dname")) & """> 电话 <input name=""Dtel"" size=""12"" value=""" & Server.HtmlEncode(o("Dtel")) & """>" & _
+            " 邮编 <input name=""Dpostcode"" size=""6"" value=""" & Server.HtmlEncode(o("Dpostcode")) & """> 地址 <input name=""Daddress"" size=""30"" value=""" & Server.HtmlEncode(o("Daddress")) & """> <input type=""submit"" value=""修改收货信息""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Stock""><input type=""submit"" value=""出库（扣库存、发卡）""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Award"">会员积分 <input name=""addscore"" size=""6"" value=""" & sums1 & """> 推荐人点数 <input name=""RecPoint"" size=""6"" value=""0""> <input type=""submit"" value=""奖励""" & IIf(o("AwardSet") = 1, " disabled", "") & "></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Cancel""><input type=""submit"" value=""取消订单"" onclick=""return confirm('确定取消此订单？')""></form>" & _
+            f & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Msg"">给会员发消息：标题 <input name=""msg1"" size=""20""> 内容 <input name=""msg2"" size=""40""> <label><input type=""checkbox"" name=""msg3"" value=""1"">同时发邮件</label> <input type=""submit"" value=""发送""></form>" & _
+            "<form method=""post"" action=""System_ToBill.aspx""><input type=""hidden"" name=""sid"" value=""" & Server.HtmlEncode(sid) & """><input type=""submit"" value=""从会员预存款结算""></form></body></html>")
+    End Sub
+    
 End Class

@@ -923,4 +923,34 @@ Partial Public Class _System_ViewBill
         HtmlShop_Page_Init()
     End Sub
 #End Region
+    ''' <summary>
+    ''' The printable bill of one order (sid): consignee, goods at the member's price and the sums.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim sid, o, g, cmd
+        sid = Trim(Request("sid"))
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT o.*, IFNULL(d.DeliveryName, '') AS DeliveryName FROM HtmlShop_Order o LEFT JOIN HtmlShop_Delivery d ON d.deliveryid=o.dway WHERE o.sid=@sid", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        If rs.Rows.Count = 0 Then CloseConn() : MessageError("没有订单 " & Server.HtmlEncode(sid) & "。")
+        o = rs.Rows(0)
+        cmd = New MySqlConnector.MySqlCommand("SELECT ProNo, ProName, ProNum, YourPrice, ProDrawBack FROM HtmlShop_OrderGoods WHERE sid=@sid ORDER BY id", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs1 = New System.Data.DataTable()
+        rs1.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>订单 " & Server.HtmlEncode(sid) & "</title></head><body><h3>购物清单</h3>" & _
+            "<p>订单号：" & Server.HtmlEncode(sid) & " 下单时间：" & o("AddTime") & " 会员：" & Server.HtmlEncode(o("username")) & "</p>" & _
+            "<p>收货人：" & Server.HtmlEncode(o("Dname")) & " 电话：" & Server.HtmlEncode(o("Dtel")) & "<br>地址：" & Server.HtmlEncode(o("Dprovince") & " " & o("Dcity") & " " & o("Daddress")) & " 邮编：" & Server.HtmlEncode(o("Dpostcode")) & "</p>" & _
+            "<table border=""1"" cellspacing=""0"" cellpadding=""4""><tr><th>编号</th><th>商品</th><th>单价</th><th>数量</th><th>小计</th></tr>")
+        For Each g In rs1.Rows
+            YourPrice = g("YourPrice") : ProNum = g("ProNum")
+            Response.Write("<tr><td>" & Server.HtmlEncode(g("ProNo")) & "</td><td>" & Server.HtmlEncode(g("ProName")) & IIf(g("ProDrawBack") = 1, "（已退货）", "") & "</td><td>" & SP & FormatNumber(YourPrice, 2) & "</td><td>" & ProNum & "</td><td>" & SP & FormatNumber(YourPrice * ProNum, 2) & "</td></tr>")
+        Next
+        Response.Write("</table><p>商品金额：" & SP & FormatNumber(o("SumPay"), 2) & " 配送（" & Server.HtmlEncode(o("DeliveryName")) & "）：" & SP & FormatNumber(o("dfee"), 2) & " 调整：" & SP & FormatNumber(o("adjust"), 2) & "<br>" & _
+            "应付：<b>" & SP & FormatNumber(o("PayAll"), 2) & "</b> 已付：" & SP & FormatNumber(o("RealPay"), 2) & " 付款方式：" & Server.HtmlEncode(o("DPway")) & "</p>" & _
+            "<p><a href=""javascript:window.print()"">打印</a></p></body></html>")
+    End Sub
 End Class

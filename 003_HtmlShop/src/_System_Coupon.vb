@@ -1071,4 +1071,34 @@ Partial Public Class _System_Coupon
     End Function
 
 
+    ''' <summary>
+    ''' Makes coupons: num of them, each with a random number, of type c_type (0 takes c_price off, 1
+    ''' takes c_discount percent), usable until c_date (no end where it is empty).
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd
+        saveaction = Request.Form("saveaction")
+        If saveaction = "save" Then
+            num = Val(Request.Form("num")) : c_type = Val(Request.Form("c_type")) : c_price = Val(Request.Form("c_price")) : c_discount = Val(Request.Form("c_discount")) : c_date = Trim(Request.Form("c_date"))
+            If num < 1 Then MessageError("请填写生成数量。")
+            If IsDate(c_date) Then c_date = CDate(c_date) Else c_date = DBNull.Value
+            OpenConn()
+            For Each coupon_i In Split(GetStrRandNum(12, num), ",")
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Coupon (c_no, c_type, c_price, c_discount, c_date) VALUES (@no, @type, @price, @discount, @date)", conn)
+                cmd.Parameters.AddWithValue("@no", coupon_i)
+                cmd.Parameters.AddWithValue("@type", c_type)
+                cmd.Parameters.AddWithValue("@price", c_price)
+                cmd.Parameters.AddWithValue("@discount", c_discount)
+                cmd.Parameters.AddWithValue("@date", c_date)
+                cmd.ExecuteNonQuery()
+            Next
+            CloseConn()
+            Response.Redirect("CouponList.Aspx")
+        End If
+        Response.Write("<html><head><meta charset=""utf-8""><title>生成优惠券</title></head><body><h3>生成优惠券</h3><form method=""post"" action=""_System_Coupon.aspx""><input type=""hidden"" name=""saveaction"" value=""save"">" & _
+            "<p>数量 <input name=""num"" size=""4"" value=""10""></p><p>类型 <select name=""c_type""><option value=""0"">减价</option><option value=""1"">折扣</option></select></p>" & _
+            "<p>减价金额 <input name=""c_price"" size=""6"" value=""0""> 折扣 <input name=""c_discount"" size=""4"" value=""100"">%（95 为付 95%）</p>" & _
+            "<p>有效期至 <input name=""c_date"" size=""10""> （如 2030-12-31，不填为不限）</p><p><input type=""submit"" value=""生成""></p></form></body></html>")
+    End Sub
+
 End Class

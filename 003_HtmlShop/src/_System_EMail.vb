@@ -43,11 +43,11 @@ Public Class _System_EMail
                 If eloginname <> "" Then mailer.Credentials = New System.Net.NetworkCredential(CStr(eloginname), CStr(eloginpsw))
             End If
             mailFrom = New System.Net.Mail.MailAddress(CStr(IIf(ewebmail <> "", ewebmail, "shop@localhost")), CStr(ewebname))
-            mailBody = New System.Net.Mail.MailMessage(CType(mailFrom, System.Net.Mail.MailAddress), New System.Net.Mail.MailAddress(CStr(email)))
-            mailBody.Subject = topic
-            mailBody.Body = mailbody
-            mailBody.IsBodyHtml = True
-            mailer.Send(mailBody)
+            Me.mailBody = New System.Net.Mail.MailMessage(CType(mailFrom, System.Net.Mail.MailAddress), New System.Net.Mail.MailAddress(CStr(email)))
+            Me.mailBody.Subject = topic
+            Me.mailBody.Body = mailbody
+            Me.mailBody.IsBodyHtml = True
+            mailer.Send(Me.mailBody)
         Catch ex As Exception
             errText = ex.Message
         End Try

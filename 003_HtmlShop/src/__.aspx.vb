@@ -1047,4 +1047,25 @@ Partial Public Class _System_OrderList
 
     End Sub
 
+    ''' <summary>
+    ''' The goods lines of one order (sid): product number, name, count and price.
+    ''' </summary>
+    Sub HtmlShop_Page_Init()
+        Dim cmd
+        sid = Trim(Request("sid"))
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT ProID, ProNo, ProName, ProNum, YourPrice FROM HtmlShop_OrderGoods WHERE sid=@sid ORDER BY id", conn)
+        cmd.Parameters.AddWithValue("@sid", sid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>订单商品</title></head><body><h3>订单 " & Server.HtmlEncode(sid) & " 的商品</h3>" & _
+            "<table border=""1""><tr><th>商品ID</th><th>编号</th><th>名称</th><th>数量</th><th>单价</th></tr>")
+        For Each goods In rs.Rows
+            ProID = goods("ProID") : ProNo = goods("ProNo") : ProName = goods("ProName") : ProNum = goods("ProNum")
+            Response.Write("<tr><td>" & ProID & "</td><td>" & Server.HtmlEncode(ProNo) & "</td><td>" & Server.HtmlEncode(ProName) & "</td><td>" & ProNum & "</td><td>" & SP & FormatNumber(goods("YourPrice"), 2) & "</td></tr>")
+        Next
+        Response.Write("</table><p><a href=""ViewOrder.aspx?sid=" & Server.UrlEncode(sid) & """>查看订单</a></p></body></html>")
+    End Sub
+
 End Class

@@ -38,7 +38,7 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|OrderEdit.aspx|订单管理|CouponList.Aspx|优惠券|_System_Coupon.aspx|生成优惠券", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")

@@ -1,4 +1,0 @@
-Partial Public Class _System_OrderEdit
-    
-
-End Class
