@@ -1257,7 +1257,8 @@ Partial Public Class _System_Save
         UpdateOrderStock(sid)
         t = "出库"
       Case "Award"
-        addscore = Val(Request.Form("addscore")) : RecPoint = Val(Request.Form("RecPoint"))
+        goods = GetTabField("HtmlShop_OrderGoods", "WHERE sid='" & FormatSQL(sid) & "'", "GROUP_CONCAT(id)")
+        AwardSet = rs.Rows(0)("AwardSet") : addscore = Val(Request.Form("addscore")) : RecPoint = Val(Request.Form("RecPoint"))
         Recommender = POPer
         If Recommender = "" Then Recommender = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "Recommender")
         If Not OrderSorePOP() Then CloseConn() : MessageError("订单 " & Server.HtmlEncode(sid) & " 已奖励过。")

@@ -1315,4 +1315,56 @@ Partial Public Class _System_First
         ' class forwards.
         Me.HtmlShop_Page_Init()
     End Sub
+    ''' <summary>
+    ''' The admin's home page. It first confirms the orders sent more than OverDays days ago (the
+    ''' number the shop setting OtherSet starts with; 0 or none leaves orders alone), giving each
+    ''' order its award: the buyer's score, and to the member who brought the buyer RecPoint
+    ''' points, RecPointAG (the shop setting RecScore) percent of what the order came to. Then it
+    ''' shows the counts of the shop's records.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim row, names, k
+        OpenConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>管理首页</title></head><body><h3>管理首页</h3>")
+        OverDays = Val(OtherSet)
+        If OverDays > 0 Then
+            m_SQL = New MySqlConnector.MySqlCommand("SELECT o.sid, o.username, o.PayAll, o.AwardSet, IF(o.POPer<>'', o.POPer, IFNULL(u.Recommender, '')) AS Recommender, IFNULL(r.GradeName, '') AS RecGroupName, " & _
+                "(SELECT GROUP_CONCAT(g.id) FROM HtmlShop_OrderGoods g WHERE g.sid=o.sid) AS goods FROM HtmlShop_Order o LEFT JOIN HtmlShop_User u ON u.username=o.username " & _
+                "LEFT JOIN HtmlShop_User ru ON ru.username=IF(o.POPer<>'', o.POPer, u.Recommender) LEFT JOIN HtmlShop_Grade r ON r.id=ru.grade " & _
+                "WHERE o.state=3 AND o.SendTime < NOW() - INTERVAL @days DAY", conn)
+            m_SQL.Parameters.AddWithValue("@days", OverDays)
+            rs = New System.Data.DataTable()
+            rs.Load(m_SQL.ExecuteReader())
+            RecPointAG = Val(RecScore)
+            For Each row In rs.Rows
+                username = row("username") : goods = "" & row("goods") : PayAll = row("PayAll") : AwardSet = row("AwardSet")
+                Recommender = row("Recommender") : RecGroupName = row("RecGroupName")
+                RecPoint = Int(PayAll * RecPointAG / 100)
+                If OrderSorePOP() And Recommender <> "" Then Response.Write("<p>订单 " & row("sid") & "：推荐人 " & Server.HtmlEncode(Recommender) & IIf(RecGroupName <> "", "（" & Server.HtmlEncode(RecGroupName) & "）", "") & " 得 " & RecPoint & " 点。</p>")
+            Next
+            ACnum = AutoConfirm(OverDays)
+            Response.Write("<p class=""msg"">已自动确认 " & ACnum & " 个发货超过 " & OverDays & " 天的订单。</p>")
+        End If
+        m_ManageNumber = GetTabField("HtmlShop_Admin", "", "COUNT(*)")
+        m_FriendLinkNumber = GetTabField("HtmlShop_Link", "", "COUNT(*)")
+        m_GuestNumber = GetTabField("HtmlShop_GuestBook", "", "COUNT(*)")
+        m_NewsNumber = GetTabField("HtmlShop_News", "", "COUNT(*)")
+        m_UserNumber = GetTabField("HtmlShop_User", "", "COUNT(*)")
+        m_OrderAll = GetTabField("HtmlShop_Order", "", "COUNT(*)")
+        m_Product = GetTabField("HtmlShop_Product", "", "COUNT(*)")
+        m_Template = GetTabField("HtmlShop_Template", "", "COUNT(*)")
+        m_TradeMark = GetTabField("HtmlShop_Mark", "", "COUNT(*)")
+        m_Class = GetTabField("HtmlShop_Class", "", "COUNT(*)")
+        m_Auction = GetTabField("HtmlShop_Auction", "", "COUNT(*)")
+        m_NewSort = GetTabField("HtmlShop_NewsClass", "", "COUNT(*)")
+        m_vote = GetTabField("HtmlShop_Vote", "", "COUNT(*)")
+        CloseConn()
+        names = Split("管理员|" & m_ManageNumber & "|友情链接|" & m_FriendLinkNumber & "|留言|" & m_GuestNumber & "|新闻|" & m_NewsNumber & "|会员|" & m_UserNumber & "|订单|" & m_OrderAll & "|商品|" & m_Product & _
+            "|模板|" & m_Template & "|品牌|" & m_TradeMark & "|商品分类|" & m_Class & "|拍卖|" & m_Auction & "|新闻分类|" & m_NewSort & "|投票|" & m_vote, "|")
+        Response.Write("<table border=""1"">")
+        For k = 0 To UBound(names) Step 2
+            Response.Write("<tr><td>" & names(k) & "</td><td class=""count"">" & names(k + 1) & "</td></tr>")
+        Next
+        Response.Write("</table></body></html>")
+    End Sub
 End Class

@@ -76,18 +76,26 @@ Public Class _System_FunctionOrder
   End Function
   
   ''' <summary>
-  ''' The award of the host page's order (sid), given once: its member (username) gets addscore
-  ''' score and the member who brought the buyer (Recommender, where there is one) RecPoint points.
-  ''' False when the order was awarded before.
+  ''' The award of an order, given once, from the host page's fields: goods (the ids of the order's
+  ''' goods lines, separated by commas), username, AwardSet, Recommender and RecPoint. The buyer
+  ''' gets the Score of the products times their counts, and the Recommender (where there is one)
+  ''' RecPoint points. False when the order was awarded before.
   ''' </summary>
   Public Function OrderSorePOP()
-    Dim cmd
+    Dim cmd, rs
+    OrderSorePOP = False
+    If HtmlShop_Host_Class_Object.AwardSet = 1 Then Exit Function
+    cmd = New MySqlConnector.MySqlCommand("SELECT g.sid, SUM(IFNULL(p.Score, 0) * g.ProNum) AS score FROM HtmlShop_OrderGoods g LEFT JOIN HtmlShop_Product p ON p.pro_id=g.ProID WHERE FIND_IN_SET(g.id, @ids) GROUP BY g.sid", HtmlShop_Host_Class_Object.conn)
+    cmd.Parameters.AddWithValue("@ids", Replace(HtmlShop_Host_Class_Object.goods, " ", ""))
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    If rs.Rows.Count = 0 Then Exit Function
     cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Order SET AwardSet=1 WHERE sid=@sid AND AwardSet=0", HtmlShop_Host_Class_Object.conn)
-    cmd.Parameters.AddWithValue("@sid", HtmlShop_Host_Class_Object.sid)
+    cmd.Parameters.AddWithValue("@sid", rs.Rows(0)("sid"))
     OrderSorePOP = cmd.ExecuteNonQuery() = 1
     If OrderSorePOP Then
-      AddAccount(HtmlShop_Host_Class_Object.username, 1, HtmlShop_Host_Class_Object.addscore, "订单 " & HtmlShop_Host_Class_Object.sid & " 奖励积分")
-      If HtmlShop_Host_Class_Object.Recommender <> "" Then AddAccount(HtmlShop_Host_Class_Object.Recommender, 2, HtmlShop_Host_Class_Object.RecPoint, "推荐会员 " & HtmlShop_Host_Class_Object.username & " 的订单 " & HtmlShop_Host_Class_Object.sid & " 奖励点数")
+      AddAccount(HtmlShop_Host_Class_Object.username, 1, rs.Rows(0)("score"), "订单 " & rs.Rows(0)("sid") & " 奖励积分")
+      If HtmlShop_Host_Class_Object.Recommender <> "" Then AddAccount(HtmlShop_Host_Class_Object.Recommender, 2, HtmlShop_Host_Class_Object.RecPoint, "推荐会员 " & HtmlShop_Host_Class_Object.username & " 的订单 " & rs.Rows(0)("sid") & " 奖励点数")
     End If
   End Function
   

@@ -62,9 +62,10 @@ Inherits System.Web.UI.Page
 
 '--------------------------------------------------
 
-    ' The welcome page of the admin frame.
+    ' The welcome page of the admin frame, opening the admin's home page below.
     Sub HtmlShop_Page_Init()
         Response.Write("<html><head><meta charset=""utf-8""></head><body><h3>" & Str_Soft_Version & "</h3>" & _
-            "<p>欢迎您，" & Server.HtmlEncode(AdminUserName) & "！这是您第 " & AdminLoginCount & " 次登录。</p></body></html>")
+            "<p>欢迎您，" & Server.HtmlEncode(AdminUserName) & "！这是您第 " & AdminLoginCount & " 次登录。</p>" & _
+            "<iframe src=""_System_First.aspx"" width=""100%"" height=""600"" frameborder=""0""></iframe></body></html>")
     End Sub
 End Class
