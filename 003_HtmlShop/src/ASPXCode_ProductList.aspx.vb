@@ -874,4 +874,80 @@ Public Sub CloseConn()
       ASPX_System_Conn.ASPX_System_SetCookies.DEF_tempCookies=value
     End Set
   End Property
+    ''' <summary>
+    ''' The products found by name (namekey), number (pronokey) and category (classid, with its
+    ''' subcategories), ordered by the field order, MaxPerPage to a page. HtmlShop_Action Del
+    ''' deletes the selected products (SelectID), Move moves them to the category OPclassid.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, where, row, opts
+        strFileName = "ASPXCode_ProductList.aspx"
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        SelectID = Strings.Replace(Request.Form("SelectID") & "", " ", "")
+        OPclassid = Request.Form("OPclassid")
+        If Not IsNumeric(OPclassid) Then OPclassid = 0
+        OpenConn()
+        If SelectID <> "" And (HtmlShop_Action = "Del" Or HtmlShop_Action = "Move") Then
+            If HtmlShop_Action = "Del" Then
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Product WHERE FIND_IN_SET(pro_id, @ids)", conn)
+            Else
+                If GetTabField("HtmlShop_Class", "WHERE classid=" & CLng(OPclassid), "classid") = "" Then CloseConn() : MessageError("请选择要移到的分类。")
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Product SET classid=@classid WHERE FIND_IN_SET(pro_id, @ids)", conn)
+                cmd.Parameters.AddWithValue("@classid", CLng(OPclassid))
+            End If
+            cmd.Parameters.AddWithValue("@ids", SelectID)
+            cmd.ExecuteNonQuery()
+            UpdateClassProNum()
+        End If
+
+        namekey = Strings.Trim(Request.QueryString("namekey"))
+        pronokey = Strings.Trim(Request.QueryString("pronokey"))
+        classid = Request.QueryString("classid")
+        If Not IsNumeric(classid) Then classid = 0
+        classid = CLng(classid)
+        order = Request.QueryString("order")
+        Select Case order
+            Case "ProNo", "ProName", "Price0", "Price1", "Price2", "Price3", "Stock", "Sold", "totalhits"
+            Case Else : order = "pro_id"
+        End Select
+        where = " WHERE p.ProName LIKE @name AND p.ProNo LIKE @prono"
+        AllSortID = ""
+        If classid > 0 Then
+            AllSortID = GetAllSortID(classid)
+            where = where & " AND FIND_IN_SET(p.classid, @classids)"
+        End If
+        cmd = New MySqlConnector.MySqlCommand(CStr("SELECT COUNT(*) FROM HtmlShop_Product p" & where), conn)
+        cmd.Parameters.AddWithValue("@name", "%" & namekey & "%")
+        cmd.Parameters.AddWithValue("@prono", "%" & pronokey & "%")
+        cmd.Parameters.AddWithValue("@classids", AllSortID)
+        totalPut = CLng(cmd.ExecuteScalar())
+        page = Request.QueryString("page")
+        If Not IsNumeric(page) Then page = 1
+        page = CLng(page)
+        If page < 1 Then page = 1
+        cmd.CommandText = "SELECT p.pro_id, p.ProNo, p.ProName, p.Price0, p.Price1, p.Price2, p.Price3, p.Stock, p.Sold, p.Kind, p.Hide, c.ClassName FROM HtmlShop_Product p LEFT JOIN HtmlShop_Class c ON c.classid=p.classid" & where & " ORDER BY p." & order & " DESC LIMIT @skip, @take"
+        cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+
+        field = Split("pro_id|添加时间|ProNo|编号|ProName|名称|Price0|" & PriceName(0) & "|Price1|" & PriceName(1) & "|Price2|" & PriceName(2) & "|Price3|" & PriceName(3) & "|Stock|库存|Sold|销量|totalhits|人气", "|")
+        opts = ""
+        For i = 0 To UBound(field) Step 2
+            opts = opts & "<option value=""" & field(i) & """" & IIf(field(i) = order, " selected", "") & ">" & field(i + 1) & "</option>"
+        Next
+        Response.Write("<html><head><meta charset=""utf-8""><title>商品管理</title></head><body><h3>商品管理</h3><p><a href=""ProductAdd.aspx"">添加商品</a></p>" & _
+            "<form method=""get"" action=""" & strFileName & """>名称 <input name=""namekey"" value=""" & Server.HtmlEncode(namekey) & """> 编号 <input name=""pronokey"" value=""" & Server.HtmlEncode(pronokey) & """> " & _
+            SelectProClass("classid", classid, "全部分类") & " 排序 <select name=""order"">" & opts & "</select> <input type=""submit"" value=""搜索""></form>" & _
+            "<form method=""post"" action=""" & Server.HtmlEncode(strFileName & "?" & Request.QueryString.ToString()) & """><table border=""1""><tr><th>选择</th><th>编号</th><th>名称</th><th>分类</th>" & _
+            "<th>" & PriceName(0) & "</th><th>" & PriceName(1) & "</th><th>" & PriceName(2) & "</th><th>" & PriceName(3) & "</th><th>库存</th><th>销量</th><th>操作</th></tr>")
+        For Each row In rs.Rows
+            Response.Write("<tr><td><input type=""checkbox"" name=""SelectID"" value=""" & row("pro_id") & """></td><td>" & Server.HtmlEncode(row("ProNo")) & "</td><td>" & Server.HtmlEncode(row("ProName")) & IIf(row("Hide") = 1, " (隐藏)", "") & "</td><td>" & Server.HtmlEncode(row("ClassName") & "") & "</td>" & _
+                "<td>" & row("Price0") & "</td><td>" & row("Price1") & "</td><td>" & row("Price2") & "</td><td>" & row("Price3") & "</td><td>" & row("Stock") & "</td><td>" & row("Sold") & "</td>" & _
+                "<td><a href=""_System_ProductEdit.aspx?id=" & row("pro_id") & """>修改</a>" & IIf(row("Kind") = 1, " <a href=""_System_CardBat.aspx?pid=" & row("pro_id") & """>点卡</a> <a href=""_System_FromCard.aspx?pid=" & row("pro_id") & """>库存</a>", "") & "</td></tr>")
+        Next
+        Response.Write("</table><p>选中的商品：<select name=""HtmlShop_Action""><option value=""Move"">移到分类</option><option value=""Del"">删除</option></select> " & SelectProClass("OPclassid", 0, "") & " <input type=""submit"" value=""执行""></p></form>")
+        CloseConn()
+        Response.Write(ShowPage(strFileName, totalPut, MaxPerPage, "1", "1", "件商品") & "</body></html>")
+    End Sub
 End Class

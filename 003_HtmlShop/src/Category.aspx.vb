@@ -987,4 +987,41 @@ Partial Public Class _System_Category
     Public AdminUserFlag
     Public AdminLoginCode
 
+    ''' <summary>
+    ''' The product category tree, and the form to add a category or, with categoryid, to rename
+    ''' or move that one; the forms post to System.SaveCategory.aspx.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim id, row
+        id = Request("categoryid")
+        If Not IsNumeric(id) Then id = 0
+        OpenConn()
+        rs = New System.Data.DataTable()
+        rs.Load(New MySqlConnector.MySqlCommand("SELECT classid, ClassName, ParentID, Depth, SortID, ClassSeo, ProNum FROM HtmlShop_Class", conn).ExecuteReader())
+        Response.Write("<html><head><meta charset=""utf-8""><title>商品分类</title></head><body><h3>商品分类</h3><table border=""1"">" & _
+            "<tr><th>分类名称</th><th>ID</th><th>排序</th><th>SEO目录</th><th>商品数</th><th>操作</th></tr>" & ClassRows(rs, 0) & "</table>")
+        temp = rs.Select("classid=" & CLng(id))
+        If UBound(temp) >= 0 Then
+            row = temp(0)
+            Response.Write("<h4>修改分类</h4><form method=""post"" action=""System.SaveCategory.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Modify""><input type=""hidden"" name=""categoryid"" value=""" & row("classid") & """>" & _
+                "<p>分类名称：<input name=""ClassName"" value=""" & Server.HtmlEncode(row("ClassName")) & """></p><p>SEO目录：<input name=""ClassSeo"" value=""" & Server.HtmlEncode(row("ClassSeo")) & """></p>" & _
+                "<p>上级分类：" & SelectProClass("ParentID", row("ParentID"), "一级分类") & "</p><p><input type=""submit"" value=""保存""> <a href=""Category.aspx"">添加分类</a></p></form>")
+        Else
+            Response.Write("<h4>添加分类</h4><form method=""post"" action=""System.SaveCategory.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Add"">" & _
+                "<p>分类名称：<input name=""ClassName""></p><p>SEO目录：<input name=""ClassSeo""> " & IIf(ClassSeoISPY = "1", "(留空取分类名称的拼音首字母)", "") & "</p>" & _
+                "<p>上级分类：" & SelectProClass("ParentID", 0, "一级分类") & "</p><p><input type=""submit"" value=""添加""></p></form>")
+        End If
+        CloseConn()
+        Response.Write("</body></html>")
+    End Sub
+
+    ' The rows of the categories under intParentID, each followed by its own subcategories.
+    Function ClassRows(rsClass, intParentID)
+        Dim row
+        ClassRows = ""
+        For Each row In rsClass.Select("ParentID=" & intParentID, "SortID, classid")
+            ClassRows = ClassRows & "<tr><td>" & Replace(Space(row("Depth") * 2), " ", "&nbsp;") & IIf(row("Depth") > 0, "├ ", "") & Server.HtmlEncode(row("ClassName")) & "</td><td>" & row("classid") & "</td><td>" & row("SortID") & "</td><td>" & Server.HtmlEncode(row("ClassSeo")) & "</td><td>" & row("ProNum") & "</td>" & _
+                "<td><a href=""Category.aspx?categoryid=" & row("classid") & """>修改</a> <form method=""post"" action=""System.SaveCategory.aspx"" style=""display:inline""><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><input type=""hidden"" name=""categoryid"" value=""" & row("classid") & """><input type=""submit"" value=""删除""></form></td></tr>" & ClassRows(rsClass, row("classid"))
+        Next
+    End Function
 End Class

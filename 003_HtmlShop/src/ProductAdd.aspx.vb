@@ -893,4 +893,31 @@ End Sub
           Return Me.ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 #End Region 
+    ''' <summary>
+    ''' The empty product form, with the category cid chosen and a new product number ProNo;
+    ''' it posts to System_SaveProduct.aspx.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        cid = Request("classid")
+        If Not IsNumeric(cid) Then cid = 0
+        ProNo = CreateSerial()
+        OpenConn()
+        rsMark = New System.Data.DataTable()
+        rsMark.Load(New MySqlConnector.MySqlCommand("SELECT Markid, MarkName FROM HtmlShop_Mark ORDER BY follows, Markid", conn).ExecuteReader())
+        Response.Write("<html><head><meta charset=""utf-8""><title>添加商品</title></head><body><h3>添加商品</h3><form method=""post"" action=""System_SaveProduct.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Add""><table>" & _
+            "<tr><td>分类</td><td>" & SelectProClass("classid", cid, "") & "</td></tr><tr><td>品牌</td><td><select name=""Markid""><option value=""0"">无</option>")
+        For Each t In rsMark.Rows
+            Response.Write("<option value=""" & t("Markid") & """>" & Server.HtmlEncode(t("MarkName")) & "</option>")
+        Next
+        CloseConn()
+        Response.Write("</select></td></tr><tr><td>编号</td><td><input name=""ProNo"" value=""" & ProNo & """></td></tr><tr><td>名称</td><td><input name=""ProName"" size=""50""> 标题颜色 <input name=""TitleColor"" size=""8""></td></tr>")
+        For i = 0 To 3
+            Response.Write("<tr><td>" & PriceName(i) & "</td><td><input name=""Price" & i & """ value=""0""></td></tr>")
+        Next
+        Response.Write("<tr><td>赠送积分</td><td><input name=""Score"" value=""0""></td></tr><tr><td>赠送点券</td><td><input name=""Point"" value=""0""></td></tr><tr><td>库存</td><td><input name=""Stock"" value=""0""></td></tr>" & _
+            "<tr><td>图片</td><td><input name=""Picture"" size=""50""></td></tr><tr><td>类型</td><td><select name=""Kind""><option value=""0"">普通商品</option><option value=""1"">点卡商品</option></select> <input type=""checkbox"" name=""Hide"" value=""1"">隐藏</td></tr>" & _
+            "<tr><td>购买须填信息</td><td><textarea name=""NeedInfo"" rows=""3"" cols=""50""></textarea></td></tr><tr><td>附加选项</td><td><textarea name=""AddInfo"" rows=""3"" cols=""50""></textarea></td></tr>" & _
+            "<tr><td>商品描述</td><td><textarea name=""Content"" rows=""10"" cols=""70""></textarea></td></tr><tr><td>备注</td><td><textarea name=""remark"" rows=""3"" cols=""50""></textarea></td></tr>" & _
+            "</table><p><input type=""submit"" value=""保存""></p></form></body></html>")
+    End Sub
 End Class

@@ -931,4 +931,94 @@ Public Partial Class _System_SaveCategory
 #End Region
 
 
+    ''' <summary>
+    ''' Saves the form of Category.aspx per HtmlShop_Action. Add puts a new category last under
+    ''' ParentID; Modify renames it and, when ParentID changed, moves it (with its subcategories)
+    ''' last under the new parent; Del deletes a category that has no subcategories and no
+    ''' products. ParentStr and Depth follow the parent. ClassSeo is the posted SEO folder name, or
+    ''' the pinyin initials of the name where ClassSeoISPY is 1, with the classid added when another
+    ''' category has it; its folder is made under ClassSeoFolder. The product counts are then
+    ''' recounted.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim ClassName, ParentID, ParentStr, Depth, cmd
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        categoryid = Request.Form("categoryid")
+        If Not IsNumeric(categoryid) Then categoryid = 0
+        categoryid = CLng(categoryid)
+        ClassName = Trim(Request.Form("ClassName"))
+        ParentID = Request.Form("ParentID")
+        If Not IsNumeric(ParentID) Then ParentID = 0
+        ParentID = CLng(ParentID)
+        Response.Write("<html><head><meta charset=""utf-8""><title>保存分类</title></head><body>")
+        OpenConn()
+        If HtmlShop_Action <> "Add" And HtmlShop_Action <> "Modify" And HtmlShop_Action <> "Del" Then CloseConn() : MessageError("未知的操作。")
+        rs = New System.Data.DataTable()
+        cmd = New MySqlConnector.MySqlCommand("SELECT ParentID, ParentStr, Depth FROM HtmlShop_Class WHERE classid=@id", conn)
+        cmd.Parameters.AddWithValue("@id", categoryid)
+        rs.Load(cmd.ExecuteReader())
+        If HtmlShop_Action <> "Add" And rs.Rows.Count = 0 Then CloseConn() : MessageError("分类不存在。")
+        If HtmlShop_Action = "Del" Then
+            If GetTabField("HtmlShop_Class", "WHERE ParentID=" & categoryid, "COUNT(*)") > 0 Or GetTabField("HtmlShop_Product", "WHERE classid=" & categoryid, "COUNT(*)") > 0 Then CloseConn() : MessageError("该分类下还有下级分类或商品，不能删除。")
+            cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Class WHERE classid=@id", conn)
+            cmd.Parameters.AddWithValue("@id", categoryid)
+            cmd.ExecuteNonQuery()
+            UpdateClassProNum()
+            CloseConn()
+            ShowActionMsg("删除成功", "分类已删除。<a href=""Category.aspx"">返回商品分类</a>")
+            Response.Write("</body></html>")
+            Exit Sub
+        End If
+        If ClassName = "" Then CloseConn() : MessageError("请填写分类名称。")
+        ParentStr = "0"
+        Depth = 0
+        If ParentID > 0 Then
+            ParentStr = GetTabField("HtmlShop_Class", "WHERE classid=" & ParentID, "ParentStr")
+            If ParentStr = "" Then CloseConn() : MessageError("上级分类不存在。")
+            ParentStr = ParentStr & "," & ParentID
+            Depth = CLng(GetTabField("HtmlShop_Class", "WHERE classid=" & ParentID, "Depth")) + 1
+        End If
+        If HtmlShop_Action = "Modify" And (ParentID = categoryid Or InStr("," & ParentStr & ",", "," & categoryid & ",") > 0) Then CloseConn() : MessageError("不能把分类移到它自己或它的下级分类下。")
+        SortID = GetTabField("HtmlShop_Class", "WHERE ParentID=" & ParentID, "IFNULL(MAX(SortID), 0) + 1")
+        If HtmlShop_Action = "Add" Then
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Class (ClassName, ParentID, ParentStr, Depth, SortID) VALUES (@name, @parent, @parentstr, @depth, @sort)", conn)
+        Else
+            If rs.Rows(0)("ParentID") <> ParentID Then
+                ' The subcategories keep their place under the moved category.
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Class SET ParentStr=CONCAT(@parentstr, SUBSTRING(ParentStr, LENGTH(@oldstr) + 1)), Depth=Depth+@depth-@olddepth WHERE FIND_IN_SET(@id, ParentStr)", conn)
+                cmd.Parameters.AddWithValue("@parentstr", ParentStr)
+                cmd.Parameters.AddWithValue("@oldstr", rs.Rows(0)("ParentStr"))
+                cmd.Parameters.AddWithValue("@depth", Depth)
+                cmd.Parameters.AddWithValue("@olddepth", rs.Rows(0)("Depth"))
+                cmd.Parameters.AddWithValue("@id", categoryid)
+                cmd.ExecuteNonQuery()
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Class SET ClassName=@name, ParentID=@parent, ParentStr=@parentstr, Depth=@depth, SortID=@sort WHERE classid=@id", conn)
+            Else
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Class SET ClassName=@name WHERE classid=@id", conn)
+            End If
+            cmd.Parameters.AddWithValue("@id", categoryid)
+        End If
+        cmd.Parameters.AddWithValue("@name", ClassName)
+        cmd.Parameters.AddWithValue("@parent", ParentID)
+        cmd.Parameters.AddWithValue("@parentstr", ParentStr)
+        cmd.Parameters.AddWithValue("@depth", Depth)
+        cmd.Parameters.AddWithValue("@sort", CLng(SortID))
+        cmd.ExecuteNonQuery()
+        If HtmlShop_Action = "Add" Then categoryid = cmd.LastInsertedId
+        ClassSeo = getEnglish(CStr(Request.Form("ClassSeo")))
+        If ClassSeo = "" And ClassSeoISPY = "1" Then ClassSeo = pinyin(ClassName)
+        If ClassSeo <> "" And GetTabField("HtmlShop_Class", "WHERE ClassSeo='" & FormatSQL(ClassSeo) & "' AND classid<>" & categoryid, "classid") <> "" Then ClassSeo = ClassSeo & categoryid
+        cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Class SET ClassSeo=@seo WHERE classid=@id", conn)
+        cmd.Parameters.AddWithValue("@seo", ClassSeo)
+        cmd.Parameters.AddWithValue("@id", categoryid)
+        cmd.ExecuteNonQuery()
+        If ClassSeo <> "" Then
+            SeoClassFolder = "/" & ClassSeoFolder & "/" & ClassSeo
+            CreateFolder(SeoClassFolder)
+        End If
+        UpdateClassProNum()
+        CloseConn()
+        ShowActionMsg("保存成功", "分类 <b>" & Server.HtmlEncode(ClassName) & "</b> 已保存。<a href=""Category.aspx"">返回商品分类</a>")
+        Response.Write("</body></html>")
+    End Sub
 End Class

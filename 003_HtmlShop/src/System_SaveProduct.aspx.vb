@@ -1114,4 +1114,83 @@ Partial Public Class _System_SaveProduct
 
 #End Region
 
+    ''' <summary>
+    ''' Saves the product form: HtmlShop_Action Add adds a product, Modify changes the product id.
+    ''' A product needs a name, a category and a product number no other product has. Where
+    ''' PriceShow0 is 1, the price each member grade sees (its PriceShow), where that is not the
+    ''' default price PriceNo0, becomes the default price times the grade's Discount / 100. The
+    ''' category product counts are then recounted.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, price(3), k, ProName
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        id = Request.Form("id")
+        If Not IsNumeric(id) Then id = 0
+        id = CLng(id)
+        cid = Request.Form("classid")
+        If Not IsNumeric(cid) Then cid = 0
+        ProNo = Trim(Request.Form("ProNo"))
+        ProName = Trim(Request.Form("ProName"))
+        remark = Request.Form("remark") & ""
+        strContent = Request.Form("Content") & ""
+        For i = 0 To 3
+            price(i) = 0
+            If IsNumeric(Request.Form("Price" & i)) Then price(i) = CDec(Request.Form("Price" & i))
+        Next
+        Response.Write("<html><head><meta charset=""utf-8""><title>保存商品</title></head><body>")
+        If HtmlShop_Action <> "Add" And HtmlShop_Action <> "Modify" Then MessageError("未知的操作。")
+        If ProName = "" Then MessageError("请填写商品名称。")
+        If ProNo = "" Then MessageError("请填写商品编号。")
+        OpenConn()
+        If GetTabField("HtmlShop_Class", "WHERE classid=" & CLng(cid), "classid") = "" Then CloseConn() : MessageError("请选择商品分类。")
+        If HtmlShop_Action = "Modify" And GetTabField("HtmlShop_Product", "WHERE pro_id=" & id, "pro_id") = "" Then CloseConn() : MessageError("商品不存在。")
+        reProNo = GetTabField("HtmlShop_Product", "WHERE ProNo='" & FormatSQL(ProNo) & "' AND pro_id<>" & id, "ProName")
+        If reProNo <> "" Then CloseConn() : MessageError("商品编号 " & Server.HtmlEncode(ProNo) & " 已被商品 " & Server.HtmlEncode(reProNo) & " 使用。")
+        If PriceShow0 = "1" Then
+            ProGrade = New System.Data.DataTable()
+            ProGrade.Load(New MySqlConnector.MySqlCommand("SELECT Discount, PriceShow FROM HtmlShop_Grade ORDER BY id", conn).ExecuteReader())
+            For Each k In ProGrade.Rows
+                PriceShow = k("PriceShow")
+                If PriceShow <> CLng(PriceNo0) Then price(PriceShow) = Math.Round(price(CLng(PriceNo0)) * k("Discount") / 100, 2)
+            Next
+        End If
+        If HtmlShop_Action = "Add" Then
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Product (classid, Markid, ProNo, ProName, TitleColor, Price0, Price1, Price2, Price3, Score, Point, Stock, Picture, Kind, Hide, NeedInfo, AddInfo, Content, remark) " & _
+                "VALUES (@classid, @markid, @prono, @name, @color, @price0, @price1, @price2, @price3, @score, @point, @stock, @picture, @kind, @hide, @needinfo, @addinfo, @content, @remark)", conn)
+        Else
+            cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Product SET classid=@classid, Markid=@markid, ProNo=@prono, ProName=@name, TitleColor=@color, Price0=@price0, Price1=@price1, Price2=@price2, Price3=@price3, Score=@score, Point=@point, Stock=@stock, " & _
+                "Picture=@picture, Kind=@kind, Hide=@hide, NeedInfo=@needinfo, AddInfo=@addinfo, Content=@content, remark=@remark WHERE pro_id=@id", conn)
+        End If
+        cmd.Parameters.AddWithValue("@id", id)
+        cmd.Parameters.AddWithValue("@classid", CLng(cid))
+        cmd.Parameters.AddWithValue("@markid", FormNum("Markid"))
+        cmd.Parameters.AddWithValue("@prono", ProNo)
+        cmd.Parameters.AddWithValue("@name", ProName)
+        cmd.Parameters.AddWithValue("@color", Trim(Request.Form("TitleColor")))
+        For i = 0 To 3
+            cmd.Parameters.AddWithValue("@price" & i, price(i))
+        Next
+        cmd.Parameters.AddWithValue("@score", FormNum("Score"))
+        cmd.Parameters.AddWithValue("@point", FormNum("Point"))
+        cmd.Parameters.AddWithValue("@stock", FormNum("Stock"))
+        cmd.Parameters.AddWithValue("@picture", Trim(Request.Form("Picture")))
+        cmd.Parameters.AddWithValue("@kind", FormNum("Kind"))
+        cmd.Parameters.AddWithValue("@hide", FormNum("Hide"))
+        cmd.Parameters.AddWithValue("@needinfo", Request.Form("NeedInfo") & "")
+        cmd.Parameters.AddWithValue("@addinfo", Request.Form("AddInfo") & "")
+        cmd.Parameters.AddWithValue("@content", strContent)
+        cmd.Parameters.AddWithValue("@remark", remark)
+        cmd.ExecuteNonQuery()
+        If HtmlShop_Action = "Add" Then id = cmd.LastInsertedId
+        UpdateClassProNum()
+        CloseConn()
+        ShowActionMsg("保存成功", "商品 <b>" & Server.HtmlEncode(ProName) & "</b> 已保存。<a href=""_System_ProductEdit.aspx?id=" & id & """>修改</a> <a href=""ProductAdd.aspx"">继续添加</a> <a href=""ASPXCode_ProductList.aspx"">商品管理</a>")
+        Response.Write("</body></html>")
+    End Sub
+
+    ' The whole number posted as strName, 0 when it is not a number.
+    Function FormNum(ByVal strName)
+        FormNum = 0
+        If IsNumeric(Request.Form(strName)) Then FormNum = CLng(Request.Form(strName))
+    End Function
 End Class

@@ -1,4 +1,4 @@
-Partial Class _System_BrandAdd
+Partial Public Class _System_BrandAdd
     Inherits System.Web.UI.Page
     ''' <summary>
     ''' Set to this page in Page_Load and handed on to each helper. It has no As clause, so it is
@@ -995,4 +995,44 @@ Partial Class _System_BrandAdd
     ''检测脚本
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ''' <summary>
+    ''' The brands in the order of follows. HtmlShop_Action Add adds a brand, Modify changes one's
+    ''' name and order, Del deletes one.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, row
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        Markid = Request.Form("Markid")
+        If Not IsNumeric(Markid) Then Markid = 0
+        temp = Trim(Request.Form("MarkName"))
+        follows = Request.Form("follows")
+        If Not IsNumeric(follows) Then follows = 0
+        If (HtmlShop_Action = "Add" Or HtmlShop_Action = "Modify") And temp = "" Then MessageError("请填写品牌名称。")
+        OpenConn()
+        Select Case HtmlShop_Action
+            Case "Add"
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Mark (MarkName, follows) VALUES (@name, @follows)", conn)
+            Case "Modify"
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Mark SET MarkName=@name, follows=@follows WHERE Markid=@id", conn)
+            Case "Del"
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Mark WHERE Markid=@id", conn)
+        End Select
+        If Not cmd Is Nothing Then
+            cmd.Parameters.AddWithValue("@name", temp)
+            cmd.Parameters.AddWithValue("@follows", CLng(follows))
+            cmd.Parameters.AddWithValue("@id", CLng(Markid))
+            cmd.ExecuteNonQuery()
+        End If
+        rs = New System.Data.DataTable()
+        rs.Load(New MySqlConnector.MySqlCommand("SELECT Markid, MarkName, follows FROM HtmlShop_Mark ORDER BY follows, Markid", conn).ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>品牌管理</title></head><body><h3>品牌管理</h3><table border=""1""><tr><th>ID</th><th>品牌名称 / 排序</th><th>删除</th></tr>")
+        For Each row In rs.Rows
+            Response.Write("<tr><td>" & row("Markid") & "</td><td><form method=""post"" action=""_System_BrandAdd.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Modify""><input type=""hidden"" name=""Markid"" value=""" & row("Markid") & """>" & _
+                "<input name=""MarkName"" value=""" & Server.HtmlEncode(row("MarkName")) & """> <input name=""follows"" size=""4"" value=""" & row("follows") & """> <input type=""submit"" value=""修改""></form></td>" & _
+                "<td><form method=""post"" action=""_System_BrandAdd.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><input type=""hidden"" name=""Markid"" value=""" & row("Markid") & """><input type=""submit"" value=""删除""></form></td></tr>")
+        Next
+        Response.Write("</table><h4>添加品牌</h4><form method=""post"" action=""_System_BrandAdd.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Add"">" & _
+            "品牌名称 <input name=""MarkName""> 排序 <input name=""follows"" size=""4"" value=""0""> <input type=""submit"" value=""添加""></form></body></html>")
+    End Sub
 End Class

@@ -893,4 +893,92 @@ End Sub
    HtmlShop_InitIncludeFiles
    HtmlShop_Page_Init
   End Sub
+''' <summary>
+''' The cards of the card products. HtmlShop_Action Add adds the lines of the text Cards to the
+''' product ProID, one card a line, its number and password split by FenGe; Del deletes the
+''' selected cards (cid). Each card product's stock is then its count of unsold cards. The list is
+''' filtered by product (pid), state and a key in the number or password (searchkey), ordered by
+''' oby, 20 to a page.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, where, row, page, pmcount
+    HtmlShop_Action = Request.Form("HtmlShop_Action")
+    temp = ""
+    OpenConn()
+    If HtmlShop_Action = "Add" Then
+        ProID = Request.Form("ProID")
+        If Not IsNumeric(ProID) Then ProID = 0
+        If GetTabField("HtmlShop_Product", "WHERE Kind=1 AND pro_id=" & CLng(ProID), "pro_id") = "" Then CloseConn() : MessageError("请选择点卡商品。")
+        FenGe = Request.Form("FenGe") & ""
+        j = 0
+        For Each t In Split(Replace(Request.Form("Cards") & "", vbCr, ""), vbLf)
+            If Trim(t) <> "" Then
+                Key = Split(Trim(t), FenGe, 2)
+                CardNo = Trim(Key(0))
+                CardPass = ""
+                If UBound(Key) > 0 Then CardPass = Trim(Key(1))
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Card (ProID, CardNo, CardPass) VALUES (@pid, @no, @pass)", conn)
+                cmd.Parameters.AddWithValue("@pid", CLng(ProID))
+                cmd.Parameters.AddWithValue("@no", CardNo)
+                cmd.Parameters.AddWithValue("@pass", CardPass)
+                cmd.ExecuteNonQuery()
+                j = j + 1
+            End If
+        Next
+        temp = "已添加 " & j & " 张点卡。"
+    ElseIf HtmlShop_Action = "Del" Then
+        cid = Replace(Request.Form("cid") & "", " ", "")
+        cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Card WHERE FIND_IN_SET(cid, @ids)", conn)
+        cmd.Parameters.AddWithValue("@ids", cid)
+        temp = "已删除 " & cmd.ExecuteNonQuery() & " 张点卡。"
+    End If
+    If temp <> "" Then Call New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Product p SET Stock=(SELECT COUNT(*) FROM HtmlShop_Card c WHERE c.ProID=p.pro_id AND c.state=0) WHERE p.Kind=1", conn).ExecuteNonQuery()
+
+    pid = Request.QueryString("pid")
+    If Not IsNumeric(pid) Then pid = 0
+    pid = CLng(pid)
+    state = Request.QueryString("state")
+    If state <> "0" And state <> "1" Then state = ""
+    searchkey = Trim(Request.QueryString("searchkey"))
+    oby = Request.QueryString("oby")
+    If oby <> "CardNo" Then oby = "cid DESC"
+    where = " WHERE (c.CardNo LIKE @key OR c.CardPass LIKE @key)" & IIf(pid > 0, " AND c.ProID=@pid", "") & IIf(state <> "", " AND c.state=@state", "")
+    cmd = New MySqlConnector.MySqlCommand(CStr("SELECT COUNT(*) FROM HtmlShop_Card c" & where), conn)
+    cmd.Parameters.AddWithValue("@key", "%" & searchkey & "%")
+    cmd.Parameters.AddWithValue("@pid", pid)
+    cmd.Parameters.AddWithValue("@state", state)
+    i = CLng(cmd.ExecuteScalar())
+    pmcount = 20
+    page = Request.QueryString("page")
+    If Not IsNumeric(page) Then page = 1
+    If page < 1 Then page = 1
+    cmd.CommandText = "SELECT c.cid, c.ProID, c.CardNo, c.CardPass, c.state, c.sid, c.AddTime, p.ProName FROM HtmlShop_Card c LEFT JOIN HtmlShop_Product p ON p.pro_id=c.ProID" & where & " ORDER BY c." & oby & " LIMIT @skip, @take"
+    cmd.Parameters.AddWithValue("@skip", (page - 1) * pmcount)
+    cmd.Parameters.AddWithValue("@take", pmcount)
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    rsCard = New System.Data.DataTable()
+    rsCard.Load(New MySqlConnector.MySqlCommand("SELECT pro_id, ProName FROM HtmlShop_Product WHERE Kind=1 ORDER BY pro_id DESC", conn).ExecuteReader())
+    CloseConn()
+    OPpid = ""
+    For Each row In rsCard.Rows
+        OPpid = OPpid & "<option value=""" & row("pro_id") & """" & IIf(row("pro_id") = pid, " selected", "") & ">" & Server.HtmlEncode(row("ProName")) & "</option>"
+    Next
+    OPstate = "<option value="""">全部</option><option value=""0""" & IIf(state = "0", " selected", "") & ">未售</option><option value=""1""" & IIf(state = "1", " selected", "") & ">已售</option>"
+    OPoby = "<option value="""">最新</option><option value=""CardNo""" & IIf(oby = "CardNo", " selected", "") & ">卡号</option>"
+    Response.Write("<html><head><meta charset=""utf-8""><title>点卡管理</title></head><body><h3>点卡管理</h3>" & IIf(temp <> "", "<p class=""msg"">" & temp & "</p>", "") & _
+        "<form method=""get"" action=""_System_CardBat.aspx"">商品 <select name=""pid""><option value=""0"">全部商品</option>" & OPpid & "</select> 状态 <select name=""state"">" & OPstate & "</select>" & _
+        " 卡号/密码 <input name=""searchkey"" value=""" & Server.HtmlEncode(searchkey) & """> 排序 <select name=""oby"">" & OPoby & "</select> <input type=""submit"" value=""查询""></form>" & _
+        IIf(pid > 0, "<p><a href=""_System_FromCard.aspx?pid=" & pid & """>查看库存</a></p>", "") & _
+        "<form method=""post"" action=""" & Server.HtmlEncode("_System_CardBat.aspx?" & Request.QueryString.ToString()) & """><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><table border=""1"">" & _
+        "<tr><th>选择</th><th>商品</th><th>卡号</th><th>密码</th><th>状态</th><th>订单</th><th>添加时间</th><th>修改</th></tr>")
+    For Each row In rs.Rows
+        Response.Write("<tr><td><input type=""checkbox"" name=""cid"" value=""" & row("cid") & """></td><td>" & Server.HtmlEncode(row("ProName") & "") & "</td><td>" & Server.HtmlEncode(row("CardNo")) & "</td><td>" & Server.HtmlEncode(row("CardPass")) & "</td>" & _
+            "<td>" & IIf(row("state") = 1, "已售", "未售") & "</td><td>" & Server.HtmlEncode(row("sid")) & "</td><td>" & row("AddTime").ToString() & "</td><td><a href=""_System_CardEdit.aspx?cid=" & row("cid") & """>修改</a></td></tr>")
+    Next
+    Response.Write("</table><p><input type=""submit"" value=""删除选中的点卡""></p></form>" & ShowPage("_System_CardBat.aspx", i, pmcount, "1", "1", "张点卡") & _
+        "<h4>添加点卡</h4><form method=""post"" action=""" & Server.HtmlEncode("_System_CardBat.aspx?" & Request.QueryString.ToString()) & """><input type=""hidden"" name=""HtmlShop_Action"" value=""Add"">" & _
+        "<p>商品 <select name=""ProID"">" & OPpid & "</select> 分隔符 <input name=""FenGe"" size=""2"" value="",""></p><p>每行一张：卡号、分隔符、密码<br><textarea name=""Cards"" rows=""10"" cols=""60""></textarea></p>" & _
+        "<p><input type=""submit"" value=""添加""></p></form></body></html>")
+End Sub
 End Class

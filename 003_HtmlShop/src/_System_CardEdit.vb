@@ -984,4 +984,43 @@ Public Function ReplaceBadChar(ByRef strChar)
 	ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
 
+''' <summary>
+''' One card (cid): HtmlShop_Action Modify saves its number, password and state, and each card
+''' product's stock is then its count of unsold cards again.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+	Dim cmd, row, temp
+	cid = Request("cid")
+	If Not IsNumeric(cid) Then cid = 0
+	cid = CLng(cid)
+	HtmlShop_Action = Request.Form("HtmlShop_Action")
+	temp = ""
+	OpenConn()
+	If HtmlShop_Action = "Modify" Then
+		If Trim(Request.Form("CardNo")) = "" Then CloseConn() : MessageError("请填写卡号。")
+		state = 0
+		If Request.Form("state") = "1" Then state = 1
+		cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Card SET CardNo=@no, CardPass=@pass, state=@state WHERE cid=@id", conn)
+		cmd.Parameters.AddWithValue("@no", Trim(Request.Form("CardNo")))
+		cmd.Parameters.AddWithValue("@pass", Trim(Request.Form("CardPass")))
+		cmd.Parameters.AddWithValue("@state", state)
+		cmd.Parameters.AddWithValue("@id", cid)
+		cmd.ExecuteNonQuery()
+		Call New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Product p SET Stock=(SELECT COUNT(*) FROM HtmlShop_Card c WHERE c.ProID=p.pro_id AND c.state=0) WHERE p.Kind=1", conn).ExecuteNonQuery()
+		temp = "<p class=""msg"">已保存。</p>"
+	End If
+	cmd = New MySqlConnector.MySqlCommand("SELECT c.ProID, c.CardNo, c.CardPass, c.state, c.sid, p.ProName FROM HtmlShop_Card c LEFT JOIN HtmlShop_Product p ON p.pro_id=c.ProID WHERE c.cid=@id", conn)
+	cmd.Parameters.AddWithValue("@id", cid)
+	rsCard = New System.Data.DataTable()
+	rsCard.Load(cmd.ExecuteReader())
+	CloseConn()
+	If rsCard.Rows.Count = 0 Then MessageError("点卡不存在。")
+	row = rsCard.Rows(0)
+	pid = row("ProID")
+	Response.Write("<html><head><meta charset=""utf-8""><title>修改点卡</title></head><body><h3>修改点卡</h3>" & temp & _
+		"<form method=""post"" action=""_System_CardEdit.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Modify""><input type=""hidden"" name=""cid"" value=""" & cid & """>" & _
+		"<p>商品：" & Server.HtmlEncode(row("ProName") & "") & "</p><p>卡号：<input name=""CardNo"" value=""" & Server.HtmlEncode(row("CardNo")) & """></p><p>密码：<input name=""CardPass"" value=""" & Server.HtmlEncode(row("CardPass")) & """></p>" & _
+		"<p>状态：<select name=""state""><option value=""0"">未售</option><option value=""1""" & IIf(row("state") = 1, " selected", "") & ">已售</option></select> " & Server.HtmlEncode(row("sid")) & "</p>" & _
+		"<p><input type=""submit"" value=""保存""> <a href=""_System_CardBat.aspx?pid=" & pid & """>返回点卡管理</a></p></form></body></html>")
+End Sub
 End Class

@@ -873,4 +873,26 @@ Partial Public Class _System_FromCard
     Public Function ReplaceBadChar(ByRef strChar)
         Return ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ''' <summary>
+    ''' The card product pid: its stock of unsold cards (StockInt) and the info a buyer must give
+    ''' for it (NeedInfoStr).
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd
+        pid = Request("pid")
+        If Not IsNumeric(pid) Then pid = 0
+        pid = CLng(pid)
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT p.ProName, p.NeedInfo, (SELECT COUNT(*) FROM HtmlShop_Card c WHERE c.ProID=p.pro_id AND c.state=0) AS StockInt FROM HtmlShop_Product p WHERE p.pro_id=@pid AND p.Kind=1", conn)
+        cmd.Parameters.AddWithValue("@pid", pid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        If rs.Rows.Count = 0 Then MessageError("点卡商品不存在。")
+        StockInt = rs.Rows(0)("StockInt")
+        NeedInfoStr = rs.Rows(0)("NeedInfo")
+        Response.Write("<html><head><meta charset=""utf-8""><title>点卡库存</title></head><body><h3>点卡库存</h3><p>商品：" & Server.HtmlEncode(rs.Rows(0)("ProName")) & "</p>" & _
+            "<p>未售点卡：<b>" & StockInt & "</b> 张</p><p>购买须填信息：" & IIf(NeedInfoStr = "", "无", HTMLEncode2(NeedInfoStr)) & "</p>" & _
+            "<p><a href=""_System_CardBat.aspx?pid=" & pid & """>点卡管理</a></p></body></html>")
+    End Sub
 End Class

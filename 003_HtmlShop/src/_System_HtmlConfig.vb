@@ -50,6 +50,22 @@ Public Class _System_HtmlConfig
             ASPX_System_CheckAdmin.HtmlShop_UnloadIncludeFiles()
             ASPX_System_CheckAdmin = Nothing
         End Sub
+
+        ''' <summary>
+        ''' Makes the folder FolderName of the site (e.g. "/class/zg") where it is missing.
+        ''' </summary>
+        Public Function CreateFolder(ByRef FolderName)
+            System.IO.Directory.CreateDirectory(Server.MapPath(FolderName))
+            CreateFolder = True
+        End Function
+
+        ''' <summary>
+        ''' Saves the page filefrom of the site, asked with vena=venb and venc=vend, as the static
+        ''' file mulu & htmlmulu & FileName.
+        ''' </summary>
+        Public Function htmll(ByRef mulu, ByRef htmlmulu, ByRef FileName, ByRef filefrom, ByRef vena, ByRef venb, ByRef venc, ByRef vend)
+            htmll = HtmlShop_Host_Class_Object.URLtoHTML(HtmlShop_Host_Class_Object.AbsoluteURL(filefrom & "?" & vena & "=" & venb & "&" & venc & "=" & vend), mulu & htmlmulu & FileName)
+        End Function
         
         ''' <summary>
         ''' Captures the current request's objects once. Construct only during a request:

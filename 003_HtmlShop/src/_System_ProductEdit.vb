@@ -964,4 +964,40 @@ End function
 		HtmlShop_Page_Init()
 	End Sub
 
+    ''' <summary>
+    ''' The product form filled with the product id, posting its changes to System_SaveProduct.aspx.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, row
+        id = Request("id")
+        If Not IsNumeric(id) Then id = 0
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT * FROM HtmlShop_Product WHERE pro_id=@id", conn)
+        cmd.Parameters.AddWithValue("@id", CLng(id))
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        If rs.Rows.Count = 0 Then CloseConn() : MessageError("商品不存在。")
+        row = rs.Rows(0)
+        Kind = row("Kind")
+        Hide = row("Hide")
+        TitleColor = row("TitleColor")
+        rsMark = New System.Data.DataTable()
+        rsMark.Load(New MySqlConnector.MySqlCommand("SELECT Markid, MarkName FROM HtmlShop_Mark ORDER BY follows, Markid", conn).ExecuteReader())
+        Response.Write("<html><head><meta charset=""utf-8""><title>修改商品</title></head><body><h3>修改商品</h3><form method=""post"" action=""System_SaveProduct.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Modify""><input type=""hidden"" name=""id"" value=""" & row("pro_id") & """><table>" & _
+            "<tr><td>分类</td><td>" & SelectProClass("classid", row("classid"), "") & "</td></tr><tr><td>品牌</td><td><select name=""Markid""><option value=""0"">无</option>")
+        For Each temp In rsMark.Rows
+            Response.Write("<option value=""" & temp("Markid") & """" & IIf(temp("Markid") = row("Markid"), " selected", "") & ">" & Server.HtmlEncode(temp("MarkName")) & "</option>")
+        Next
+        CloseConn()
+        Response.Write("</select></td></tr><tr><td>编号</td><td><input name=""ProNo"" value=""" & Server.HtmlEncode(row("ProNo")) & """></td></tr><tr><td>名称</td><td><input name=""ProName"" size=""50"" value=""" & Server.HtmlEncode(row("ProName")) & """> 标题颜色 <input name=""TitleColor"" size=""8"" value=""" & Server.HtmlEncode(TitleColor) & """></td></tr>")
+        For i = 0 To 3
+            Response.Write("<tr><td>" & PriceName(i) & "</td><td><input name=""Price" & i & """ value=""" & row("Price" & i) & """></td></tr>")
+        Next
+        Response.Write("<tr><td>赠送积分</td><td><input name=""Score"" value=""" & row("Score") & """></td></tr><tr><td>赠送点券</td><td><input name=""Point"" value=""" & row("Point") & """></td></tr><tr><td>库存</td><td><input name=""Stock"" value=""" & row("Stock") & """></td></tr>" & _
+            "<tr><td>图片</td><td><input name=""Picture"" size=""50"" value=""" & Server.HtmlEncode(row("Picture")) & """></td></tr>" & _
+            "<tr><td>类型</td><td><select name=""Kind""><option value=""0"">普通商品</option><option value=""1""" & IIf(Kind = 1, " selected", "") & ">点卡商品</option></select> <input type=""checkbox"" name=""Hide"" value=""1""" & IIf(Hide = 1, " checked", "") & ">隐藏</td></tr>" & _
+            "<tr><td>购买须填信息</td><td><textarea name=""NeedInfo"" rows=""3"" cols=""50"">" & Server.HtmlEncode(row("NeedInfo")) & "</textarea></td></tr><tr><td>附加选项</td><td><textarea name=""AddInfo"" rows=""3"" cols=""50"">" & Server.HtmlEncode(row("AddInfo")) & "</textarea></td></tr>" & _
+            "<tr><td>商品描述</td><td><textarea name=""Content"" rows=""10"" cols=""70"">" & Server.HtmlEncode(row("Content")) & "</textarea></td></tr><tr><td>备注</td><td><textarea name=""remark"" rows=""3"" cols=""50"">" & Server.HtmlEncode(row("remark")) & "</textarea></td></tr>" & _
+            "</table><p><input type=""submit"" value=""保存""></p></form></body></html>")
+    End Sub
 End Class

@@ -223,10 +223,10 @@ End Set
 End Property
 Public Property [DEF_ElreLorWebKey]() As [Object]
 Get
-    Return CType(ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_ElreLorWebKey],Object)
+    Return CType(ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_QShopWebKey],Object)
 End Get
 Set(ByVal Value As [Object])
-    ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_ElreLorWebKey] = CType(Value,System.Object)
+    ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_QShopWebKey] = CType(Value,System.Object)
 End Set
 End Property
 Public Property [DEF_KeyID]() As [Object]
@@ -867,4 +867,71 @@ End Function
 Public Function [ReplaceBadChar](ByRef [strChar] As [Object]) As [Object]
     Return CType(ASPX_System_CheckAdmin.ReplaceBadChar(strChar),Object)
 End Function
+''' <summary>
+''' The recharge cards. HtmlShop_Action Add makes a batch of Num cards worth ChargeMoney each,
+''' numbered KeyID, the time and their place in the batch, with random 8-character passwords; Del
+''' deletes the selected cards (cid). The list is filtered by state and a key in the number
+''' (searchkey), 20 to a page.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, where, row, page, pmcount
+    HtmlShop_Action = Request.Form("HtmlShop_Action")
+    temp = ""
+    OpenConn()
+    If HtmlShop_Action = "Add" Then
+        i = Request.Form("Num")
+        ChargeMoney = Request.Form("ChargeMoney")
+        KeyID = Trim(Request.Form("KeyID"))
+        If Not IsNumeric(i) Or Not IsNumeric(ChargeMoney) Then CloseConn() : MessageError("请填写张数和面值。")
+        If CLng(i) < 1 Or CDec(ChargeMoney) <= 0 Then CloseConn() : MessageError("张数和面值须大于0。")
+        ChargePass = Split(GetStrRandNum(8, CLng(i)), ",")
+        InDate = Now()
+        For j = 1 To CLng(i)
+            ChargeNo = KeyID & Format(InDate, "yyyyMMddHHmmss") & Format(j, "0000")
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_ChargeCard (ChargeNo, ChargePass, ChargeMoney, InDate) VALUES (@no, @pass, @money, @date)", conn)
+            cmd.Parameters.AddWithValue("@no", ChargeNo)
+            cmd.Parameters.AddWithValue("@pass", ChargePass(j - 1))
+            cmd.Parameters.AddWithValue("@money", CDec(ChargeMoney))
+            cmd.Parameters.AddWithValue("@date", InDate)
+            cmd.ExecuteNonQuery()
+        Next
+        temp = "已生成 " & CLng(i) & " 张充值卡。"
+    ElseIf HtmlShop_Action = "Del" Then
+        cid = Replace(Request.Form("cid") & "", " ", "")
+        cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_ChargeCard WHERE FIND_IN_SET(cid, @ids)", conn)
+        cmd.Parameters.AddWithValue("@ids", cid)
+        temp = "已删除 " & cmd.ExecuteNonQuery() & " 张充值卡。"
+    End If
+
+    state = Request.QueryString("state")
+    If state <> "0" And state <> "1" Then state = ""
+    searchkey = Trim(Request.QueryString("searchkey"))
+    where = " WHERE ChargeNo LIKE @key" & IIf(state <> "", " AND state=@state", "")
+    cmd = New MySqlConnector.MySqlCommand(CStr("SELECT COUNT(*) FROM HtmlShop_ChargeCard" & where), conn)
+    cmd.Parameters.AddWithValue("@key", "%" & searchkey & "%")
+    cmd.Parameters.AddWithValue("@state", state)
+    t = CLng(cmd.ExecuteScalar())
+    pmcount = 20
+    page = Request.QueryString("page")
+    If Not IsNumeric(page) Then page = 1
+    If page < 1 Then page = 1
+    cmd.CommandText = "SELECT cid, ChargeNo, ChargePass, ChargeMoney, state, InDate FROM HtmlShop_ChargeCard" & where & " ORDER BY cid DESC LIMIT @skip, @take"
+    cmd.Parameters.AddWithValue("@skip", (page - 1) * pmcount)
+    cmd.Parameters.AddWithValue("@take", pmcount)
+    rsCard = New System.Data.DataTable()
+    rsCard.Load(cmd.ExecuteReader())
+    CloseConn()
+    OPstate = "<option value="""">全部</option><option value=""0""" & IIf(state = "0", " selected", "") & ">未使用</option><option value=""1""" & IIf(state = "1", " selected", "") & ">已使用</option>"
+    Response.Write("<html><head><meta charset=""utf-8""><title>充值卡管理</title></head><body><h3>充值卡管理</h3>" & IIf(temp <> "", "<p class=""msg"">" & temp & "</p>", "") & _
+        "<form method=""get"" action=""__System_ChargeCard.aspx"">状态 <select name=""state"">" & OPstate & "</select> 卡号 <input name=""searchkey"" value=""" & Server.HtmlEncode(searchkey) & """> <input type=""submit"" value=""查询""></form>" & _
+        "<form method=""post"" action=""" & Server.HtmlEncode("__System_ChargeCard.aspx?" & Request.QueryString.ToString()) & """><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><table border=""1"">" & _
+        "<tr><th>选择</th><th>卡号</th><th>密码</th><th>面值</th><th>状态</th><th>生成时间</th></tr>")
+    For Each row In rsCard.Rows
+        Response.Write("<tr><td><input type=""checkbox"" name=""cid"" value=""" & row("cid") & """></td><td>" & Server.HtmlEncode(row("ChargeNo")) & "</td><td>" & Server.HtmlEncode(row("ChargePass")) & "</td><td>" & SP & row("ChargeMoney") & "</td>" & _
+            "<td>" & IIf(row("state") = 1, "已使用", "未使用") & "</td><td>" & row("InDate").ToString() & "</td></tr>")
+    Next
+    Response.Write("</table><p><input type=""submit"" value=""删除选中的充值卡""></p></form>" & ShowPage("__System_ChargeCard.aspx", t, pmcount, "1", "1", "张充值卡") & _
+        "<h4>生成充值卡</h4><form method=""post"" action=""__System_ChargeCard.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Add"">" & _
+        "张数 <input name=""Num"" size=""4"" value=""10""> 面值 <input name=""ChargeMoney"" size=""6""> 卡号前缀 <input name=""KeyID"" size=""6""> <input type=""submit"" value=""生成""></form></body></html>")
+End Sub
 End Class
