@@ -860,4 +860,36 @@ End Function
 Public Function ReplaceBadChar(ByRef strChar As Object) As Object
 	Return ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
+''' <summary>
+''' The product comments, all (TitleAll), replied (type yes, TitleYes) or not (type no, TitleNo),
+''' with paging; each with its reply form and its approve and delete buttons, which
+''' _System_SaveComments.aspx saves.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+	Dim cmd As MySqlConnector.MySqlCommand, strWhere As String = "", k As System.Data.DataRow, rsComment As New System.Data.DataTable()
+	TitleAll = "全部评论"
+	TitleYes = "已回复评论"
+	TitleNo = "未回复评论"
+	msgNothing = "没有评论。"
+	If Request("type") = "yes" Then strWhere = " WHERE c.reply<>''"
+	If Request("type") = "no" Then strWhere = " WHERE c.reply=''"
+	page = Math.Max(1L, CLng(Val(Request("page"))))
+	OpenConn()
+	cmd = New MySqlConnector.MySqlCommand("SELECT COUNT(*) FROM HtmlShop_Comment c" & strWhere, CType(conn, MySqlConnector.MySqlConnection))
+	totalPut = cmd.ExecuteScalar()
+	cmd = New MySqlConnector.MySqlCommand("SELECT c.id, c.username, c.content, c.reply, c.state, c.AddTime, p.ProName FROM HtmlShop_Comment c LEFT JOIN HtmlShop_Product p ON p.pro_id=c.ProID" & strWhere & " ORDER BY c.id DESC LIMIT @skip, @take", CType(conn, MySqlConnector.MySqlConnection))
+	cmd.Parameters.AddWithValue("@skip", (CLng(page) - 1) * MaxPerPage)
+	cmd.Parameters.AddWithValue("@take", MaxPerPage)
+	rsComment.Load(cmd.ExecuteReader())
+	CloseConn()
+	Response.Write("<html><head><meta charset=""utf-8""><title>商品评论</title></head><body><h3>商品评论</h3>" & _
+		"<p><a href=""Comments.Aspx"">" & CStr(TitleAll) & "</a> | <a href=""Comments.Aspx?type=yes"">" & CStr(TitleYes) & "</a> | <a href=""Comments.Aspx?type=no"">" & CStr(TitleNo) & "</a></p>")
+	If rsComment.Rows.Count = 0 Then Response.Write("<p>" & CStr(msgNothing) & "</p>")
+	For Each k In rsComment.Rows
+		Response.Write("<table border=""1"" width=""100%""><tr><td><b>" & Server.HtmlEncode(k("ProName").ToString()) & "</b> " & Server.HtmlEncode(k("username").ToString()) & " " & k("AddTime").ToString() & " " & CStr(IIf(CInt(k("state")) = 1, "已审核", "待审核")) & "</td></tr>" & _
+			"<tr><td>" & CStr(HTMLEncode2(k("content"))) & "</td></tr><tr><td><form method=""post"" action=""_System_SaveComments.aspx""><input type=""hidden"" name=""id"" value=""" & k("id").ToString() & """>回复：<br>" & _
+			"<textarea name=""reply"" rows=""3"" cols=""60"">" & Server.HtmlEncode(k("reply").ToString()) & "</textarea> <button name=""Action"" value=""Reply"">回复</button> <button name=""Action"" value=""Pass"">审核通过</button> <button name=""Action"" value=""Del"">删除</button></form></td></tr></table>")
+	Next
+	Response.Write(CStr(ShowPage("Comments.Aspx", totalPut, MaxPerPage, True, True, "条评论")) & "</body></html>")
+End Sub
 End Class

@@ -1002,4 +1002,50 @@ Partial Public Class _System_GuestBook
         Call HtmlShop_Page_Init()
     End Sub
 
+    ''' <summary>
+    ''' The guestbook entries, all (TitleAll), replied (type yes, TitleYes) or not (type no,
+    ''' TitleNo), with paging; per Action: Reply saves the reply to entry id, Del deletes it.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, strWhere, strUrl, k
+        TitleAll = "全部留言"
+        TitleYes = "已回复留言"
+        TitleNo = "未回复留言"
+        msgNothing = "没有留言。"
+        strWhere = ""
+        If Request("type") = "yes" Then strWhere = "WHERE reply<>''"
+        If Request("type") = "no" Then strWhere = "WHERE reply=''"
+        page = CLng(Val(Request("page")))
+        If page < 1 Then page = 1
+        strUrl = "GuestBook.aspx?type=" & Server.UrlEncode(Request("type")) & "&amp;page=" & page
+        HtmlShop_Action = Request.Form("Action")
+        OpenConn()
+        Select Case HtmlShop_Action
+            Case "Reply"
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_GuestBook SET reply=@reply, ReplyTime=NOW() WHERE id=@id", conn)
+            Case "Del"
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_GuestBook WHERE id=@id", conn)
+        End Select
+        If Not cmd Is Nothing Then
+            cmd.Parameters.AddWithValue("@reply", Request.Form("reply") & "")
+            cmd.Parameters.AddWithValue("@id", Val(Request.Form("id")))
+            cmd.ExecuteNonQuery()
+        End If
+        totalPut = CLng(GetTabField("HtmlShop_GuestBook", strWhere, "COUNT(*)"))
+        cmd = New MySqlConnector.MySqlCommand(CStr("SELECT id, username, title, content, reply, AddTime FROM HtmlShop_GuestBook " & strWhere & " ORDER BY id DESC LIMIT @skip, @take"), conn)
+        cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>留言管理</title></head><body><h3>留言管理</h3>" & _
+            "<p><a href=""GuestBook.aspx"">" & TitleAll & "</a> | <a href=""GuestBook.aspx?type=yes"">" & TitleYes & "</a> | <a href=""GuestBook.aspx?type=no"">" & TitleNo & "</a></p>")
+        If rs.Rows.Count = 0 Then Response.Write("<p>" & msgNothing & "</p>")
+        For Each k In rs.Rows
+            Response.Write("<table border=""1"" width=""100%""><tr><td><b>" & Server.HtmlEncode(k("title")) & "</b> " & Server.HtmlEncode(k("username")) & " " & k("AddTime").ToString() & "</td></tr><tr><td>" & HTMLEncode2(k("content")) & "</td></tr>" & _
+                "<tr><td><form method=""post"" action=""" & strUrl & """><input type=""hidden"" name=""Action"" value=""Reply""><input type=""hidden"" name=""id"" value=""" & k("id") & """>回复：<br><textarea name=""reply"" rows=""3"" cols=""60"">" & Server.HtmlEncode(k("reply")) & "</textarea> <input type=""submit"" value=""回复""></form>" & _
+                "<form method=""post"" action=""" & strUrl & """><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""id"" value=""" & k("id") & """><input type=""submit"" value=""删除""></form></td></tr></table>")
+        Next
+        Response.Write(ShowPage("GuestBook.aspx", totalPut, MaxPerPage, True, True, "条留言") & "</body></html>")
+    End Sub
 End Class

@@ -2,7 +2,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Partial Class _System_LinksPicture
+Partial Public Class _System_LinksPicture
     Inherits System.Web.UI.Page
 
 
@@ -19,7 +19,7 @@ Partial Class _System_LinksPicture
     ''' </summary>
     Public HtmlShop_Host_Class_Object
     ''' <summary>
-    ''' Untyped, so Object; nothing in this file sets it.
+    ''' Untyped, so Object; HtmlShop_Page_Init sets it to the posted Action.
     ''' </summary>
     Public HtmlShop_Action
 
@@ -64,8 +64,7 @@ Partial Class _System_LinksPicture
 
 
     ''' <summary>
-    ''' Untyped public fields are Object and late-bound; no member shown in this file reads or
-    ''' writes them.
+    ''' Untyped public fields are Object and late-bound.
     ''' </summary>
     Public linkid
     Public i
@@ -865,5 +864,37 @@ Partial Class _System_LinksPicture
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 
+
+    ''' <summary>
+    ''' The picture (logo) of the link linkid: Action Save stores the uploaded file as
+    ''' UploadFile/Link/(linkid).(extension) and makes it the link's Picture.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, upFile, strPath
+        linkid = Val(Request("linkid"))
+        HtmlShop_Action = Request.Form("Action")
+        OpenConn()
+        If HtmlShop_Action = "Save" Then
+            upFile = Request.Files("Picture")
+            If upFile Is Nothing OrElse upFile.ContentLength = 0 Then CloseConn() : MessageError("请选择图片文件。")
+            strPath = "UploadFile/Link/" & linkid & System.IO.Path.GetExtension(upFile.FileName)
+            System.IO.Directory.CreateDirectory(Server.MapPath("UploadFile/Link"))
+            upFile.SaveAs(Server.MapPath(strPath))
+            cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Link SET Picture=@picture WHERE linkid=@id", conn)
+            cmd.Parameters.AddWithValue("@picture", strPath)
+            cmd.Parameters.AddWithValue("@id", linkid)
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT LinkName, Picture FROM HtmlShop_Link WHERE linkid=@id", conn)
+        cmd.Parameters.AddWithValue("@id", linkid)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        If rs.Rows.Count = 0 Then MessageError("没有这个链接。")
+        Response.Write("<html><head><meta charset=""utf-8""><title>链接图片</title></head><body><h3>链接图片：" & Server.HtmlEncode(rs.Rows(0)("LinkName")) & "</h3>")
+        If rs.Rows(0)("Picture") <> "" Then Response.Write("<p><img src=""" & Server.HtmlEncode(rs.Rows(0)("Picture")) & """ alt=""""></p>")
+        Response.Write("<form method=""post"" action=""LinksPicture.aspx"" enctype=""multipart/form-data""><input type=""hidden"" name=""Action"" value=""Save""><input type=""hidden"" name=""linkid"" value=""" & linkid & """>" & _
+            "<input type=""file"" name=""Picture""> <input type=""submit"" value=""上传""></form><p><a href=""_System_LinkList.aspx"">返回友情链接</a></p></body></html>")
+    End Sub
 
 End Class

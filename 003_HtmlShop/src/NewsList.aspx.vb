@@ -3,7 +3,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Partial Class _System_NewsList
+Partial Public Class _System_NewsList
     Inherits System.Web.UI.Page
  Public Shared ReadOnly Property QShopWebCode0()
         Get
@@ -781,4 +781,48 @@ Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventAr
  
 End Sub
 
+    ''' <summary>
+    ''' The news of one category (classid, 0 for all) with paging; Action Del deletes the news ticked
+    ''' in selectid.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, classid, rsClass, k
+        classid = Val(Request("classid"))
+        OpenConn()
+        If Request.Form("Action") = "Del" Then
+            selectid = Replace(Request.Form("selectid") & "", " ", "")
+            cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_News WHERE FIND_IN_SET(newsid, @ids)", conn)
+            cmd.Parameters.AddWithValue("@ids", selectid)
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT COUNT(*) FROM HtmlShop_News WHERE @classid=0 OR classid=@classid", conn)
+        cmd.Parameters.AddWithValue("@classid", classid)
+        totalPut = CLng(cmd.ExecuteScalar())
+        page = CLng(Val(Request("page")))
+        If page < 1 Then page = 1
+        cmd = New MySqlConnector.MySqlCommand("SELECT n.newsid, n.title, n.TitleColor, n.AddTime, c.ClassName FROM HtmlShop_News n LEFT JOIN HtmlShop_NewsClass c ON c.classid=n.classid WHERE @classid=0 OR n.classid=@classid ORDER BY n.newsid DESC LIMIT @skip, @take", conn)
+        cmd.Parameters.AddWithValue("@classid", classid)
+        cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        cmd = New MySqlConnector.MySqlCommand("SELECT classid, ClassName FROM HtmlShop_NewsClass ORDER BY follows, classid", conn)
+        rsClass = New System.Data.DataTable()
+        rsClass.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>新闻管理</title></head><body><h3>新闻管理</h3><p><a href=""_System_NewsAdd.aspx"">添加新闻</a></p>" & _
+            "<form method=""get"" action=""NewsList.aspx""><select name=""classid""><option value=""0"">全部分类</option>")
+        For Each k In rsClass.Rows
+            Response.Write("<option value=""" & k("classid") & """" & IIf(k("classid") = classid, " selected", "") & ">" & Server.HtmlEncode(k("ClassName")) & "</option>")
+        Next
+        Response.Write("</select> <input type=""submit"" value=""查看""></form>" & _
+            "<form method=""post"" action=""NewsList.aspx?classid=" & classid & "&amp;page=" & page & """><input type=""hidden"" name=""Action"" value=""Del""><table border=""1""><tr><th>选择</th><th>标题</th><th>分类</th><th>添加时间</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td><input type=""checkbox"" name=""selectid"" value=""" & k("newsid") & """></td><td><a href=""_System_NewsAdd.aspx?newsid=" & k("newsid") & """ style=""color:" & Server.HtmlEncode(k("TitleColor")) & """>" & Server.HtmlEncode(k("title")) & "</a></td>" & _
+                "<td>" & Server.HtmlEncode(k("ClassName").ToString()) & "</td><td>" & k("AddTime").ToString() & "</td></tr>")
+        Next
+        Response.Write("</table><input type=""submit"" value=""删除选中""></form>")
+        Response.Write(ShowPage("NewsList.aspx", totalPut, MaxPerPage, True, True, "条新闻"))
+        Response.Write("</body></html>")
+    End Sub
 End Class

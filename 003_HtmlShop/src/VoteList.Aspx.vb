@@ -1020,4 +1020,29 @@ Partial Public Class _System_VoteList
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 
+    ''' <summary>
+    ''' The votes with paging, each with its style, its number of options and of votes, a link to
+    ''' edit it and a button that deletes it through index.2.aspx.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        OpenConn()
+        totalPut = CLng(GetTabField("HtmlShop_Vote", "", "COUNT(*)"))
+        page = CLng(Val(Request("page")))
+        If page < 1 Then page = 1
+        cmd = New MySqlConnector.MySqlCommand("SELECT v.id, v.title, v.style, v.AddTime, COUNT(o.id) AS options, IFNULL(SUM(o.dscount), 0) AS votes FROM HtmlShop_Vote v LEFT JOIN HtmlShop_VoteOption o ON o.voteid=v.id GROUP BY v.id, v.title, v.style, v.AddTime ORDER BY v.id DESC LIMIT @skip, @take", conn)
+        cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>投票管理</title></head><body><h3>投票管理</h3><p><a href=""_System_VoteAdd.aspx"">添加投票</a></p>" & _
+            "<table border=""1""><tr><th>标题</th><th>类型</th><th>选项</th><th>票数</th><th>添加时间</th><th>修改</th><th>删除</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td>" & Server.HtmlEncode(k("title")) & "</td><td>" & IIf(k("style") = 1, "多选", "单选") & "</td><td>" & k("options") & "</td><td>" & k("votes") & "</td><td>" & k("AddTime").ToString() & "</td>" & _
+                "<td><a href=""_System_VoteEdit.aspx?id=" & k("id") & """>修改</a></td><td><form method=""post"" action=""index.2.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""id"" value=""" & k("id") & """><input type=""submit"" value=""删除""></form></td></tr>")
+        Next
+        Response.Write("</table>" & ShowPage("VoteList.Aspx", totalPut, MaxPerPage, True, True, "个投票") & "</body></html>")
+    End Sub
+
 End Class

@@ -36,4 +36,17 @@ Public Class _System_Color
         Session = HttpContext_Current.Session
     End Sub
 
+    ''' <summary>
+    ''' The title colours as a select named strName, strColor selected ("" is the page's own colour).
+    ''' </summary>
+    Public Function SelectColor(ByVal strName, ByVal strColor)
+        Dim colors, k
+        colors = Split("|默认|#FF0000|红色|#0000FF|蓝色|#008000|绿色|#FF6600|橙色|#800080|紫色|#000000|黑色", "|")
+        SelectColor = "<select name=""" & strName & """>"
+        For k = 0 To UBound(colors) Step 2
+            SelectColor = SelectColor & "<option value=""" & colors(k) & """ style=""color:" & colors(k) & """" & IIf(colors(k) = strColor, " selected", "") & ">" & colors(k + 1) & "</option>"
+        Next
+        SelectColor = SelectColor & "</select>"
+    End Function
+
 End Class

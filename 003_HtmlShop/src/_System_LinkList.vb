@@ -879,4 +879,48 @@ End Property
 	End Sub
 	
 	'*** HtmlShop Application Method End ***
+
+	''' <summary>
+	''' The friend links in the order of follows with paging, and per Action: Add, Modify (name,
+	''' address and order) and Del of the link SelectID.
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		Dim cmd, k
+		SelectID = Val(Request.Form("SelectID"))
+		OpenConn()
+		Select Case Request.Form("Action")
+			Case "Add"
+				cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Link (LinkName, LinkUrl, follows) VALUES (@name, @url, @follows)", conn)
+			Case "Modify"
+				cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Link SET LinkName=@name, LinkUrl=@url, follows=@follows WHERE linkid=@id", conn)
+			Case "Del"
+				cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Link WHERE linkid=@id", conn)
+		End Select
+		If Not cmd Is Nothing Then
+			cmd.Parameters.AddWithValue("@name", Trim(Request.Form("LinkName")))
+			cmd.Parameters.AddWithValue("@url", Trim(Request.Form("LinkUrl")))
+			cmd.Parameters.AddWithValue("@follows", Val(Request.Form("follows")))
+			cmd.Parameters.AddWithValue("@id", SelectID)
+			cmd.ExecuteNonQuery()
+		End If
+		totalPut = CLng(GetTabField("HtmlShop_Link", "", "COUNT(*)"))
+		page = CLng(Val(Request("page")))
+		If page < 1 Then page = 1
+		cmd = New MySqlConnector.MySqlCommand("SELECT linkid, LinkName, LinkUrl, Picture, follows FROM HtmlShop_Link ORDER BY follows, linkid LIMIT @skip, @take", conn)
+		cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+		cmd.Parameters.AddWithValue("@take", MaxPerPage)
+		rs = New System.Data.DataTable()
+		rs.Load(cmd.ExecuteReader())
+		CloseConn()
+		Response.Write("<html><head><meta charset=""utf-8""><title>友情链接</title></head><body><h3>友情链接</h3><table border=""1""><tr><th>名称 / 地址 / 排序</th><th>图片</th><th>删除</th></tr>")
+		For Each k In rs.Rows
+			Response.Write("<tr><td><form method=""post"" action=""_System_LinkList.aspx""><input type=""hidden"" name=""Action"" value=""Modify""><input type=""hidden"" name=""SelectID"" value=""" & k("linkid") & """>" & _
+				"<input name=""LinkName"" value=""" & Server.HtmlEncode(k("LinkName")) & """> <input name=""LinkUrl"" size=""40"" value=""" & Server.HtmlEncode(k("LinkUrl")) & """> <input name=""follows"" size=""4"" value=""" & k("follows") & """> <input type=""submit"" value=""修改""></form></td>" & _
+				"<td><a href=""LinksPicture.aspx?linkid=" & k("linkid") & """>" & IIf(k("Picture") = "", "上传图片", "<img src=""" & Server.HtmlEncode(k("Picture")) & """ height=""31"" alt="""">") & "</a></td>" & _
+				"<td><form method=""post"" action=""_System_LinkList.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""SelectID"" value=""" & k("linkid") & """><input type=""submit"" value=""删除""></form></td></tr>")
+		Next
+		Response.Write("</table>" & ShowPage("_System_LinkList.aspx", totalPut, MaxPerPage, True, True, "个链接"))
+		Response.Write("<h4>添加链接</h4><form method=""post"" action=""_System_LinkList.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
+			"名称 <input name=""LinkName""> 地址 <input name=""LinkUrl"" size=""40"" value=""http://""> 排序 <input name=""follows"" size=""4"" value=""0""> <input type=""submit"" value=""添加""></form></body></html>")
+	End Sub
 End Class

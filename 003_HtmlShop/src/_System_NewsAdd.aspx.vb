@@ -883,4 +883,44 @@ End Sub
         End SyncLock
     End Sub
 
+''' <summary>
+''' One news item (newsid, none for a new one): its category, title, title colour and content;
+''' Action Save checks the title, stores the item and goes back to the news list.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, classid, title, content, k
+    newsid = Val(Request("newsid"))
+    OpenConn()
+    If Request.Form("Action") = "Save" Then
+        If Trim(Request.Form("title")) = "" Then CloseConn() : MessageError("请填写新闻标题。")
+        cmd = New MySqlConnector.MySqlCommand(CStr(IIf(newsid > 0, "UPDATE HtmlShop_News SET classid=@classid, title=@title, TitleColor=@color, content=@content WHERE newsid=@id", "INSERT INTO HtmlShop_News (classid, title, TitleColor, content) VALUES (@classid, @title, @color, @content)")), conn)
+        cmd.Parameters.AddWithValue("@classid", Val(Request.Form("classid")))
+        cmd.Parameters.AddWithValue("@title", Trim(Request.Form("title")))
+        cmd.Parameters.AddWithValue("@color", Request.Form("TitleColor") & "")
+        cmd.Parameters.AddWithValue("@content", Request.Form("content") & "")
+        cmd.Parameters.AddWithValue("@id", newsid)
+        cmd.ExecuteNonQuery()
+        CloseConn()
+        Response.Redirect("NewsList.aspx")
+    End If
+    cmd = New MySqlConnector.MySqlCommand("SELECT classid, title, TitleColor, content FROM HtmlShop_News WHERE newsid=@id", conn)
+    cmd.Parameters.AddWithValue("@id", newsid)
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    cmd = New MySqlConnector.MySqlCommand("SELECT classid, ClassName FROM HtmlShop_NewsClass ORDER BY follows, classid", conn)
+    rs1 = New System.Data.DataTable()
+    rs1.Load(cmd.ExecuteReader())
+    CloseConn()
+    classid = 0 : title = "" : TitleColor = "" : content = ""
+    For Each k In rs.Rows
+        classid = k("classid") : title = k("title") : TitleColor = k("TitleColor") : content = k("content")
+    Next
+    Response.Write("<html><head><meta charset=""utf-8""><title>添加/修改新闻</title></head><body><h3>添加/修改新闻</h3><form method=""post"" action=""_System_NewsAdd.aspx"">" & _
+        "<input type=""hidden"" name=""Action"" value=""Save""><input type=""hidden"" name=""newsid"" value=""" & newsid & """><p>分类 <select name=""classid"">")
+    For Each k In rs1.Rows
+        Response.Write("<option value=""" & k("classid") & """" & IIf(k("classid") = classid, " selected", "") & ">" & Server.HtmlEncode(k("ClassName")) & "</option>")
+    Next
+    Response.Write("</select></p><p>标题 <input name=""title"" size=""60"" value=""" & Server.HtmlEncode(title) & """> " & ASPX_System_Color.SelectColor("TitleColor", TitleColor) & "</p>" & _
+        "<p><textarea name=""content"" rows=""15"" cols=""80"">" & Server.HtmlEncode(content) & "</textarea></p><p><input type=""submit"" value=""保存""></p></form></body></html>")
+End Sub
 End Class

@@ -847,4 +847,39 @@ End Function
     ''' does not matter.
     ''' </summary>
     Public ASPX_System_CheckAdmin As _System_CheckAdmin
+    ''' <summary>
+    ''' The news categories in the order of follows, and per Action: Add, Modify (rename and order)
+    ''' and Del.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        OpenConn()
+        follows = Val(Request.Form("follows"))
+        Select Case Request.Form("Action")
+            Case "Add"
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_NewsClass (ClassName, follows) VALUES (@name, @follows)", conn)
+            Case "Modify"
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_NewsClass SET ClassName=@name, follows=@follows WHERE classid=@id", conn)
+            Case "Del"
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_NewsClass WHERE classid=@id", conn)
+        End Select
+        If Not cmd Is Nothing Then
+            cmd.Parameters.AddWithValue("@name", Trim(Request.Form("ClassName")))
+            cmd.Parameters.AddWithValue("@follows", follows)
+            cmd.Parameters.AddWithValue("@id", Val(Request.Form("classid")))
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT classid, ClassName, follows FROM HtmlShop_NewsClass ORDER BY follows, classid", conn)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>新闻分类</title></head><body><h3>新闻分类</h3><table border=""1""><tr><th>分类名称 / 排序</th><th>删除</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td><form method=""post"" action=""_System_NewsCategoryEdit.aspx""><input type=""hidden"" name=""Action"" value=""Modify""><input type=""hidden"" name=""classid"" value=""" & k("classid") & """>" & _
+                "<input name=""ClassName"" value=""" & Server.HtmlEncode(k("ClassName")) & """> 排序 <input name=""follows"" size=""4"" value=""" & k("follows") & """> <input type=""submit"" value=""修改""></form></td>" & _
+                "<td><form method=""post"" action=""_System_NewsCategoryEdit.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""classid"" value=""" & k("classid") & """><input type=""submit"" value=""删除""></form></td></tr>")
+        Next
+        Response.Write("</table><h4>添加分类</h4><form method=""post"" action=""_System_NewsCategoryEdit.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
+            "分类名称 <input name=""ClassName""> 排序 <input name=""follows"" size=""4"" value=""0""> <input type=""submit"" value=""添加""></form></body></html>")
+    End Sub
 End Class

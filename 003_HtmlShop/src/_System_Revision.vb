@@ -868,4 +868,38 @@ Partial Public Class _System_Revision
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 
+	''' <summary>
+	''' Saves the vote edit form of _System_VoteEdit: the title and style of the vote id and each of
+	''' its options' title and count (dscount); then back to that form.
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		Dim cmd, id, optionid
+		id = Val(Request.Form("id"))
+		title = Trim(Request.Form("title"))
+		style = Val(Request.Form("style"))
+		If title = "" Then MessageError("请填写投票标题。")
+		OpenConn()
+		cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Vote SET title=@title, style=@style WHERE id=@id", conn)
+		cmd.Parameters.AddWithValue("@title", title)
+		cmd.Parameters.AddWithValue("@style", style)
+		cmd.Parameters.AddWithValue("@id", id)
+		cmd.ExecuteNonQuery()
+		cmd = New MySqlConnector.MySqlCommand("SELECT id FROM HtmlShop_VoteOption WHERE voteid=@id", conn)
+		cmd.Parameters.AddWithValue("@id", id)
+		rs = New System.Data.DataTable()
+		rs.Load(cmd.ExecuteReader())
+		For i = 0 To rs.Rows.Count - 1
+			optionid = rs.Rows(i)("id")
+			title = Trim(Request.Form("OptionTitle" & optionid))
+			dscount = Val(Request.Form("dscount" & optionid))
+			cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_VoteOption SET title=@title, dscount=@dscount WHERE id=@id", conn)
+			cmd.Parameters.AddWithValue("@title", title)
+			cmd.Parameters.AddWithValue("@dscount", dscount)
+			cmd.Parameters.AddWithValue("@id", optionid)
+			cmd.ExecuteNonQuery()
+		Next
+		CloseConn()
+		Response.Redirect("_System_VoteEdit.aspx?id=" & id)
+	End Sub
+
 End Class

@@ -965,4 +965,29 @@ Partial Public Class _System_SaveComments
     Return (ASPX_System_CheckAdmin.ReplaceBadChar(strChar))
   End Function
 
+  ''' <summary>
+  ''' Saves per Action for the comment id, then goes back to the comment list: Reply stores the
+  ''' reply, Pass approves the comment (state 1), Del deletes it.
+  ''' </summary>
+  Public Sub HtmlShop_Page_Init()
+    Dim cmd
+    HtmlShop_Action = Request.Form("Action")
+    OpenConn()
+    Select Case HtmlShop_Action
+      Case "Reply"
+        cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Comment SET reply=@reply, ReplyTime=NOW() WHERE id=@id", conn)
+      Case "Pass"
+        cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Comment SET state=1 WHERE id=@id", conn)
+      Case "Del"
+        cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Comment WHERE id=@id", conn)
+    End Select
+    If Not cmd Is Nothing Then
+      cmd.Parameters.AddWithValue("@reply", Request.Form("reply") & "")
+      cmd.Parameters.AddWithValue("@id", Val(Request.Form("id")))
+      cmd.ExecuteNonQuery()
+    End If
+    CloseConn()
+    Response.Redirect("Comments.Aspx")
+  End Sub
+
 End Class

@@ -921,4 +921,35 @@ Partial Public Class _System_SaveOtherInformation
         Call HtmlShop_Page_Init()
     End Sub
 
+    ''' <summary>
+    ''' The shop's other information texts (about us, help, ...): the form of the text Name, which
+    ''' Action Save stores, and the names already saved, to open.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, content, k
+        Name = Trim(Request("Name"))
+        HtmlShop_Action = Request.Form("Action")
+        OpenConn()
+        If HtmlShop_Action = "Save" Then
+            If Name = "" Then CloseConn() : MessageError("请填写信息名称。")
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_OtherInformation (Name, Content) VALUES (@name, @content) ON DUPLICATE KEY UPDATE Content=@content", conn)
+            cmd.Parameters.AddWithValue("@name", Name)
+            cmd.Parameters.AddWithValue("@content", Request.Form("Content") & "")
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT Name, Content FROM HtmlShop_OtherInformation ORDER BY Name", conn)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        content = ""
+        Response.Write("<html><head><meta charset=""utf-8""><title>其它信息</title></head><body><h3>其它信息</h3><p>")
+        For Each k In rs.Rows
+            Response.Write("<a href=""_System_SaveOtherInformation.aspx?Name=" & Server.UrlEncode(k("Name")) & """>" & Server.HtmlEncode(k("Name")) & "</a> ")
+            If LCase(k("Name")) = LCase(Name) Then content = k("Content")
+        Next
+        If HtmlShop_Action = "Save" Then Response.Write("</p><p>" & Server.HtmlEncode(Name) & " 已保存。")
+        Response.Write("</p><form method=""post"" action=""_System_SaveOtherInformation.aspx""><input type=""hidden"" name=""Action"" value=""Save"">" & _
+            "<p>名称 <input name=""Name"" value=""" & Server.HtmlEncode(Name) & """></p><p><textarea name=""Content"" rows=""15"" cols=""80"">" & Server.HtmlEncode(content) & "</textarea></p><p><input type=""submit"" value=""保存""></p></form></body></html>")
+    End Sub
+
 End Class

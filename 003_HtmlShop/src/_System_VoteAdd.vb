@@ -873,4 +873,12 @@ Partial Public Class [_System_VoteAdd]
 	' HtmlShop_InitIncludeFiles has run, so any earlier use throws NullReferenceException.
 	HtmlShop_Page_Init()
     End Sub
+    ''' <summary>
+    ''' The form of a new vote: its title, style and options (one a line), saved by index.2.aspx.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Response.Write("<html><head><meta charset=""utf-8""><title>添加投票</title></head><body><h3>添加投票</h3><form method=""post"" action=""index.2.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
+            "<p>标题 <input name=""title"" size=""60""> <select name=""style""><option value=""0"">单选</option><option value=""1"">多选</option></select></p>" & _
+            "<p>选项（每行一个）<br><textarea name=""options"" rows=""8"" cols=""60""></textarea></p><p><input type=""submit"" value=""添加""></p></form></body></html>")
+    End Sub
 End Class

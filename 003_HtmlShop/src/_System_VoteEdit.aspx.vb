@@ -846,4 +846,34 @@ End Function
 Public Function ReplaceBadChar( ByRef  strChar )
     ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar( strChar )
 End Function
+''' <summary>
+''' The form of the vote id: its title and style, and each option's title and count (dscount); the
+''' changes are saved by _System_Revision.aspx.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, id
+    id = Val(Request("id"))
+    OpenConn()
+    cmd = New MySqlConnector.MySqlCommand("SELECT title, style FROM HtmlShop_Vote WHERE id=@id", conn)
+    cmd.Parameters.AddWithValue("@id", id)
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    cmd = New MySqlConnector.MySqlCommand("SELECT id, title, dscount FROM HtmlShop_VoteOption WHERE voteid=@id ORDER BY id", conn)
+    cmd.Parameters.AddWithValue("@id", id)
+    rs1 = New System.Data.DataTable()
+    rs1.Load(cmd.ExecuteReader())
+    CloseConn()
+    If rs.Rows.Count = 0 Then MessageError("没有这个投票。")
+    title = rs.Rows(0)("title")
+    style = rs.Rows(0)("style")
+    Response.Write("<html><head><meta charset=""utf-8""><title>修改投票</title></head><body><h3>修改投票</h3><form method=""post"" action=""_System_Revision.aspx""><input type=""hidden"" name=""id"" value=""" & id & """>" & _
+        "<p>标题 <input name=""title"" size=""60"" value=""" & Server.HtmlEncode(title) & """> <select name=""style""><option value=""0"">单选</option><option value=""1""" & IIf(style = 1, " selected", "") & ">多选</option></select></p>" & _
+        "<table border=""1""><tr><th>选项</th><th>票数</th></tr>")
+    For i = 0 To rs1.Rows.Count - 1
+        title = rs1.Rows(i)("title")
+        dscount = rs1.Rows(i)("dscount")
+        Response.Write("<tr><td><input name=""OptionTitle" & rs1.Rows(i)("id") & """ size=""40"" value=""" & Server.HtmlEncode(title) & """></td><td><input name=""dscount" & rs1.Rows(i)("id") & """ size=""6"" value=""" & dscount & """></td></tr>")
+    Next
+    Response.Write("</table><p><input type=""submit"" value=""保存""> <a href=""VoteList.Aspx"">返回投票管理</a></p></form></body></html>")
+End Sub
 End Class

@@ -1,4 +1,4 @@
-Partial Class _System_SaveVote
+Partial Public Class _System_SaveVote
 	Inherits System.Web.UI.Page
 
 #Region "系统变量定义"
@@ -838,4 +838,42 @@ End Function
 Public Function ReplaceBadChar(ByRef strChar)
     ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
+
+    ''' <summary>
+    ''' Saves per Action, then goes back to the vote list: Add stores a new vote (title, style) with
+    ''' its options (one a line of options), Del deletes the vote id with its options.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, id
+        id = Val(Request.Form("id"))
+        OpenConn()
+        Select Case Request.Form("Action")
+            Case "Add"
+                title = Trim(Request.Form("title"))
+                a = Split(Trim(Replace(Request.Form("options") & "", vbCr, "")), vbLf)
+                HtmlShop_Error = ""
+                If title = "" Then HtmlShop_Error = "请填写投票标题。<br>"
+                If UBound(a) < 0 Then HtmlShop_Error = HtmlShop_Error & "请至少填写一个选项。"
+                If HtmlShop_Error <> "" Then CloseConn() : MessageError(HtmlShop_Error)
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Vote (title, style) VALUES (@title, @style)", conn)
+                cmd.Parameters.AddWithValue("@title", title)
+                cmd.Parameters.AddWithValue("@style", Val(Request.Form("style")))
+                cmd.ExecuteNonQuery()
+                id = cmd.LastInsertedId
+                For i = 0 To UBound(a)
+                    If Trim(a(i)) <> "" Then
+                        cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_VoteOption (voteid, title) VALUES (@id, @title)", conn)
+                        cmd.Parameters.AddWithValue("@id", id)
+                        cmd.Parameters.AddWithValue("@title", Trim(a(i)))
+                        cmd.ExecuteNonQuery()
+                    End If
+                Next
+            Case "Del"
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_VoteOption WHERE voteid=@id; DELETE FROM HtmlShop_Vote WHERE id=@id", conn)
+                cmd.Parameters.AddWithValue("@id", id)
+                cmd.ExecuteNonQuery()
+        End Select
+        CloseConn()
+        Response.Redirect("VoteList.Aspx")
+    End Sub
 End Class

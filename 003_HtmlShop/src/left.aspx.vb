@@ -38,7 +38,7 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|NewsList.aspx|新闻管理|_System_NewsCategoryEdit.aspx|新闻分类|_System_LinkList.aspx|友情链接|VoteList.Aspx|投票管理|_System_VoteAdd.aspx|添加投票|GuestBook.aspx|留言管理|Comments.Aspx|商品评论|_System_SaveOtherInformation.aspx|其它信息", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")
