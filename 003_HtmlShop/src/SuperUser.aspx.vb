@@ -1210,7 +1210,7 @@ Public Partial Class _System_SuperUser
                 "<td><form method=""post"" action=""SuperUser.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""UserName"" value=""" & Server.HtmlEncode(k("username")) & """><input type=""submit"" value=""删除""></form></td></tr>")
         Next
         Response.Write("</table>")
-        ShowPage("SuperUser.aspx", totalPut, pmcount, True, True, "个管理员")
+        Response.Write(ShowPage("SuperUser.aspx", totalPut, pmcount, "1", "1", "个管理员"))
         Response.Write("<h4>添加管理员</h4><form method=""post"" action=""SuperUser.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
             "管理员 <input name=""UserName""> 密码 <input type=""password"" name=""Password""> " & FlagSelect("normal") & " <input type=""submit"" value=""添加""></form></body></html>")
     End Sub
