@@ -920,4 +920,41 @@ Partial Public Class _System_AuctionList
 
 
 #End Region
+    ''' <summary>
+    ''' The auctions, newest first, with paging and their state; Action Del deletes the ticked
+    ''' ones (AuctionID) and their bids.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k, cmd
+        OpenConn()
+        HtmlShop_Action = Request.Form("Action")
+        AuctionID = Request.Form("AuctionID")
+        If HtmlShop_Action = "Del" Then
+            For Each k In Split(AuctionID, ",")
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Auction WHERE aid=@aid; DELETE FROM HtmlShop_AuctionRec WHERE aid=@aid", conn)
+                cmd.Parameters.AddWithValue("@aid", CLng(k))
+                cmd.ExecuteNonQuery()
+            Next
+        End If
+
+        page = SafeRequest("page", 2)
+        If Not IsNumeric(page) Then page = 1
+        If page < 1 Then page = 1
+        totalPut = CLng(GetTabField("HtmlShop_Auction", "", "COUNT(*)"))
+        cmd = New MySqlConnector.MySqlCommand("SELECT a.aid, a.SN, a.StartPrice, a.PriceStep, a.FreezeFund, a.StartTime, a.EndTime, a.state, p.ProName FROM HtmlShop_Auction a LEFT JOIN HtmlShop_Product p ON p.pro_id=a.pro_id ORDER BY a.aid DESC LIMIT @skip, @take", conn)
+        cmd.Parameters.AddWithValue("@skip", (page - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>拍卖管理</title></head><body><h3>拍卖管理</h3>" & _
+            "<form method=""post"" action=""AuctionList.aspx""><input type=""hidden"" name=""Action"" value=""Del""><table border=""1"">" & _
+            "<tr><th>选择</th><th>拍卖编号</th><th>商品</th><th>起拍价</th><th>加价幅度</th><th>冻结保证金</th><th>开始时间</th><th>结束时间</th><th>状态</th><th>修改</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td><input type=""checkbox"" name=""AuctionID"" value=""" & k("aid") & """></td><td>" & Server.HtmlEncode(k("SN")) & "</td><td>" & Server.HtmlEncode("" & k("ProName")) & "</td>" & _
+                "<td>" & k("StartPrice") & "</td><td>" & k("PriceStep") & "</td><td>" & k("FreezeFund") & "</td><td>" & Format(k("StartTime"), "yyyy-MM-dd HH:mm") & "</td><td>" & Format(k("EndTime"), "yyyy-MM-dd HH:mm") & "</td>" & _
+                "<td>" & IIf(k("state") = 1, "已结束", "进行中") & "</td><td><a href=""HtmlShop_System_CollectProduct.aspx?aid=" & k("aid") & """>修改</a></td></tr>")
+        Next
+        Response.Write("</table><input type=""submit"" value=""删除选中的拍卖""></form>" & ShowPage("AuctionList.aspx", totalPut, MaxPerPage, True, True, "个拍卖") & "</body></html>")
+    End Sub
 End Class

@@ -873,4 +873,32 @@ Public Sub OpenConn()
     Public Function ReplaceBadChar(ByRef strChar)
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ''' <summary>
+    ''' The auction aid's form, filled, with its product's name, number, stock and picture and its
+    ''' state; it posts to System_SaveAuction.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        aid = SafeRequest("aid", 0)
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT a.*, p.ProName, p.ProNo, p.Stock, p.Picture FROM HtmlShop_Auction a LEFT JOIN HtmlShop_Product p ON p.pro_id=a.pro_id WHERE a.aid=@aid", conn)
+        cmd.Parameters.AddWithValue("@aid", CLng(aid))
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        k = rs.Rows(0)
+        pid = k("pro_id")
+        ProName = "" & k("ProName")
+        ProNo = "" & k("ProNo")
+        ProStock = "" & k("Stock")
+        Picture = "" & k("Picture")
+        ProPicture = IIf(Picture = "", "无", "<img src=""" & Server.HtmlEncode(Picture) & """ width=""120"">")
+        ProAstate = IIf(k("state") = 1, "已结束", "进行中")
+        Response.Write("<html><head><meta charset=""utf-8""><title>修改拍卖</title></head><body><h3>修改拍卖</h3>" & _
+            "<p>商品：" & Server.HtmlEncode(ProName) & "</p><p>编号：" & Server.HtmlEncode(ProNo) & "</p><p>库存：" & ProStock & "</p><p>图片：" & ProPicture & "</p><p>状态：" & ProAstate & "</p>" & _
+            "<form method=""post"" action=""System_SaveAuction.aspx""><input type=""hidden"" name=""Action"" value=""Modify""><input type=""hidden"" name=""id"" value=""" & aid & """><input type=""hidden"" name=""ProID"" value=""" & pid & """>" & _
+            "<p>拍卖编号：<input name=""SN"" value=""" & Server.HtmlEncode(k("SN")) & """></p><p>起拍价：<input name=""PriceStart"" value=""" & k("StartPrice") & """></p><p>加价幅度：<input name=""PriceStep"" value=""" & k("PriceStep") & """></p>" & _
+            "<p>冻结保证金：<input name=""FreezeFund"" value=""" & k("FreezeFund") & """></p><p>开始时间：<input name=""StartDate"" value=""" & Format(k("StartTime"), "yyyy-MM-dd HH:mm:ss") & """></p>" & _
+            "<p>结束时间：<input name=""EndDate"" value=""" & Format(k("EndTime"), "yyyy-MM-dd HH:mm:ss") & """></p><p><input type=""submit"" value=""修改""></p></form></body></html>")
+    End Sub
 End Class

@@ -842,4 +842,40 @@ End Function
 Public Function ReplaceBadChar(ByRef strChar)
 ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar( strChar )
 End Function
+''' <summary>
+''' The form of a new auction for the product pid (its name, number, stock and picture shown),
+''' posting to System_SaveAuction. Without pid it asks which product.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+Dim k, cmd
+OpenConn()
+pid = SafeRequest("pid", 0)
+If pid = "" Then
+rs = New System.Data.DataTable()
+rs.Load(New MySqlConnector.MySqlCommand("SELECT pro_id, ProNo, ProName FROM HtmlShop_Product ORDER BY pro_id DESC", conn).ExecuteReader())
+CloseConn()
+Response.Write("<html><head><meta charset=""utf-8""><title>添加拍卖</title></head><body><h3>添加拍卖</h3><form method=""get"" action=""System_AuctionAdd.aspx"">拍卖商品：<select name=""pid"">")
+For Each k In rs.Rows
+Response.Write("<option value=""" & k("pro_id") & """>" & Server.HtmlEncode(k("ProNo") & " " & k("ProName")) & "</option>")
+Next
+Response.Write("</select> <input type=""submit"" value=""下一步""></form></body></html>")
+Exit Sub
+End If
+cmd = New MySqlConnector.MySqlCommand("SELECT ProName, ProNo, Stock, Picture FROM HtmlShop_Product WHERE pro_id=@pid", conn)
+cmd.Parameters.AddWithValue("@pid", CLng(pid))
+rs = New System.Data.DataTable()
+rs.Load(cmd.ExecuteReader())
+CloseConn()
+ProName = rs.Rows(0)("ProName")
+ProNo = rs.Rows(0)("ProNo")
+ProStock = rs.Rows(0)("Stock")
+Picture = rs.Rows(0)("Picture")
+ProPicture = IIf(Picture = "", "无", "<img src=""" & Server.HtmlEncode(Picture) & """ width=""120"">")
+Response.Write("<html><head><meta charset=""utf-8""><title>添加拍卖</title></head><body><h3>添加拍卖</h3>" & _
+"<p>商品：" & Server.HtmlEncode(ProName) & "</p><p>编号：" & Server.HtmlEncode(ProNo) & "</p><p>库存：" & ProStock & "</p><p>图片：" & ProPicture & "</p>" & _
+"<form method=""post"" action=""System_SaveAuction.aspx""><input type=""hidden"" name=""Action"" value=""Add""><input type=""hidden"" name=""ProID"" value=""" & pid & """>" & _
+"<p>拍卖编号：<input name=""SN"" value=""" & CreateSerial() & """></p><p>起拍价：<input name=""PriceStart"" value=""0""></p><p>加价幅度：<input name=""PriceStep"" value=""1""></p>" & _
+"<p>冻结保证金：<input name=""FreezeFund"" value=""0""></p><p>开始时间：<input name=""StartDate"" value=""" & Format(Now(), "yyyy-MM-dd HH:mm:ss") & """></p>" & _
+"<p>结束时间：<input name=""EndDate"" value=""" & Format(Now().AddDays(7), "yyyy-MM-dd HH:mm:ss") & """></p><p><input type=""submit"" value=""添加""></p></form></body></html>")
+End Sub
 End Class

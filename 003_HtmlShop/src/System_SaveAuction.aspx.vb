@@ -83,10 +83,10 @@ End Sub
 ''' </summary>
 Public Property conn()
     Get
-        conn = ASPX_System_Conn.conn()
+        conn = ASPX_System_Conn.conn
     End Get
     Set(ByVal value)
-        ASPX_System_Conn.conn() = value
+        ASPX_System_Conn.conn = value
     End Set
 End Property
 Public Property connstr
@@ -948,5 +948,39 @@ End Function
     ' in HtmlShop_InitIncludeFiles. Used before that call, any of them throws a
     ' NullReferenceException.
     call HtmlShop_Page_Init()
+    End Sub
+    ''' <summary>
+    ''' Saves the auction that System_AuctionAdd posts (Action Add, for the product ProID) or the
+    ''' auction edit page posts (Action Modify, auction id); an end before the start is refused.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd
+        HtmlShop_Action = Request.Form("Action")
+        id = Request.Form("id")
+        SN = Trim(Request.Form("SN"))
+        ProID = Request.Form("ProID")
+        PriceStart = Request.Form("PriceStart")
+        PriceStep = Request.Form("PriceStep")
+        FreezeFund = Request.Form("FreezeFund")
+        StartDate = CDate(Request.Form("StartDate"))
+        EndDate = CDate(Request.Form("EndDate"))
+        If EndDate < StartDate Then MessageError("结束时间不能早于开始时间。")
+        OpenConn()
+        If HtmlShop_Action = "Modify" Then
+            cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Auction SET SN=@SN, StartPrice=@PriceStart, PriceStep=@PriceStep, FreezeFund=@FreezeFund, StartTime=@StartDate, EndTime=@EndDate WHERE aid=@id", conn)
+            cmd.Parameters.AddWithValue("@id", CLng(id))
+        Else
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Auction (pro_id, SN, StartPrice, PriceStep, FreezeFund, StartTime, EndTime) VALUES (@ProID, @SN, @PriceStart, @PriceStep, @FreezeFund, @StartDate, @EndDate)", conn)
+            cmd.Parameters.AddWithValue("@ProID", CLng(ProID))
+        End If
+        cmd.Parameters.AddWithValue("@SN", SN)
+        cmd.Parameters.AddWithValue("@PriceStart", PriceStart)
+        cmd.Parameters.AddWithValue("@PriceStep", PriceStep)
+        cmd.Parameters.AddWithValue("@FreezeFund", FreezeFund)
+        cmd.Parameters.AddWithValue("@StartDate", StartDate)
+        cmd.Parameters.AddWithValue("@EndDate", EndDate)
+        cmd.ExecuteNonQuery()
+        CloseConn()
+        Response.Redirect("AuctionList.aspx")
     End Sub
 End Class

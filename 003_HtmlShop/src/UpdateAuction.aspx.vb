@@ -1,4 +1,4 @@
-Partial Class _System_UpdateAuction
+Partial Public Class _System_UpdateAuction
     Inherits System.Web.UI.Page
  ''' <summary>
  ''' Back-office page for updating auctions. It holds almost no state of its own, since nearly every
@@ -859,4 +859,40 @@ End Property
  Function ReplaceBadChar(ByRef strChar)
 	ReplaceBadChar=ASPX_System_CheckAdmin.ReplaceBadChar( strChar)
 	End Function
+ ''' <summary>
+ ''' Closes the open auctions whose end has passed. The highest bid (GetAuctionRec) wins: its
+ ''' member gets an order (HtmlShop_Order with one HtmlShop_OrderGoods line) for the product at
+ ''' that price.
+ ''' </summary>
+ Public Sub HtmlShop_Page_Init()
+	Dim k, bid, sid, cmd
+	OpenConn()
+	rs = New System.Data.DataTable()
+	rs.Load(New MySqlConnector.MySqlCommand("SELECT a.aid, a.SN, a.pro_id, p.ProNo, p.ProName FROM HtmlShop_Auction a LEFT JOIN HtmlShop_Product p ON p.pro_id=a.pro_id WHERE a.state=0 AND a.EndTime < NOW()", conn).ExecuteReader())
+	Response.Write("<html><head><meta charset=""utf-8""><title>结束到期拍卖</title></head><body><h3>结束到期拍卖</h3><table border=""1""><tr><th>拍卖编号</th><th>商品</th><th>得标会员</th><th>成交价</th><th>订单号</th></tr>")
+	For Each k In rs.Rows
+		bid = GetAuctionRec(CLng(k("aid")), 1)
+		cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Auction SET state=1 WHERE aid=@aid", conn)
+		cmd.Parameters.AddWithValue("@aid", k("aid"))
+		cmd.ExecuteNonQuery()
+		If bid.Rows.Count = 0 Then
+			Response.Write("<tr><td>" & Server.HtmlEncode(k("SN")) & "</td><td>" & Server.HtmlEncode("" & k("ProName")) & "</td><td colspan=""3"">无人出价</td></tr>")
+		Else
+			sid = CreateSerial()
+			cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Order (sid, username, SumPay, PayAll, aid) VALUES (@sid, @username, @price, @price, @aid); " & _
+				"INSERT INTO HtmlShop_OrderGoods (sid, ProID, ProNo, ProName, ProNum, YourPrice) VALUES (@sid, @ProID, @ProNo, @ProName, 1, @price)", conn)
+			cmd.Parameters.AddWithValue("@sid", sid)
+			cmd.Parameters.AddWithValue("@username", bid.Rows(0)("username"))
+			cmd.Parameters.AddWithValue("@price", bid.Rows(0)("Price"))
+			cmd.Parameters.AddWithValue("@aid", k("aid"))
+			cmd.Parameters.AddWithValue("@ProID", k("pro_id"))
+			cmd.Parameters.AddWithValue("@ProNo", "" & k("ProNo"))
+			cmd.Parameters.AddWithValue("@ProName", "" & k("ProName"))
+			cmd.ExecuteNonQuery()
+			Response.Write("<tr><td>" & Server.HtmlEncode(k("SN")) & "</td><td>" & Server.HtmlEncode("" & k("ProName")) & "</td><td>" & Server.HtmlEncode(bid.Rows(0)("username")) & "</td><td>" & bid.Rows(0)("Price") & "</td><td>" & sid & "</td></tr>")
+		End If
+	Next
+	CloseConn()
+	Response.Write("</table><p>共结束 " & rs.Rows.Count & " 个拍卖。</p></body></html>")
+	End Sub
 End Class

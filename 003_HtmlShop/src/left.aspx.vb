@@ -38,7 +38,7 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|AuctionList.aspx|拍卖管理|System_AuctionAdd.aspx|添加拍卖|UpdateAuction.aspx|结束到期拍卖", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")
