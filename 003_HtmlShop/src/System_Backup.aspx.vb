@@ -864,4 +864,33 @@ Partial Public Class _System_Backup
     Public Function ReplaceBadChar(ByRef strChar)
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+    ''' <summary>
+    ''' Backs the shop's database up with mariadb-dump into App_Data/Backup/backname (by default
+    ''' the database's name and the time), and lists the backups there.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k
+        dbbakurl = "~/App_Data/Backup/"
+        System.IO.Directory.CreateDirectory(Server.MapPath(dbbakurl))
+        HtmlShop_Action = Request.Form("Action")
+        Response.Write("<html><head><meta charset=""utf-8""><title>备份数据</title></head><body><h3>备份数据</h3>")
+        If HtmlShop_Action = "Backup" Then
+            backname = ReplaceConstChar(CStr(Request.Form("backname")))
+            If backname = "" Then backname = DEF_SQLdatabase & "_" & Format(Now, "yyyyMMddHHmmss") & ".sql"
+            Mdbpath = Server.MapPath(dbbakurl & backname)
+            BackupData = New System.Diagnostics.ProcessStartInfo("mariadb-dump", "--no-defaults -h " & DEF_SQLserver & " -u " & DEF_SQLusername & " --result-file=""" & Mdbpath & """ " & DEF_SQLdatabase)
+            BackupData.UseShellExecute = False
+            BackupData.EnvironmentVariables("MYSQL_PWD") = DEF_SQLpassword
+            objFSO = System.Diagnostics.Process.Start(BackupData)
+            objFSO.WaitForExit()
+            If objFSO.ExitCode <> 0 Then MessageError("备份失败，mariadb-dump 返回 " & objFSO.ExitCode & "。")
+            Response.Write("<p class=""msg"">已备份到 " & Server.HtmlEncode(backname) & "。</p>")
+        End If
+        Response.Write("<table border=""1""><tr><th>备份文件</th><th>大小（字节）</th><th>时间</th></tr>")
+        For Each k In New System.IO.DirectoryInfo(Server.MapPath(dbbakurl)).GetFiles()
+            Response.Write("<tr><td>" & Server.HtmlEncode(k.Name) & "</td><td>" & k.Length & "</td><td>" & k.LastWriteTime & "</td></tr>")
+        Next
+        Response.Write("</table><form method=""post"" action=""System_Backup.aspx""><input type=""hidden"" name=""Action"" value=""Backup"">" & _
+            "备份文件名 <input name=""backname""> （空则按日期命名） <input type=""submit"" value=""备份""></form></body></html>")
+    End Sub
 End Class

@@ -878,4 +878,34 @@ Partial Public Class _System_GoogleSiteMap
         ' a live target.
         HtmlShop_Page_Init()
     End Sub
+    ''' <summary>
+    ''' Writes sitemap.xml into the web root: the home page and the static pages of the product
+    ''' categories, the shown products and the news, under the site URL, named as _System_Html
+    ''' writes them.
+    ''' </summary>
+    Sub HtmlShop_Page_Init()
+        Dim k, cmd
+        Response.Write("<html><head><meta charset=""utf-8""><title>网站地图</title></head><body><h3>网站地图</h3>")
+        If Request.Form("Action") = "Make" Then
+            strURL = weburl & "/"
+            OpenConn()
+            cmd = New MySqlConnector.MySqlCommand("SELECT CONCAT(@class, classid, @ext) FROM HtmlShop_Class UNION ALL SELECT CONCAT(@product, pro_id, @ext) FROM HtmlShop_Product WHERE Hide=0 UNION ALL SELECT CONCAT(@news, newsid, @ext) FROM HtmlShop_News", conn)
+            cmd.Parameters.AddWithValue("@class", strURL & ClassSeoFolder & "/")
+            cmd.Parameters.AddWithValue("@product", strURL & ProductFolder & "/")
+            cmd.Parameters.AddWithValue("@news", strURL & NewFolder & "/" & NewProHtmlName)
+            cmd.Parameters.AddWithValue("@ext", HTMLname)
+            foolcat = New System.Data.DataTable()
+            foolcat.Load(cmd.ExecuteReader())
+            CloseConn()
+            fout = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf & "<urlset xmlns=""http://www.sitemaps.org/schemas/sitemap/0.9"">" & vbLf & "<url><loc>" & Server.HtmlEncode(strURL & HomePage) & "</loc></url>" & vbLf
+            For Each k In foolcat.Rows
+                fout = fout & "<url><loc>" & Server.HtmlEncode(k(0)) & "</loc></url>" & vbLf
+            Next
+            fout = fout & "</urlset>" & vbLf
+            FolderPath = "~/sitemap.xml"
+            Savefile(fout, FolderPath, "utf-8")
+            Response.Write("<p class=""msg"">已写入 <a href=""sitemap.xml"">sitemap.xml</a>，共 " & foolcat.Rows.Count + 1 & " 个网址。</p>")
+        End If
+        Response.Write("<form method=""post"" action=""System_GoogleSiteMap.aspx""><input type=""hidden"" name=""Action"" value=""Make""><input type=""submit"" value=""生成网站地图""></form></body></html>")
+    End Sub
 End Class

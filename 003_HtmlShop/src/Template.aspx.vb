@@ -878,4 +878,42 @@ Partial Public Class _System_Template
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 #End Region
+    ''' <summary>
+    ''' The templates (HtmlShop_Template; each one's files are in the folder Template/TemplateName of
+    ''' the web root). Action Online makes the posted TemplateID the one in use: its isOnline is 1,
+    ''' the others' 0, and TemplateON in HtmlShop.config names it.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k, cmd
+        OpenConn()
+        TemplateID = Request.Form("TemplateID")
+        If Request.Form("Action") = "Online" And IsNumeric(TemplateID) Then
+            TemplateName = GetTabField("HtmlShop_Template", "WHERE TemplateID=" & CLng(TemplateID), "TemplateName")
+            If TemplateName = "" Then CloseConn() : MessageError("模板不存在。")
+            cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Template SET isOnline=IF(TemplateID=@id, 1, 0)", conn)
+            cmd.Parameters.AddWithValue("@id", CLng(TemplateID))
+            cmd.ExecuteNonQuery()
+            tempA = System.IO.File.ReadAllLines(Server.MapPath("~/HtmlShop.config"), System.Text.Encoding.UTF8)
+            For k = 0 To UBound(tempA)
+                If Left(tempA(k), 11) = "TemplateON=" Then tempA(k) = "TemplateON=" & TemplateName
+            Next
+            System.IO.File.WriteAllText(Server.MapPath("~/HtmlShop.config"), Join(tempA, vbLf) & vbLf, New System.Text.UTF8Encoding(False))
+            tempMsg = "<p class=""msg"">已启用模板 " & Server.HtmlEncode(TemplateName) & "。</p>"
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT TemplateID, TemplateName, isOnline FROM HtmlShop_Template ORDER BY TemplateID", conn)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>模板管理</title></head><body><h3>模板管理</h3>" & tempMsg & "<table border=""1""><tr><th>模板</th><th>状态</th><th>导出</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td>" & Server.HtmlEncode(k("TemplateName")) & "</td><td>")
+            If k("isOnline") = 1 Then
+                Response.Write("使用中")
+            Else
+                Response.Write("<form method=""post"" action=""Template.aspx""><input type=""hidden"" name=""Action"" value=""Online""><input type=""hidden"" name=""TemplateID"" value=""" & k("TemplateID") & """><input type=""submit"" value=""启用""></form>")
+            End If
+            Response.Write("</td><td><a href=""Sample.aspx?TemplateID=" & k("TemplateID") & """>导出</a></td></tr>")
+        Next
+        Response.Write("</table><p><a href=""System_TemplateIN.aspx"">导入模板</a></p></body></html>")
+    End Sub
 End Class

@@ -847,4 +847,47 @@ End Function
 Public Function ReplaceBadChar(ByRef strChar)
 ReplaceBadChar=ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
+''' <summary>
+''' The shop settings that _System_SystemConfig loads, one row of HtmlShop_Config a setting, in
+''' groups; an entry starting with "#" is a group's title. The site messages (MsgSet, MsgSubject)
+''' are set on their own page.
+''' </summary>
+Const ConfigNames = "#联系信息,WebName,WebDomain,WebContact,WebLogo,WebBannerHTML,WebNotify," & _
+    "#风格设置,StyleCss,StylePath,CssFileName,MainColor,MainPic,StyleMain,PictureSize,MainWidth," & _
+    "#搜索选项,OPTsearch,orderbyPRO,NewProDate," & _
+    "#会员购物,MemShop,RegMsg,RegScore,RecScore,Score2Desposit,DeliveryMin,Score2VIP,DFneedFee,Income2Desposit,RegNeedPass,RegPassTimes,ExitTimes," & _
+    "#其他设置,OtherSet,GBookEditTerm,HTMLon,MailSMTP,MailName,MailPWD,MailSign,MailType"
+
+''' <summary>
+''' The shop settings form: saving stores each posted setting as its row (Name, Value), and the
+''' form shows the settings as _System_SystemConfig reads them back.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+OpenConn()
+If Request.Form("Action") = "Save" Then
+For Each t In Split(ConfigNames, ",")
+If Left(t, 1) <> "#" And Not Request.Form(t) Is Nothing Then
+temp = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Config (Name, Value) VALUES (@name, @value) ON DUPLICATE KEY UPDATE Value=@value", conn)
+temp.Parameters.AddWithValue("@name", t)
+temp.Parameters.AddWithValue("@value", Request.Form(t))
+temp.ExecuteNonQuery()
+End If
+Next
+tempMsg = "<p class=""msg"">商城设置已保存。</p>"
+End If
+CloseConn()
+temp = New _System_SystemConfig()
+temp.HtmlShop_Host_Class_Object = Me
+temp.HtmlShop_InitIncludeFiles()
+Response.Write("<html><head><meta charset=""utf-8""><title>商城设置</title></head><body><h3>商城设置</h3>" & tempMsg & _
+"<form method=""post"" action=""_System_Config.aspx""><input type=""hidden"" name=""Action"" value=""Save""><table>")
+For Each t In Split(ConfigNames, ",")
+If Left(t, 1) = "#" Then
+Response.Write("<tr><th colspan=""2"">" & Mid(t, 2) & "</th></tr>")
+Else
+Response.Write("<tr><td>" & t & "</td><td><textarea name=""" & t & """ rows=""2"" cols=""60"">" & Server.HtmlEncode("" & CallByName(temp, t, CallType.Get)) & "</textarea></td></tr>")
+End If
+Next
+Response.Write("</table><p><input type=""submit"" value=""保存""></p></form></body></html>")
+End Sub
 End Class

@@ -906,4 +906,30 @@ Partial Public Class _System_Html
         Call ASPX_System_HtmlFunction.ProductCategoryHtml()
     End Sub
 
+    ''' <summary>
+    ''' Generates the static pages the posted Action names (ProductID and ProductCategoryID for the
+    ''' chosen ClassID) and lists each file written, then offers the choices again.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        HtmlShop_Action = Request.Form("Action")
+        ClassID = Request.Form("ClassID")
+        OpenConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>生成静态页</title></head><body><h3>生成静态页</h3>")
+        If (HtmlShop_Action = "ProductID" Or HtmlShop_Action = "ProductCategoryID") And Not IsNumeric(ClassID) Then CloseConn() : MessageError("请选择分类。")
+        Select Case HtmlShop_Action
+            Case "Index" : IndexHtml()
+            Case "Product" : ProductHtml()
+            Case "ProductID" : ProductIDHtml(CLng(ClassID))
+            Case "ProductCategory" : ProductCategoryHtml()
+            Case "ProductCategoryID" : ProductCategoryIDHtml(CLng(ClassID))
+            Case "News" : NewsHtml()
+            Case "NewsCategory" : NewsCategoryHtml()
+        End Select
+        Response.Write("<form method=""post"" action=""_System_Html.aspx""><p><button name=""Action"" value=""Index"">生成首页</button> " & _
+            "<button name=""Action"" value=""Product"">生成全部商品页</button> <button name=""Action"" value=""ProductCategory"">生成全部分类页</button> " & _
+            "<button name=""Action"" value=""News"">生成全部新闻页</button> <button name=""Action"" value=""NewsCategory"">生成全部新闻分类页</button></p>" & _
+            "<p>分类：" & SelectProClass("ClassID", 0, "") & " <button name=""Action"" value=""ProductID"">生成该分类的商品页</button> " & _
+            "<button name=""Action"" value=""ProductCategoryID"">生成该分类页</button></p></form></body></html>")
+        CloseConn()
+    End Sub
 End Class

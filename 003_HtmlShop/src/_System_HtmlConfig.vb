@@ -63,4 +63,26 @@ Public Class _System_HtmlConfig
             Server = System.Web.HttpContext.Current.Server
             Session = System.Web.HttpContext.Current.Session
         End Sub
+
+        ''' <summary>
+        ''' Fetches the page filefrom, in the folder mulu under the site URL (weburl), with the query
+        ''' vena=venb and venc=vend where vena and venc are given, and writes it (URLtoHTML) as
+        ''' FileName in the folder htmlmulu of the web root. mulu and htmlmulu are "" or end in "/".
+        ''' True when the file was written.
+        ''' </summary>
+        Public Function htmll(ByRef mulu, ByRef htmlmulu, ByRef FileName, ByRef filefrom, ByRef vena, ByRef venb, ByRef venc, ByRef vend)
+            WebUrl = HtmlShop_Host_Class_Object.weburl & "/" & mulu & filefrom
+            If vena <> "" Then WebUrl = WebUrl & "?" & vena & "=" & Server.UrlEncode(venb)
+            If venc <> "" Then WebUrl = WebUrl & "&" & venc & "=" & Server.UrlEncode(vend)
+            CreateFolder(htmlmulu)
+            htmll = HtmlShop_Host_Class_Object.URLtoHTML(WebUrl, "~/" & htmlmulu & FileName)
+        End Function
+
+        ''' <summary>
+        ''' Makes the folder FolderName (with its parents) in the web root, where it is missing.
+        ''' </summary>
+        Public Function CreateFolder(ByRef FolderName)
+            System.IO.Directory.CreateDirectory(Server.MapPath("~/" & FolderName))
+            CreateFolder = True
+        End Function
     End Class

@@ -1009,4 +1009,47 @@ Partial Public Class _System_Methord
         HtmlShop_Page_Init()
     End Sub
 
+    ''' <summary>
+    ''' The delivery ways (HtmlShop_Delivery): add, change and delete per Action; each needs a name
+    ''' and a numeric fee.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k, cmd, mName, mFee
+        OpenConn()
+        HtmlShop_Action = Request.Form("Action")
+        deliveryid = Request.Form("deliveryid")
+        mName = Trim(Request.Form("DeliveryName"))
+        mFee = Trim(Request.Form("DeliveryFee"))
+        If HtmlShop_Action = "Add" Or HtmlShop_Action = "Modify" Then
+            If mName = "" Then CloseConn() : MessageError("请填写配送方式名称。")
+            If Not IsNumeric(mFee) Then CloseConn() : MessageError("运费必须是数字。")
+        End If
+        Select Case HtmlShop_Action
+            Case "Add"
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Delivery (DeliveryName, DeliveryFee) VALUES (@name, @fee)", conn)
+            Case "Modify"
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Delivery SET DeliveryName=@name, DeliveryFee=@fee WHERE deliveryid=@id", conn)
+            Case "Del"
+                cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Delivery WHERE deliveryid=@id", conn)
+        End Select
+        If Not cmd Is Nothing Then
+            cmd.Parameters.AddWithValue("@name", mName)
+            cmd.Parameters.AddWithValue("@fee", Val(mFee))
+            cmd.Parameters.AddWithValue("@id", Val(deliveryid))
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT deliveryid, DeliveryName, DeliveryFee FROM HtmlShop_Delivery ORDER BY deliveryid", conn)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>配送方式</title></head><body><h3>配送方式</h3><table border=""1""><tr><th>名称 / 运费（" & SP & "）</th><th>删除</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td><form method=""post"" action=""_System_Methord.aspx""><input type=""hidden"" name=""Action"" value=""Modify""><input type=""hidden"" name=""deliveryid"" value=""" & k("deliveryid") & """>" & _
+                "<input name=""DeliveryName"" value=""" & Server.HtmlEncode(k("DeliveryName")) & """> <input name=""DeliveryFee"" value=""" & k("DeliveryFee") & """ size=""8""> <input type=""submit"" value=""修改""></form></td>" & _
+                "<td><form method=""post"" action=""_System_Methord.aspx""><input type=""hidden"" name=""Action"" value=""Del""><input type=""hidden"" name=""deliveryid"" value=""" & k("deliveryid") & """><input type=""submit"" value=""删除""></form></td></tr>")
+        Next
+        Response.Write("</table><h4>添加配送方式</h4><form method=""post"" action=""_System_Methord.aspx""><input type=""hidden"" name=""Action"" value=""Add"">" & _
+            "名称 <input name=""DeliveryName""> 运费 <input name=""DeliveryFee"" value=""0"" size=""8""> <input type=""submit"" value=""添加""></form></body></html>")
+    End Sub
+
 End Class

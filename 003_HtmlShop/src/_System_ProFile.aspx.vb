@@ -1,4 +1,4 @@
-Partial Class _System_ProFile
+Partial Public Class _System_ProFile
 	Inherits System.Web.UI.Page
 
 	''' <summary>
@@ -8,7 +8,7 @@ Partial Class _System_ProFile
 	Public HtmlShop_Host_Class_Object
 	''' <summary>
 	''' These fields have no declared type, so each is Object and stays Nothing until it is
-	''' assigned. Nothing in this file assigns them.
+	''' assigned. HtmlShop_Page_Init fills them from the member's row.
 	''' </summary>
 	Public [userid],[username],UserIM,UserDinfo,UserAccount,UserPrivate,SytavexShopXML,AdminUserName,AdminLoginCount,AdminUserFlag,AdminLoginCode
 	''' <summary>
@@ -829,4 +829,36 @@ Partial Class _System_ProFile
 		' needs ASPX_System_CheckAdmin to be set, not ASPX_System_Conn.
 		ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 	End Function
+	''' <summary>
+	''' A member's profile, found by userid or username (a form asks for the name): the member's
+	''' IM contact, delivery info (UserDinfo), account (UserAccount: deposit, score, points) and the
+	''' admin's private notes (UserPrivate).
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		Dim cmd, k
+		userid = Request("userid")
+		username = Trim(Request("username"))
+		Response.Write("<html><head><meta charset=""utf-8""><title>会员资料</title></head><body><h3>会员资料</h3>" & _
+			"<form method=""get"" action=""_System_ProFile.aspx"">会员名 <input name=""username"" value=""" & Server.HtmlEncode(username) & """> <input type=""submit"" value=""查看""></form>")
+		If IsNumeric(userid) Or username <> "" Then
+			OpenConn()
+			cmd = New MySqlConnector.MySqlCommand("SELECT * FROM HtmlShop_User WHERE userid=@id OR username=@name", conn)
+			cmd.Parameters.AddWithValue("@id", Val("" & userid))
+			cmd.Parameters.AddWithValue("@name", username)
+			rs = New System.Data.DataTable()
+			rs.Load(cmd.ExecuteReader())
+			CloseConn()
+			If rs.Rows.Count = 0 Then MessageError("会员 " & Server.HtmlEncode(username & userid) & " 不存在。")
+			k = rs.Rows(0)
+			UserIM = k("UserIM")
+			UserDinfo = k("Dname") & " " & k("Dprovince") & k("Dcity") & k("Daddress") & " " & k("Dpostcode") & " " & k("Dtel")
+			UserAccount = "预存款 " & SP & k("Deposit") & "，积分 " & k("Score") & "，点数 " & k("Point")
+			UserPrivate = k("UserPrivate")
+			Response.Write("<table border=""1""><tr><td>会员名</td><td>" & Server.HtmlEncode(k("username")) & "</td></tr><tr><td>真实姓名</td><td>" & Server.HtmlEncode(k("RealName")) & "</td></tr>" & _
+				"<tr><td>电子邮件</td><td>" & Server.HtmlEncode(k("email")) & "</td></tr><tr><td>注册时间</td><td>" & k("RegTime") & "</td></tr>" & _
+				"<tr><td>即时通讯</td><td>" & Server.HtmlEncode(UserIM) & "</td></tr><tr><td>收货信息</td><td>" & Server.HtmlEncode(UserDinfo) & "</td></tr>" & _
+				"<tr><td>帐户</td><td>" & UserAccount & "</td></tr><tr><td>备注</td><td>" & dvHTMLEncode(UserPrivate) & "</td></tr></table>")
+		End If
+		Response.Write("</body></html>")
+	End Sub
 End Class

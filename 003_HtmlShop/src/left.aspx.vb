@@ -38,7 +38,7 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|_System_Config.aspx|商城设置|shop_set.aspx|站点设置|_System_Methord.aspx|配送方式|Template.aspx|模板管理|_System_Html.aspx|生成静态页|System_GoogleSiteMap.aspx|网站地图|System_Backup.aspx|备份数据|_System_ProFile.aspx|会员资料", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")

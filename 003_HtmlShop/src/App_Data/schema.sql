@@ -313,6 +313,8 @@ CREATE TABLE IF NOT EXISTS HtmlShop_Template (
   TemplateName VARCHAR(100) NOT NULL UNIQUE,
   isOnline INT NOT NULL DEFAULT 0
 );
+-- The template a new shop uses (HtmlShop.config ships with TemplateON=default).
+INSERT IGNORE INTO HtmlShop_Template (TemplateName, isOnline) VALUES ('default', 1);
 
 -- Auctions and their bids: SN is the auction's serial number, PriceStep the least raise,
 -- FreezeFund the deposit a bidder has frozen, state 0 open and 1 closed.
