@@ -1013,7 +1013,7 @@ Public Partial Class _System_SaveCategory
         cmd.Parameters.AddWithValue("@id", categoryid)
         cmd.ExecuteNonQuery()
         If ClassSeo <> "" Then
-            SeoClassFolder = "/" & ClassSeoFolder & "/" & ClassSeo
+            SeoClassFolder = ClassSeoFolder & "/" & ClassSeo
             CreateFolder(SeoClassFolder)
         End If
         UpdateClassProNum()
