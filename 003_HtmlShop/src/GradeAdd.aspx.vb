@@ -867,4 +867,53 @@ Inherits System.Web.UI.Page
     End Function
 #End Region
 #End Region
+
+    ''' <summary>
+    ''' The member grades: grade 0 from the settings, then the rows of HtmlShop_Grade with their name,
+    ''' discount and the price shown; Add adds one (a name not yet taken), Edit changes one.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        OpenConn()
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        If HtmlShop_Action = "Add" Or HtmlShop_Action = "Edit" Then
+            t = Trim(Request.Form("GradeName"))
+            If t = "" Or Not IsNumeric(Request.Form("Discount")) Then CloseConn() : MessageError("请填写等级名称和折扣。")
+            If GetTabField("HtmlShop_Grade", "WHERE GradeName='" & FormatSQL(t) & "' AND id<>" & CLng(Val("" & Request.Form("id"))), "id") <> "" Then CloseConn() : MessageError("等级 " & Server.HtmlEncode(t) & " 已存在。")
+            If HtmlShop_Action = "Add" Then
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Grade (GradeName, Discount, PriceShow) VALUES (@name, @discount, @price)", conn)
+            Else
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_Grade SET GradeName=@name, Discount=@discount, PriceShow=@price WHERE id=@id", conn)
+                cmd.Parameters.AddWithValue("@id", CLng(Request.Form("id")))
+            End If
+            cmd.Parameters.AddWithValue("@name", t)
+            cmd.Parameters.AddWithValue("@discount", CLng(Request.Form("Discount")))
+            cmd.Parameters.AddWithValue("@price", CLng(Request.Form("PriceShow")))
+            cmd.ExecuteNonQuery()
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT id, GradeName, Discount, PriceShow FROM HtmlShop_Grade ORDER BY id", conn)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>会员等级</title></head><body><h3>会员等级</h3><table border=""1""><tr><th>编号</th><th>等级名称 / 折扣(%) / 显示价格</th></tr>" & _
+            "<tr><td>0</td><td>" & GradeName(0) & " / " & Discount0 & " / " & PriceName(PriceNo0) & " （默认等级，在网站设置中修改）</td></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td>" & k("id") & "</td><td><form method=""post"" action=""GradeAdd.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Edit""><input type=""hidden"" name=""id"" value=""" & k("id") & """>" & _
+                "<input name=""GradeName"" value=""" & Server.HtmlEncode(k("GradeName")) & """> <input name=""Discount"" size=""4"" value=""" & k("Discount") & """> " & PriceSelect(k("PriceShow")) & " <input type=""submit"" value=""修改""></form></td></tr>")
+        Next
+        Response.Write("</table><h4>添加等级</h4><form method=""post"" action=""GradeAdd.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Add"">" & _
+            "等级名称 <input name=""GradeName""> 折扣(%) <input name=""Discount"" size=""4"" value=""100""> 显示价格 " & PriceSelect(PriceNo0) & " <input type=""submit"" value=""添加""></form></body></html>")
+    End Sub
+
+    ''' <summary>
+    ''' The prices of PriceName as a select named PriceShow.
+    ''' </summary>
+    Function PriceSelect(intSelected)
+        Dim k
+        PriceSelect = "<select name=""PriceShow"">"
+        For k = 0 To UBound(PriceName)
+            PriceSelect = PriceSelect & "<option value=""" & k & """" & IIf(CStr(k) = CStr(intSelected), " selected", "") & ">" & PriceName(k) & "</option>"
+        Next
+        PriceSelect = PriceSelect & "</select>"
+    End Function
 End Class

@@ -1,7 +1,7 @@
 Imports System.Web
 Imports System.Web.UI.WebControls
 
-Partial Class _System_MessageEdit
+Partial Public Class _System_MessageEdit
     Inherits System.Web.UI.Page
 	''' <summary>
 	''' Declared without As, so each is an Object that starts as Nothing; nothing in this file
@@ -852,4 +852,20 @@ Public HtmlShop_Host_Class_Object
 ''' Untyped public fields. Each starts as Nothing, and nothing in this file sets them.
 ''' </summary>
 Public BKcolor,BTcolor,BJcolor,JScolor1,JScolor2,Lcolor,MsgID
+''' <summary>
+''' The form of the automatic message MsgID (on or off, subject, text, also by e-mail), posting to
+''' MessageSet, which stores it.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+	Dim k
+	MsgID = Request("MsgID")
+	If Not IsNumeric(MsgID) Then MsgID = 0
+	OpenConn()
+	k = Split(GetTabField("HtmlShop_Config", "WHERE Name='MsgSet" & CLng(MsgID) & "'", "Value") & "||||||||||||", "|||")
+	CloseConn()
+	Response.Write("<html><head><meta charset=""utf-8""><title>修改自动消息</title></head><body><h3>修改自动消息 " & CLng(MsgID) & "</h3><form method=""post"" action=""MessageSet.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Save""><input type=""hidden"" name=""MsgID"" value=""" & CLng(MsgID) & """>" & _
+		"<p><label><input type=""checkbox"" name=""MsgONOFF"" value=""1""" & IIf(k(0) = "1", " checked", "") & ">开启</label> <label><input type=""checkbox"" name=""MsgMail"" value=""1""" & IIf(k(3) = "1", " checked", "") & ">同时发邮件</label></p>" & _
+		"<p>标题 <input name=""MsgSubject"" size=""50"" value=""" & Server.HtmlEncode(k(1)) & """></p><p><textarea name=""tempMsg"" rows=""8"" cols=""60"">" & Server.HtmlEncode(k(2)) & "</textarea></p>" & _
+		"<p>可用标签：{$UserName} 会员名，{$WebName} 网站名称，{$WebUrl} 网址，{$Date} 日期</p><p><input type=""submit"" value=""保存""></p></form></body></html>")
+End Sub
 End Class

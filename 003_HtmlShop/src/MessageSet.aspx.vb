@@ -853,4 +853,40 @@ Partial Public Class _System_MessageSet
         ' database helper.
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+
+    ''' <summary>
+    ''' The automatic messages MsgSet(0 to 10), one row MsgSet0 to MsgSet10 of HtmlShop_Config each:
+    ''' on ("1") or off, subject, text and whether it also goes by e-mail ("1"), joined by "|||".
+    ''' ONOFF turns one (MsgID) on or off, Save stores what MessageEdit posts.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        OpenConn()
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        If HtmlShop_Action = "ONOFF" Or HtmlShop_Action = "Save" Then
+            i = Request.Form("MsgID")
+            If Not IsNumeric(i) OrElse CLng(i) < 0 OrElse CLng(i) > 10 Then CloseConn() : MessageError("消息编号错误。")
+            tempSet = Split(GetTabField("HtmlShop_Config", "WHERE Name='MsgSet" & CLng(i) & "'", "Value") & "||||||||||||", "|||")
+            tempSet(0) = "" & Request.Form("MsgONOFF")
+            If HtmlShop_Action = "Save" Then
+                tempSet(1) = Replace("" & Request.Form("MsgSubject"), "|||", "||")
+                tempSet(2) = Replace("" & Request.Form("tempMsg"), "|||", "||")
+                tempSet(3) = "" & Request.Form("MsgMail")
+            End If
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Config (Name, Value) VALUES (@name, @value) ON DUPLICATE KEY UPDATE Value=@value", conn)
+            cmd.Parameters.AddWithValue("@name", "MsgSet" & CLng(i))
+            cmd.Parameters.AddWithValue("@value", tempSet(0) & "|||" & tempSet(1) & "|||" & tempSet(2) & "|||" & tempSet(3))
+            cmd.ExecuteNonQuery()
+        End If
+        MsgSetShow = Split("会员注册|提交订单|订单确认|订单付款|订单发货|订单完成|订单取消|账户变动|竞拍成功|留言回复|找回密码", "|")
+        Response.Write("<html><head><meta charset=""utf-8""><title>自动消息</title></head><body><h3>自动消息</h3><table border=""1""><tr><th>编号</th><th>事件</th><th>状态</th><th>标题</th><th>同时发邮件</th><th>修改</th></tr>")
+        For k = 0 To 10
+            tempSet = Split(GetTabField("HtmlShop_Config", "WHERE Name='MsgSet" & k & "'", "Value") & "||||||||||||", "|||")
+            Response.Write("<tr><td>" & k & "</td><td>" & MsgSetShow(k) & "</td><td><form method=""post"" action=""MessageSet.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""ONOFF""><input type=""hidden"" name=""MsgID"" value=""" & k & """>" & _
+                IIf(tempSet(0) = "1", "开启 <input type=""hidden"" name=""MsgONOFF"" value=""0""><input type=""submit"" value=""关闭"">", "关闭 <input type=""hidden"" name=""MsgONOFF"" value=""1""><input type=""submit"" value=""开启"">") & "</form></td>" & _
+                "<td>" & Server.HtmlEncode(tempSet(1)) & "</td><td>" & IIf(tempSet(3) = "1", "是", "否") & "</td><td><a href=""MessageEdit.aspx?MsgID=" & k & """>修改</a></td></tr>")
+        Next
+        CloseConn()
+        Response.Write("</table></body></html>")
+    End Sub
 End Class

@@ -1400,4 +1400,24 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
     Call HtmlShop_Page_Init(  )
 End Sub
 
+''' <summary>
+''' The member message reviewid and the form of the shop's reply to it, posting to
+''' _System_SaveMessage.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, k
+    reviewid = Request("reviewid")
+    If Not IsNumeric(reviewid) Then reviewid = 0
+    OpenConn()
+    cmd = New MySqlConnector.MySqlCommand("SELECT owner, title, content, AddTime FROM HtmlShop_Message WHERE id=@id", conn)
+    cmd.Parameters.AddWithValue("@id", CLng(reviewid))
+    rs = New System.Data.DataTable()
+    rs.Load(cmd.ExecuteReader())
+    CloseConn()
+    If rs.Rows.Count = 0 Then MessageError("消息不存在。")
+    k = rs.Rows(0)
+    Response.Write("<html><head><meta charset=""utf-8""><title>回复消息</title></head><body><h3>回复消息</h3><p>" & Server.HtmlEncode(k("owner")) & " " & k("AddTime").ToString() & "：<b>" & Server.HtmlEncode(k("title")) & "</b></p><p>" & HTMLEncode2(k("content")) & "</p>" & _
+        "<form method=""post"" action=""_System_SaveMessage.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Reply""><input type=""hidden"" name=""reviewid"" value=""" & CLng(reviewid) & """>" & _
+        "<p>标题 <input name=""title"" size=""50"" value=""" & Server.HtmlEncode("回复：" & k("title")) & """></p><p><textarea name=""content"" rows=""6"" cols=""60""></textarea></p><p><input type=""submit"" value=""回复""></p></form></body></html>")
+End Sub
 End Class 

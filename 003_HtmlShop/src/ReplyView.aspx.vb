@@ -1,4 +1,4 @@
-Partial Class _System_ReplyView
+Partial Public Class _System_ReplyView
     Inherits System.Web.UI.Page
 
     ''' <summary>
@@ -1374,4 +1374,25 @@ Partial Class _System_ReplyView
     Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
         Return (ASPX_System_FunctionMessage.ShopSendEmail(strToEmail, strTitle, strSubject))
     End Function
+
+    ''' <summary>
+    ''' The message reviewid with the replies to it.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        reviewid = Request("reviewid")
+        If Not IsNumeric(reviewid) Then reviewid = 0
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT id, owner, mtype, title, content, FromName, AddTime FROM HtmlShop_Message WHERE id=@id OR reviewid=@id ORDER BY id", conn)
+        cmd.Parameters.AddWithValue("@id", CLng(reviewid))
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        If rs.Rows.Count = 0 OrElse rs.Rows(0)("id") <> CLng(reviewid) Then MessageError("消息不存在。")
+        Response.Write("<html><head><meta charset=""utf-8""><title>查看消息</title></head><body><h3>查看消息</h3>")
+        For Each k In rs.Rows
+            Response.Write("<div><p>" & IIf(k("id") = CLng(reviewid), "", "回复 ") & Server.HtmlEncode(IIf(k("mtype") = 1, k("owner"), k("FromName"))) & " " & k("AddTime").ToString() & "：<b>" & Server.HtmlEncode(k("title")) & "</b></p><p>" & HTMLEncode2(k("content")) & "</p></div><hr>")
+        Next
+        Response.Write("<p><a href=""ReplyMessage.aspx?reviewid=" & CLng(reviewid) & """>回复</a> <a href=""UserMessage.aspx"">返回站内消息</a></p></body></html>")
+    End Sub
 End Class

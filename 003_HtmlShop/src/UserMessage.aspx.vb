@@ -977,4 +977,65 @@ Function ReplaceBadChar(byRef strChar)
 ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 End Function
 
+''' <summary>
+''' The site messages, filtered by owner (the member), mtype (0 to the member, 1 from the member)
+''' and a key in the title or text, with paging; the selected ones, or those older than a number of
+''' days, are deleted by _System_SaveMessage, and _System_SaveSMS sends new ones.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim k
+    strFileName = "UserMessage.aspx"
+    owner = Trim(Request("owner"))
+    mtype = "" & Request("mtype")
+    tkey = Trim(Request("tkey"))
+    strwhere = " WHERE 1=1" & IIf(owner <> "", " AND owner=@owner", "") & IIf(IsNumeric(mtype), " AND mtype=@mtype", "") & IIf(tkey <> "", " AND (title LIKE @key OR content LIKE @key)", "")
+    page = Request("page")
+    If Not IsNumeric(page) Then page = 1
+    If page < 1 Then page = 1
+    OpenConn()
+    totalPut = CLng(MsgCommand("SELECT COUNT(*) FROM HtmlShop_Message" & strwhere).ExecuteScalar())
+    rs = New System.Data.DataTable()
+    rs.Load(MsgCommand("SELECT id, owner, mtype, title, reviewid, FromName, AddTime FROM HtmlShop_Message" & strwhere & " ORDER BY id DESC LIMIT @skip, @take").ExecuteReader())
+    Response.Write("<html><head><meta charset=""utf-8""><title>站内消息</title></head><body><h3>站内消息</h3><form method=""get"" action=""UserMessage.aspx"">会员 <input name=""owner"" value=""" & Server.HtmlEncode(owner) & """> " & _
+        "<select name=""mtype""><option value="""">全部</option><option value=""0""" & IIf(mtype = "0", " selected", "") & ">发给会员</option><option value=""1""" & IIf(mtype = "1", " selected", "") & ">会员留言</option></select> " & _
+        "关键字 <input name=""tkey"" value=""" & Server.HtmlEncode(tkey) & """> <input type=""submit"" value=""查询""></form>" & _
+        "<form method=""post"" action=""_System_SaveMessage.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><table border=""1""><tr><th>选择</th><th>时间</th><th>会员</th><th>类型</th><th>标题</th><th>发送人</th><th>操作</th></tr>")
+    For Each k In rs.Rows
+        Response.Write("<tr><td><input type=""checkbox"" name=""checkbox"" value=""" & k("id") & """></td><td>" & k("AddTime").ToString() & "</td><td>" & Server.HtmlEncode(k("owner")) & "</td><td>" & IIf(k("mtype") = 1, "会员留言", "发给会员") & "</td>" & _
+            "<td>" & Server.HtmlEncode(k("title")) & IIf(k("reviewid") > 0, " （回复 #" & k("reviewid") & "）", "") & "</td><td>" & Server.HtmlEncode(k("FromName")) & "</td><td><a href=""ReplyView.aspx?reviewid=" & k("id") & """>查看</a>" & IIf(k("mtype") = 1, " <a href=""ReplyMessage.aspx?reviewid=" & k("id") & """>回复</a>", "") & "</td></tr>")
+    Next
+    Response.Write("</table><input type=""submit"" value=""删除所选""></form>" & ShowPage(strFileName, totalPut, MaxPerPage, True, True, "条") & _
+        "<form method=""post"" action=""_System_SaveMessage.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""DelDays"">删除 <input name=""theday"" size=""4"" value=""30""> 天前的消息 <input type=""submit"" value=""删除""></form>" & _
+        "<h4>发送站内消息</h4><form method=""post"" action=""_System_SaveSMS.aspx""><p>发给会员 <input name=""owner""> 或（不填会员时）发给等级 <select name=""grade"">" & GradeOptions() & "</select> 的全部会员</p>" & _
+        "<p>标题 <input name=""title"" size=""50""></p><p><textarea name=""content"" rows=""5"" cols=""60""></textarea></p><p><input type=""submit"" value=""发送""></p></form></body></html>")
+    CloseConn()
+End Sub
+
+''' <summary>
+''' strSql with the values of the filters and of the page.
+''' </summary>
+Function MsgCommand(strSql)
+    Dim cmd
+    cmd = New MySqlConnector.MySqlCommand(CStr(strSql), conn)
+    cmd.Parameters.AddWithValue("@owner", owner)
+    cmd.Parameters.AddWithValue("@mtype", mtype)
+    cmd.Parameters.AddWithValue("@key", "%" & tkey & "%")
+    cmd.Parameters.AddWithValue("@skip", (CLng(page) - 1) * MaxPerPage)
+    cmd.Parameters.AddWithValue("@take", MaxPerPage)
+    MsgCommand = cmd
+End Function
+
+''' <summary>
+''' The grades as options: 0 the settings' grade, then the rows of HtmlShop_Grade.
+''' </summary>
+Function GradeOptions()
+    Dim cmd, k, rsGrade
+    cmd = New MySqlConnector.MySqlCommand("SELECT id, GradeName FROM HtmlShop_Grade ORDER BY id", conn)
+    rsGrade = New System.Data.DataTable()
+    rsGrade.Load(cmd.ExecuteReader())
+    GradeOptions = "<option value=""0"">" & GradeName(0) & "</option>"
+    For Each k In rsGrade.Rows
+        GradeOptions = GradeOptions & "<option value=""" & k("id") & """>" & Server.HtmlEncode(k("GradeName")) & "</option>"
+    Next
+End Function
 End Class

@@ -28,7 +28,7 @@ Public Class _System_EMail
         ewebmail = rs.MailName
     End Sub
 
-    Public Sub Jmail(ByRef email, ByRef topic, ByRef mailbody)
+    Public Sub Jmail(ByRef email, ByRef topic, ByRef strBody)
         errText = ""
         Try
             mailer = New System.Net.Mail.SmtpClient()
@@ -45,7 +45,7 @@ Public Class _System_EMail
             mailFrom = New System.Net.Mail.MailAddress(CStr(IIf(ewebmail <> "", ewebmail, "shop@localhost")), CStr(ewebname))
             mailBody = New System.Net.Mail.MailMessage(CType(mailFrom, System.Net.Mail.MailAddress), New System.Net.Mail.MailAddress(CStr(email)))
             mailBody.Subject = topic
-            mailBody.Body = mailbody
+            mailBody.Body = strBody
             mailBody.IsBodyHtml = True
             mailer.Send(mailBody)
         Catch ex As Exception

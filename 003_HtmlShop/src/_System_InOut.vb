@@ -903,4 +903,51 @@ Partial Public Class _System_InOut
     End Property
 #End Region
 
+    ''' <summary>
+    ''' The account log, filtered by owner (the member), mtype (0 deposit, 1 score, 2 points) and a
+    ''' key in the remark, with paging and the sums in and out of all the rows found.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim k, names
+        strFileName = "_System_InOut.aspx"
+        owner = Trim(Request("owner"))
+        mtype = "" & Request("mtype")
+        tkey = Trim(Request("tkey"))
+        strwhere = " WHERE 1=1" & IIf(owner <> "", " AND owner=@owner", "") & IIf(IsNumeric(mtype), " AND mtype=@mtype", "") & IIf(tkey <> "", " AND remark LIKE @key", "")
+        page = Request("page")
+        If Not IsNumeric(page) Then page = 1
+        If page < 1 Then page = 1
+        OpenConn()
+        rs = New System.Data.DataTable()
+        rs.Load(LogCommand("SELECT COUNT(*) AS n, IFNULL(SUM(InAmount), 0) AS SumIn, IFNULL(SUM(OutAmount), 0) AS SumOut FROM HtmlShop_InOut" & strwhere).ExecuteReader())
+        totalPut = rs.Rows(0)("n")
+        SumIn = rs.Rows(0)("SumIn")
+        SumOut = rs.Rows(0)("SumOut")
+        rs = New System.Data.DataTable()
+        rs.Load(LogCommand("SELECT * FROM HtmlShop_InOut" & strwhere & " ORDER BY id DESC LIMIT @skip, @take").ExecuteReader())
+        CloseConn()
+        names = Split("预存款|积分|点数", "|")
+        Response.Write("<html><head><meta charset=""utf-8""><title>账户明细</title></head><body><h3>账户明细</h3><form method=""get"" action=""_System_InOut.aspx"">会员 <input name=""owner"" value=""" & Server.HtmlEncode(owner) & """> " & _
+            "<select name=""mtype""><option value="""">全部账户</option><option value=""0""" & IIf(mtype = "0", " selected", "") & ">预存款</option><option value=""1""" & IIf(mtype = "1", " selected", "") & ">积分</option><option value=""2""" & IIf(mtype = "2", " selected", "") & ">点数</option></select> " & _
+            "说明 <input name=""tkey"" value=""" & Server.HtmlEncode(tkey) & """> <input type=""submit"" value=""查询""></form>" & _
+            "<table border=""1""><tr><th>时间</th><th>会员</th><th>账户</th><th>收入</th><th>支出</th><th>类型</th><th>说明</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td>" & k("AddTime").ToString() & "</td><td>" & Server.HtmlEncode(k("owner")) & "</td><td>" & names(k("mtype")) & "</td><td>" & k("InAmount") & "</td><td>" & k("OutAmount") & "</td><td>" & IIf(k("InAmount") > 0, StrInKind, StrOutKind)(k("kind")) & "</td><td>" & Server.HtmlEncode(k("remark")) & "</td></tr>")
+        Next
+        Response.Write("</table><p>合计：收入 <b>" & SumIn & "</b> 支出 <b>" & SumOut & "</b></p>" & ShowPage(strFileName, totalPut, MaxPerPage, True, True, "条") & "</body></html>")
+    End Sub
+
+    ''' <summary>
+    ''' strSql with the values of the filters and of the page.
+    ''' </summary>
+    Function LogCommand(strSql)
+        Dim cmd
+        cmd = New MySqlConnector.MySqlCommand(CStr(strSql), conn)
+        cmd.Parameters.AddWithValue("@owner", owner)
+        cmd.Parameters.AddWithValue("@mtype", mtype)
+        cmd.Parameters.AddWithValue("@key", "%" & tkey & "%")
+        cmd.Parameters.AddWithValue("@skip", (CLng(page) - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        LogCommand = cmd
+    End Function
 End Class

@@ -10,8 +10,13 @@ Public Class _System_PayType
     Private SrvVarY As System.Web.HttpServerUtility
     Private SesVarY As System.Web.SessionState.HttpSessionState
 
+  ''' <summary>
+  ''' The kinds of the account log (HtmlShop_InOut.kind): StrInKind for what goes in, StrOutKind for
+  ''' what goes out.
+  ''' </summary>
   Public Sub HtmlShop_InitIncludeFiles()
-    
+    StrInKind = Split("管理员调整|银行汇款|在线支付|充值卡|订单退款|其它", "|")
+    StrOutKind = Split("管理员调整|提现|订单支付|扣款|其它", "|")
   End Sub
   Public Sub HtmlShop_UnloadIncludeFiles()
     

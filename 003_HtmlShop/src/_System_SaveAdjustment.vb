@@ -1263,4 +1263,83 @@ Public Property [StrOutKind]() As Object
     End Set
 End Property
 
+    ''' <summary>
+    ''' Adjusts the account of the member userid per HtmlShop_Action: Score or Point adds to the
+    ''' score or points (a negative amount takes off), In puts money into the deposit (of a kind of
+    ''' StrInKind), Out pays it out, Reduce takes it off (of a kind of StrOutKind). No account may go
+    ''' below 0. Each adjustment is written to the account log and told to the member as the
+    ''' automatic message MsgSet(7) sets. Without an action it shows the account and the forms.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k, amount, kind, remark
+        userid = Request("userid")
+        If Not IsNumeric(userid) Then userid = 0
+        OpenConn()
+        cmd = New MySqlConnector.MySqlCommand("SELECT username, email, Score, Point, Deposit FROM HtmlShop_User WHERE userid=@id", conn)
+        cmd.Parameters.AddWithValue("@id", CLng(userid))
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        If rs.Rows.Count = 0 Then CloseConn() : MessageError("会员不存在。")
+        username = rs.Rows(0)("username")
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        ScoreAmount = Request.Form("ScoreAmount") : ScoreShow = Request.Form("ScoreShow")
+        PointAmount = Request.Form("PointAmount") : PointShow = Request.Form("PointShow")
+        InAmount = Request.Form("InAmount") : InKind = Request.Form("InKind") : InShow = Request.Form("InShow")
+        OutAmount = Request.Form("OutAmount") : OutShow = Request.Form("OutShow")
+        ReduceAmount = Request.Form("ReduceAmount") : ReduceKind = Request.Form("ReduceKind") : ReduceShow = Request.Form("ReduceShow")
+        Select Case HtmlShop_Action
+            Case "Score" : t = 1 : amount = ScoreAmount : kind = 0 : remark = ScoreShow
+            Case "Point" : t = 2 : amount = PointAmount : kind = 0 : remark = PointShow
+            Case "In" : t = 0 : amount = InAmount : kind = InKind : remark = InShow
+            Case "Out" : t = 0 : amount = OutAmount : kind = 1 : remark = OutShow
+            Case "Reduce" : t = 0 : amount = ReduceAmount : kind = ReduceKind : remark = ReduceShow
+        End Select
+        If Not t Is Nothing Then
+            If Not IsNumeric(amount) OrElse (t = 0 And CDec(amount) <= 0) Then CloseConn() : MessageError("请填写正确的数量。")
+            amount = CDec(amount) * IIf(HtmlShop_Action = "Out" Or HtmlShop_Action = "Reduce", -1, 1)
+            k = Split("Deposit|Score|Point", "|")(t)
+            If rs.Rows(0)(k) + amount < 0 Then CloseConn() : MessageError("余额不足。")
+            cmd = New MySqlConnector.MySqlCommand(CStr("UPDATE HtmlShop_User SET " & k & "=" & k & "+@n WHERE userid=@id"), conn)
+            cmd.Parameters.AddWithValue("@n", amount)
+            cmd.Parameters.AddWithValue("@id", CLng(userid))
+            cmd.ExecuteNonQuery()
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_InOut (owner, mtype, InAmount, OutAmount, kind, remark) VALUES (@owner, @mtype, @in, @out, @kind, @remark)", conn)
+            cmd.Parameters.AddWithValue("@owner", username)
+            cmd.Parameters.AddWithValue("@mtype", t)
+            cmd.Parameters.AddWithValue("@in", IIf(amount > 0, amount, 0))
+            cmd.Parameters.AddWithValue("@out", IIf(amount < 0, -amount, 0))
+            cmd.Parameters.AddWithValue("@kind", CLng(kind))
+            cmd.Parameters.AddWithValue("@remark", "" & remark)
+            cmd.ExecuteNonQuery()
+            temp = Split("预存款|积分|点数", "|")(t) & " " & IIf(amount > 0, "+", "") & amount & "（" & IIf(amount > 0, StrInKind, StrOutKind)(CLng(kind)) & "） " & remark
+            If MsgSet(7, 0) = "1" Then ShopSendMsg(username, MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp, 0, AdminUserName)
+            If MsgSet(7, 3) = "1" And rs.Rows(0)("email") <> "" Then ShopSendEmail(CStr(rs.Rows(0)("email")), MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp)
+            CloseConn()
+            Response.Redirect("_System_SaveAdjustment.aspx?userid=" & CLng(userid))
+        End If
+        CloseConn()
+        k = rs.Rows(0)
+        Response.Write("<html><head><meta charset=""utf-8""><title>调整账户</title></head><body><h3>调整账户：" & Server.HtmlEncode(username) & "</h3>" & _
+            "<p>积分：" & k("Score") & " 点数：" & k("Point") & " 预存款：" & SP & k("Deposit") & " <a href=""_System_InOut.aspx?owner=" & Server.UrlEncode(username) & """>账户明细</a> <a href=""_System_UserOperational.aspx?userid=" & CLng(userid) & """>会员资料</a></p>" & _
+            AdjustForm("Score", "积分增减（减少填负数）", "ScoreAmount", "", "ScoreShow") & AdjustForm("Point", "点数增减（减少填负数）", "PointAmount", "", "PointShow") & _
+            AdjustForm("In", "预存款存入", "InAmount", KindSelect("InKind", StrInKind), "InShow") & AdjustForm("Out", "预存款提现", "OutAmount", "", "OutShow") & _
+            AdjustForm("Reduce", "预存款扣除", "ReduceAmount", KindSelect("ReduceKind", StrOutKind), "ReduceShow") & "</body></html>")
+    End Sub
+
+    ''' <summary>
+    ''' The form of one adjustment: its amount, its kind (strKind, a select or "") and its note.
+    ''' </summary>
+    Function AdjustForm(strAction, strTitle, strAmount, strKind, strShow)
+        AdjustForm = "<form method=""post"" action=""_System_SaveAdjustment.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""" & strAction & """><input type=""hidden"" name=""userid"" value=""" & CLng(userid) & """>" & _
+            strTitle & " <input name=""" & strAmount & """ size=""8""> " & strKind & " 说明 <input name=""" & strShow & """> <input type=""submit"" value=""确定""></form>"
+    End Function
+
+    Function KindSelect(strName, arrKind)
+        Dim k
+        KindSelect = "<select name=""" & strName & """>"
+        For k = 0 To UBound(arrKind)
+            KindSelect = KindSelect & "<option value=""" & k & """>" & arrKind(k) & "</option>"
+        Next
+        KindSelect = KindSelect & "</select>"
+    End Function
 End Class

@@ -2,7 +2,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.IO
 
-Partial Class _System_SaveMessage
+Partial Public Class _System_SaveMessage
 Inherits Page
 	''' <summary>
 	''' This holds Object, because it has no type. Page_Load sets it to this page, and it is then
@@ -218,10 +218,10 @@ End Property
   End Property
   Public Property [DEF_ElreLorWebKey]() As Object
   	Get
-  		Return ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_ElreLorWebKey]
+  		Return ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_QShopWebKey]
   	End Get
   	Set(ByVal Value As Object)
-  		ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_ElreLorWebKey] = Value
+  		ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.[DEF_QShopWebKey] = Value
   	End Set
   End Property
   Public Property [DEF_KeyID]() As Object
@@ -1312,4 +1312,42 @@ Public Function GetAuctionRec(ByRef intAid, ByRef intNum)
 End Function
 '//////////////////////////////////////////////////////////////
 
+	''' <summary>
+	''' Per HtmlShop_Action: Reply leaves the shop's reply to the message reviewid for its member,
+	''' Del deletes the messages selected in UserMessage, DelDays those older than theday days.
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		Dim cmd, reviewid, owner
+		HtmlShop_Action = Request.Form("HtmlShop_Action")
+		OpenConn()
+		Select Case HtmlShop_Action
+			Case "Reply"
+				reviewid = Request.Form("reviewid")
+				If Not IsNumeric(reviewid) Then reviewid = 0
+				owner = GetTabField("HtmlShop_Message", "WHERE id=" & CLng(reviewid), "owner")
+				If owner = "" Then CloseConn() : MessageError("消息不存在。")
+				If Trim(Request.Form("content")) = "" Then CloseConn() : MessageError("请填写回复内容。")
+				cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, reviewid, FromName) VALUES (@owner, 0, @title, @content, @reviewid, @from)", conn)
+				cmd.Parameters.AddWithValue("@owner", owner)
+				cmd.Parameters.AddWithValue("@title", "" & Request.Form("title"))
+				cmd.Parameters.AddWithValue("@content", "" & Request.Form("content"))
+				cmd.Parameters.AddWithValue("@reviewid", CLng(reviewid))
+				cmd.Parameters.AddWithValue("@from", AdminUserName)
+				cmd.ExecuteNonQuery()
+				CloseConn()
+				Response.Redirect("ReplyView.aspx?reviewid=" & CLng(reviewid))
+			Case "Del"
+				cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Message WHERE FIND_IN_SET(id, @ids)", conn)
+				cmd.Parameters.AddWithValue("@ids", "" & Request.Form("checkbox"))
+				cmd.ExecuteNonQuery()
+			Case "DelDays"
+				theday = Request.Form("theday")
+				If Not IsNumeric(theday) Then CloseConn() : MessageError("请填写天数。")
+				cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Message WHERE AddTime < NOW() - INTERVAL @days DAY", conn)
+				cmd.Parameters.AddWithValue("@days", CLng(theday))
+				cmd.ExecuteNonQuery()
+		End Select
+		CloseConn()
+		Response.Redirect("UserMessage.aspx")
+	End Sub
 End Class

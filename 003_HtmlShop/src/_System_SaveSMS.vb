@@ -881,4 +881,28 @@ Partial Public Class _System_SaveSMS
     Public Function ReplaceBadChar(ByRef strChar) As Object
         ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
+
+    ''' <summary>
+    ''' Leaves a site message (title, content) for the member owner, or, when owner is empty, for
+    ''' every member of the grade.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, n
+        If Trim(Request.Form("title")) = "" Or Trim(Request.Form("content")) = "" Then MessageError("请填写消息标题和内容。")
+        OpenConn()
+        If Trim(Request.Form("owner")) <> "" Then
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, FromName) SELECT username, 0, @title, @content, @from FROM HtmlShop_User WHERE username=@owner", conn)
+            cmd.Parameters.AddWithValue("@owner", Trim(Request.Form("owner")))
+        Else
+            cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, FromName) SELECT username, 0, @title, @content, @from FROM HtmlShop_User WHERE grade=@grade", conn)
+            cmd.Parameters.AddWithValue("@grade", CLng(Request.Form("grade")))
+        End If
+        cmd.Parameters.AddWithValue("@title", "" & Request.Form("title"))
+        cmd.Parameters.AddWithValue("@content", "" & Request.Form("content"))
+        cmd.Parameters.AddWithValue("@from", AdminUserName)
+        n = cmd.ExecuteNonQuery()
+        CloseConn()
+        If n = 0 Then MessageError("没有找到会员。")
+        ShowActionMsg("发送站内消息", "已发送 " & n & " 条站内消息。<br><a href=""UserMessage.aspx"">返回站内消息</a>")
+    End Sub
 End Class

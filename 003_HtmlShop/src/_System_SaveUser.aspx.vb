@@ -1106,4 +1106,32 @@ Public Sub HtmlShop_UnloadIncludeFiles()
         ASPX_System_MD5 = Nothing
 
 End Sub
+''' <summary>
+''' Per HtmlShop_Action: Save stores the details posted by _System_UserOperational (and the MD5 of a
+''' new password, if one was given); Del deletes the member.
+''' </summary>
+Public Sub HtmlShop_Page_Init()
+    Dim cmd, k
+    HtmlShop_Action = Request.Form("HtmlShop_Action")
+    userid = CLng(Request.Form("userid"))
+    OpenConn()
+    Select Case HtmlShop_Action
+        Case "Save"
+            cmd = New MySqlConnector.MySqlCommand(CStr("UPDATE HtmlShop_User SET RealName=@RealName, email=@email, UserIM=@UserIM, Dname=@Dname, Dprovince=@Dprovince, Dcity=@Dcity, Daddress=@Daddress, Dpostcode=@Dpostcode, Dtel=@Dtel, UserPrivate=@UserPrivate" & IIf(Request.Form("password") <> "", ", password=@password", "") & " WHERE userid=@id"), conn)
+            For Each k In Split("RealName,email,UserIM,Dname,Dprovince,Dcity,Daddress,Dpostcode,Dtel,UserPrivate", ",")
+                cmd.Parameters.AddWithValue("@" & k, "" & Request.Form(CStr(k)))
+            Next
+            cmd.Parameters.AddWithValue("@password", MD5(CStr(Request.Form("password"))))
+            cmd.Parameters.AddWithValue("@id", userid)
+            cmd.ExecuteNonQuery()
+            CloseConn()
+            Response.Redirect("_System_UserOperational.aspx?userid=" & userid)
+        Case "Del"
+            cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_User WHERE userid=@id", conn)
+            cmd.Parameters.AddWithValue("@id", userid)
+            cmd.ExecuteNonQuery()
+    End Select
+    CloseConn()
+    Response.Redirect("_System_User.aspx")
+End Sub
 End Class

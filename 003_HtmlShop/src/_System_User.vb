@@ -1027,4 +1027,76 @@ Partial Public Class _System_User
 		' this class.
 		Me.HtmlShop_Page_Init()
 	End Sub
+    ''' <summary>
+    ''' The member list: search by name, real name and e-mail, grade and VIP, in the order chosen,
+    ''' with paging; the selected members can be deleted or handed to _System_UserBat.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        OpenConn()
+        HtmlShop_Action = Request.Form("HtmlShop_Action")
+        checkbox = "" & Request.Form("checkbox")
+        If HtmlShop_Action = "Del" Then
+            cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_User WHERE FIND_IN_SET(userid, @ids)", conn)
+            cmd.Parameters.AddWithValue("@ids", checkbox)
+            cmd.ExecuteNonQuery()
+        End If
+        namekey = Trim(Request("namekey"))
+        realkey = Trim(Request("realkey"))
+        emailkey = Trim(Request("emailkey"))
+        grade = "" & Request("grade")
+        vipuser = Request("vipuser")
+        order = Request("order")
+        Select Case order
+            Case "Score", "Point", "Deposit" : field = order
+            Case Else : field = "userid"
+        End Select
+        CurrentPage = Request("page")
+        If Not IsNumeric(CurrentPage) Then CurrentPage = 1
+        If CurrentPage < 1 Then CurrentPage = 1
+        totalPut = CLng(UserCommand("SELECT COUNT(*) FROM HtmlShop_User u").ExecuteScalar())
+        rs = New System.Data.DataTable()
+        rs.Load(UserCommand("SELECT u.*, g.GradeName FROM HtmlShop_User u LEFT JOIN HtmlShop_Grade g ON g.id=u.grade", " ORDER BY u." & field & " DESC LIMIT @skip, @take").ExecuteReader())
+        Response.Write("<html><head><meta charset=""utf-8""><title>会员管理</title></head><body><h3>会员管理</h3>" & _
+            "<form method=""get"" action=""_System_User.aspx"">用户名 <input name=""namekey"" value=""" & Server.HtmlEncode(namekey) & """> 真实姓名 <input name=""realkey"" value=""" & Server.HtmlEncode(realkey) & """> E-mail <input name=""emailkey"" value=""" & Server.HtmlEncode(emailkey) & """> " & _
+            "<select name=""grade""><option value="""">全部等级</option>" & GradeOptions(grade) & "</select> <label><input type=""checkbox"" name=""vipuser"" value=""1""" & IIf(vipuser = "1", " checked", "") & ">VIP</label> " & _
+            "排序 <select name=""order""><option value="""">注册</option><option value=""Score""" & IIf(field = "Score", " selected", "") & ">积分</option><option value=""Point""" & IIf(field = "Point", " selected", "") & ">点数</option><option value=""Deposit""" & IIf(field = "Deposit", " selected", "") & ">预存款</option></select> <input type=""submit"" value=""搜索""></form>" & _
+            "<form method=""post"" action=""_System_User.aspx""><table border=""1""><tr><th>选择</th><th>用户名</th><th>真实姓名</th><th>E-mail</th><th>等级</th><th>VIP</th><th>积分</th><th>点数</th><th>预存款</th><th>注册时间</th><th>推荐的会员</th></tr>")
+        For Each k In rs.Rows
+            Response.Write("<tr><td><input type=""checkbox"" name=""checkbox"" value=""" & k("userid") & """></td><td><a href=""_System_UserOperational.aspx?userid=" & k("userid") & """>" & Server.HtmlEncode(k("username")) & "</a></td><td>" & Server.HtmlEncode(k("RealName")) & "</td><td>" & Server.HtmlEncode(k("email")) & "</td>" & _
+                "<td>" & Server.HtmlEncode(IIf(IsDBNull(k("GradeName")), GradeName(0), k("GradeName"))) & "</td><td>" & IIf(k("vipuser") = 1, "是", "") & "</td><td>" & k("Score") & "</td><td>" & k("Point") & "</td><td>" & SP & k("Deposit") & "</td><td>" & k("RegTime").ToString() & "</td><td><a href=""_System_UserComm.aspx?UserID=" & k("userid") & """>查看</a></td></tr>")
+        Next
+        CloseConn()
+        Response.Write("</table><button type=""submit"" name=""HtmlShop_Action"" value=""Del"">删除所选</button> <button type=""submit"" formaction=""_System_UserBat.aspx"">批量处理所选</button></form>")
+        Response.Write(ShowPage("_System_User.aspx", totalPut, MaxPerPage, True, True, "个会员") & "</body></html>")
+    End Sub
+
+    ''' <summary>
+    ''' strSql with the search's conditions and their values, then strTail.
+    ''' </summary>
+    Function UserCommand(strSql, Optional strTail = "")
+        Dim cmd
+        cmd = New MySqlConnector.MySqlCommand(CStr(strSql & " WHERE u.username LIKE @name AND u.RealName LIKE @real AND u.email LIKE @email" & IIf(IsNumeric(grade), " AND u.grade=@grade", "") & IIf(vipuser = "1", " AND u.vipuser=1", "") & strTail), conn)
+        cmd.Parameters.AddWithValue("@name", "%" & namekey & "%")
+        cmd.Parameters.AddWithValue("@real", "%" & realkey & "%")
+        cmd.Parameters.AddWithValue("@email", "%" & emailkey & "%")
+        cmd.Parameters.AddWithValue("@grade", grade)
+        cmd.Parameters.AddWithValue("@skip", (CLng(CurrentPage) - 1) * MaxPerPage)
+        cmd.Parameters.AddWithValue("@take", MaxPerPage)
+        UserCommand = cmd
+    End Function
+
+    ''' <summary>
+    ''' The grades as options: 0 the settings' grade, then the rows of HtmlShop_Grade.
+    ''' </summary>
+    Function GradeOptions(intSelected)
+        Dim cmd, k, rsGrade
+        cmd = New MySqlConnector.MySqlCommand("SELECT id, GradeName FROM HtmlShop_Grade ORDER BY id", conn)
+        rsGrade = New System.Data.DataTable()
+        rsGrade.Load(cmd.ExecuteReader())
+        GradeOptions = "<option value=""0""" & IIf("" & intSelected = "0", " selected", "") & ">" & GradeName(0) & "</option>"
+        For Each k In rsGrade.Rows
+            GradeOptions = GradeOptions & "<option value=""" & k("id") & """" & IIf(CStr(k("id")) = "" & intSelected, " selected", "") & ">" & Server.HtmlEncode(k("GradeName")) & "</option>"
+        Next
+    End Function
 End Class

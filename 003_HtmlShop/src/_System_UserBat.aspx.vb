@@ -1,4 +1,4 @@
-Partial Class _System_UserBat
+Partial Public Class _System_UserBat
     Inherits System.Web.UI.Page
     ''' <summary>
     ''' Because this is Shared, it is the one kind of member here that works without an instance and
@@ -970,4 +970,100 @@ Partial Class _System_UserBat
         ' start empty each time.
         HtmlShop_Page_Init()
     End Sub
+
+    ''' <summary>
+    ''' Batch work on the members selected in _System_User (their userids in "checkbox"): without an
+    ''' action it shows the forms; Grade sets their grade, Score and Point add to their score or
+    ''' points (with a line in the account log each), Msg leaves them a site message, Mail sends
+    ''' them an e-mail.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        UserBat = "" & Request.Form("checkbox")
+        If UserBat = "" Then MessageError("请先选择会员。")
+        t = Request.Form("HtmlShop_Action")
+        addscore = Request.Form("addscore")
+        addpoint = Request.Form("addpoint")
+        tempMsg = "" & Request.Form("tempMsg")
+        UserMsg = "" & Request.Form("UserMsg")
+        OpenConn()
+        Select Case t
+            Case "Grade"
+                cmd = New MySqlConnector.MySqlCommand("UPDATE HtmlShop_User SET grade=@grade WHERE FIND_IN_SET(userid, @ids)", conn)
+                cmd.Parameters.AddWithValue("@grade", CLng(Request.Form("grade")))
+                temp = "个会员的等级已修改。"
+            Case "Score", "Point"
+                i = IIf(t = "Score", addscore, addpoint)
+                If Not IsNumeric(i) Then CloseConn() : MessageError("请填写数量。")
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_InOut (owner, mtype, InAmount, OutAmount, kind, remark) SELECT username, @mtype, @in, @out, 0, '批量调整' FROM HtmlShop_User WHERE FIND_IN_SET(userid, @ids)", conn)
+                cmd.Parameters.AddWithValue("@mtype", IIf(t = "Score", 1, 2))
+                cmd.Parameters.AddWithValue("@in", IIf(CDec(i) > 0, CDec(i), 0))
+                cmd.Parameters.AddWithValue("@out", IIf(CDec(i) < 0, -CDec(i), 0))
+                cmd.Parameters.AddWithValue("@ids", UserBat)
+                cmd.ExecuteNonQuery()
+                cmd = New MySqlConnector.MySqlCommand(CStr("UPDATE HtmlShop_User SET " & t & "=" & t & "+@n WHERE FIND_IN_SET(userid, @ids)"), conn)
+                cmd.Parameters.AddWithValue("@n", CDec(i))
+                temp = "个会员的" & IIf(t = "Score", "积分", "点数") & "已增加 " & i & "。"
+            Case "Msg"
+                If tempMsg = "" Or UserMsg = "" Then CloseConn() : MessageError("请填写标题和内容。")
+                cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, FromName) SELECT username, 0, @title, @content, @from FROM HtmlShop_User WHERE FIND_IN_SET(userid, @ids)", conn)
+                cmd.Parameters.AddWithValue("@title", tempMsg)
+                cmd.Parameters.AddWithValue("@content", UserMsg)
+                cmd.Parameters.AddWithValue("@from", AdminUserName)
+                temp = "个会员已收到站内消息。"
+            Case "Mail"
+                If tempMsg = "" Or UserMsg = "" Then CloseConn() : MessageError("请填写标题和内容。")
+                cmd = New MySqlConnector.MySqlCommand("SELECT email FROM HtmlShop_User WHERE FIND_IN_SET(userid, @ids) AND email<>''", conn)
+                cmd.Parameters.AddWithValue("@ids", UserBat)
+                rs = New System.Data.DataTable()
+                rs.Load(cmd.ExecuteReader())
+                cmd = Nothing
+                temp = ""
+                i = 0
+                For Each k In rs.Rows
+                    Jmail(CStr(k("email")), tempMsg, UserMsg)
+                    If ASPX_System_EMail.errText = "" Then i = i + 1 Else temp = temp & "<br>" & Server.HtmlEncode(k("email")) & "：" & Server.HtmlEncode(ASPX_System_EMail.errText)
+                Next
+                temp = "已发送 " & i & " 封邮件。" & temp
+        End Select
+        If t <> "" Then
+            If Not cmd Is Nothing Then
+                cmd.Parameters.AddWithValue("@ids", UserBat)
+                temp = cmd.ExecuteNonQuery() & " " & temp
+            End If
+            CloseConn()
+            ShowActionMsg("批量处理", temp & "<br><a href=""_System_User.aspx"">返回会员管理</a>")
+            Exit Sub
+        End If
+        cmd = New MySqlConnector.MySqlCommand("SELECT username FROM HtmlShop_User WHERE FIND_IN_SET(userid, @ids)", conn)
+        cmd.Parameters.AddWithValue("@ids", UserBat)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        opGRD = GradeOptions()
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>批量处理会员</title></head><body><h3>批量处理会员</h3><p>所选会员：")
+        For Each k In rs.Rows
+            Response.Write(Server.HtmlEncode(k("username")) & " ")
+        Next
+        temp = "<form method=""post"" action=""_System_UserBat.aspx""><input type=""hidden"" name=""checkbox"" value=""" & Server.HtmlEncode(UserBat) & """>"
+        Response.Write("</p>" & temp & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Grade"">修改等级为 <select name=""grade"">" & opGRD & "</select> <input type=""submit"" value=""修改""></form>" & _
+            temp & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Score"">增加积分 <input name=""addscore"" size=""8""> <input type=""submit"" value=""增加""></form>" & _
+            temp & "<input type=""hidden"" name=""HtmlShop_Action"" value=""Point"">增加点数 <input name=""addpoint"" size=""8""> <input type=""submit"" value=""增加""></form>" & _
+            temp & "<p>标题 <input name=""tempMsg"" size=""50""></p><p><textarea name=""UserMsg"" rows=""5"" cols=""60""></textarea></p>" & _
+            "<p><button type=""submit"" name=""HtmlShop_Action"" value=""Msg"">发送站内消息</button> <button type=""submit"" name=""HtmlShop_Action"" value=""Mail"">发送邮件</button></p></form></body></html>")
+    End Sub
+
+    ''' <summary>
+    ''' The grades as options: 0 the settings' grade, then the rows of HtmlShop_Grade.
+    ''' </summary>
+    Function GradeOptions()
+        Dim cmd, k, rsGrade
+        cmd = New MySqlConnector.MySqlCommand("SELECT id, GradeName FROM HtmlShop_Grade ORDER BY id", conn)
+        rsGrade = New System.Data.DataTable()
+        rsGrade.Load(cmd.ExecuteReader())
+        GradeOptions = "<option value=""0"">" & GradeName(0) & "</option>"
+        For Each k In rsGrade.Rows
+            GradeOptions = GradeOptions & "<option value=""" & k("id") & """>" & Server.HtmlEncode(k("GradeName")) & "</option>"
+        Next
+    End Function
 End Class

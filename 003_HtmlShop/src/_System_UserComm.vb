@@ -1035,4 +1035,30 @@ Inherits System.Web.UI.Page
         ReplaceBadChar= ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
     End Function
 
+    ''' <summary>
+    ''' The members that the member UserID recommended (their Recommender), each with the orders
+    ''' they completed (state 4) and what these came to, and their points.
+    ''' </summary>
+    Public Sub HtmlShop_Page_Init()
+        Dim cmd, k
+        UserID = Request("UserID")
+        If Not IsNumeric(UserID) Then UserID = 0
+        OpenConn()
+        strUserName = GetTabField("HtmlShop_User", "WHERE userid=" & CLng(UserID), "username")
+        If strUserName = "" Then CloseConn() : MessageError("会员不存在。")
+        cmd = New MySqlConnector.MySqlCommand("SELECT u.userid, u.username, u.RegTime, u.Point, COUNT(o.id) AS n, IFNULL(SUM(o.PayAll), 0) AS PayAll FROM HtmlShop_User u LEFT JOIN HtmlShop_Order o ON o.username=u.username AND o.state=4 WHERE u.Recommender=@name GROUP BY u.userid, u.username, u.RegTime, u.Point ORDER BY u.userid", conn)
+        cmd.Parameters.AddWithValue("@name", strUserName)
+        rs = New System.Data.DataTable()
+        rs.Load(cmd.ExecuteReader())
+        CloseConn()
+        Response.Write("<html><head><meta charset=""utf-8""><title>推荐的会员</title></head><body><h3>" & Server.HtmlEncode(strUserName) & " 推荐的会员</h3><table border=""1""><tr><th>会员</th><th>注册时间</th><th>完成的订单</th><th>购物金额</th><th>点数</th></tr>")
+        tbuy = 0
+        tpoint = 0
+        For Each k In rs.Rows
+            Response.Write("<tr><td><a href=""_System_UserOperational.aspx?userid=" & k("userid") & """>" & Server.HtmlEncode(k("username")) & "</a></td><td>" & k("RegTime").ToString() & "</td><td>" & k("n") & "</td><td>" & SP & k("PayAll") & "</td><td>" & k("Point") & "</td></tr>")
+            tbuy = tbuy + k("PayAll")
+            tpoint = tpoint + k("Point")
+        Next
+        Response.Write("<tr><td colspan=""3"">合计 " & rs.Rows.Count & " 个会员</td><td>" & SP & tbuy & "</td><td>" & tpoint & "</td></tr></table></body></html>")
+    End Sub
 End Class

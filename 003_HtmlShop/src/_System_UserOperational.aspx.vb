@@ -864,4 +864,38 @@ Partial Public Class _System_UserOperational
 	Public Function ReplaceBadChar(ByRef strChar)
 		ReplaceBadChar = ASPX_System_CheckAdmin.ReplaceBadChar(strChar)
 	End Function
+
+	''' <summary>
+	''' One member's details in a form posting to _System_SaveUser: contact, delivery info and the
+	''' private notes, with the account shown and linked to its adjustment and log.
+	''' </summary>
+	Public Sub HtmlShop_Page_Init()
+		Dim cmd, k, n, contact
+		userid = Request("userid")
+		If Not IsNumeric(userid) Then userid = 0
+		OpenConn()
+		cmd = New MySqlConnector.MySqlCommand("SELECT * FROM HtmlShop_User WHERE userid=@id", conn)
+		cmd.Parameters.AddWithValue("@id", CLng(userid))
+		rs = New System.Data.DataTable()
+		rs.Load(cmd.ExecuteReader())
+		CloseConn()
+		If rs.Rows.Count = 0 Then MessageError("会员不存在。")
+		k = rs.Rows(0)
+		username = k("username")
+		contact = Split("RealName|真实姓名|email|E-mail|UserIM|聊天工具", "|")
+		UserDinfo = Split("Dname|收货人|Dprovince|省份|Dcity|城市|Daddress|地址|Dpostcode|邮编|Dtel|电话", "|")
+		Response.Write("<html><head><meta charset=""utf-8""><title>会员资料</title></head><body><h3>会员资料：" & Server.HtmlEncode(username) & "</h3>" & _
+			"<form method=""post"" action=""_System_SaveUser.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Save""><input type=""hidden"" name=""userid"" value=""" & k("userid") & """>" & _
+			"<p>注册时间：" & k("RegTime").ToString() & " 推荐人：" & Server.HtmlEncode(k("Recommender")) & "</p><h4>联系方式</h4><p>新密码 <input type=""password"" name=""password""> （不修改请留空）</p>")
+		For n = 0 To UBound(contact) Step 2
+			Response.Write("<p>" & contact(n + 1) & " <input name=""" & contact(n) & """ value=""" & Server.HtmlEncode(k(contact(n))) & """></p>")
+		Next
+		Response.Write("<h4>收货信息</h4>")
+		For n = 0 To UBound(UserDinfo) Step 2
+			Response.Write("<p>" & UserDinfo(n + 1) & " <input name=""" & UserDinfo(n) & """ value=""" & Server.HtmlEncode(k(UserDinfo(n))) & """></p>")
+		Next
+		UserAccount = "<p>积分：" & k("Score") & " 点数：" & k("Point") & " 预存款：" & SP & k("Deposit") & " <a href=""_System_SaveAdjustment.aspx?userid=" & k("userid") & """>调整账户</a> <a href=""_System_InOut.aspx?owner=" & Server.UrlEncode(username) & """>账户明细</a> <a href=""_System_UserComm.aspx?UserID=" & k("userid") & """>推荐的会员</a></p>"
+		Response.Write("<h4>账户</h4>" & UserAccount & "<h4>备注（仅管理员可见）</h4><p><textarea name=""UserPrivate"" rows=""4"" cols=""60"">" & Server.HtmlEncode(k("UserPrivate")) & "</textarea></p><p><input type=""submit"" value=""保存""></p></form>" & _
+			"<form method=""post"" action=""_System_SaveUser.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Del""><input type=""hidden"" name=""userid"" value=""" & k("userid") & """><input type=""submit"" value=""删除此会员""></form></body></html>")
+	End Sub
 End Class

@@ -38,7 +38,7 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员", "|")
+        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|_System_User.aspx|会员管理|GradeAdd.aspx|会员等级|_System_InOut.aspx|账户明细|UserMessage.aspx|站内消息|MessageSet.aspx|自动消息", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")
