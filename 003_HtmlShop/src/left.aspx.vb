@@ -38,7 +38,13 @@ Partial Public Class _System_Left
     ' The menu of the admin frame: a link to every admin page.
     Public Sub HtmlShop_Page_Init()
         Dim menu, k
-        menu = Split("_System_Main.aspx|管理首页|SuperUser.aspx|管理员|OrderEdit.aspx|订单管理|CouponList.Aspx|优惠券|_System_Coupon.aspx|生成优惠券|Category.aspx|商品分类|ASPXCode_ProductList.aspx|商品管理|ProductAdd.aspx|添加商品|_System_BrandAdd.aspx|品牌管理|_System_CardBat.aspx|点卡管理|__System_ChargeCard.aspx|充值卡管理|NewsList.aspx|新闻管理|_System_NewsAdd.aspx|添加新闻|_System_NewsCategoryEdit.aspx|新闻分类|_System_LinkList.aspx|友情链接|VoteList.Aspx|投票管理|_System_VoteAdd.aspx|添加投票|GuestBook.aspx|留言管理|Comments.Aspx|商品评论|_System_SaveOtherInformation.aspx|其它信息|AuctionList.aspx|拍卖管理|System_AuctionAdd.aspx|添加拍卖|UpdateAuction.aspx|结束到期拍卖|_System_Config.aspx|商城设置|shop_set.aspx|站点设置|_System_Methord.aspx|配送方式|Template.aspx|模板管理|_System_Html.aspx|生成静态页|System_GoogleSiteMap.aspx|网站地图|System_Backup.aspx|备份数据|_System_ProFile.aspx|会员资料|_System_User.aspx|会员管理|GradeAdd.aspx|会员等级|_System_InOut.aspx|账户明细|UserMessage.aspx|站内消息|MessageSet.aspx|自动消息", "|")
+        menu = Split("_System_Main.aspx|管理首页|" & _
+            "Category.aspx|商品分类|ASPXCode_ProductList.aspx|商品管理|ProductAdd.aspx|添加商品|_System_BrandAdd.aspx|品牌管理|_System_CardBat.aspx|点卡管理|__System_ChargeCard.aspx|充值卡管理|" & _
+            "OrderEdit.aspx|订单管理|CouponList.Aspx|优惠券|_System_Coupon.aspx|生成优惠券|" & _
+            "_System_User.aspx|会员管理|_System_ProFile.aspx|会员资料|GradeAdd.aspx|会员等级|_System_InOut.aspx|账户明细|UserMessage.aspx|站内消息|MessageSet.aspx|自动消息|" & _
+            "NewsList.aspx|新闻管理|_System_NewsAdd.aspx|添加新闻|_System_NewsCategoryEdit.aspx|新闻分类|_System_LinkList.aspx|友情链接|VoteList.Aspx|投票管理|_System_VoteAdd.aspx|添加投票|GuestBook.aspx|留言管理|Comments.Aspx|商品评论|_System_SaveOtherInformation.aspx|其它信息|" & _
+            "AuctionList.aspx|拍卖管理|System_AuctionAdd.aspx|添加拍卖|UpdateAuction.aspx|结束到期拍卖|" & _
+            "_System_Config.aspx|商城设置|shop_set.aspx|站点设置|_System_Methord.aspx|配送方式|Template.aspx|模板管理|_System_Html.aspx|生成静态页|System_GoogleSiteMap.aspx|网站地图|System_Backup.aspx|备份数据|SuperUser.aspx|管理员", "|")
         Response.Write("<html><head><meta charset=""utf-8""></head><body><ul>")
         For k = 0 To UBound(menu) Step 2
             Response.Write("<li><a href=""" & menu(k) & """ target=""main"">" & menu(k + 1) & "</a></li>")
