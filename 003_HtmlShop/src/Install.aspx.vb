@@ -248,16 +248,13 @@ Partial Public Class _Install
 
     Public ASPX_System_Version As _System_Version
     Public ASPX_System_MD5 As _System_MD5
-    ' The settings that Install writes to HtmlShop.config, in the order of the form.
-    Const SettingNames = "DEF_SQLserver,DEF_SQLdatabase,DEF_SQLusername,DEF_SQLpassword,weburl,HomePage,HTMLname,TemplateON,GradeName,PriceName,Magazine,Discount0,PriceNo0,PriceShow0,SP,epaymin,DepositOutMin,lookpage,looknewspage,PnoNews,ClassSeoFolder,ProductFolder,NewFolder,OtherHtmlName,NewProHtmlName,ClassSeoISPY,ClassSeoOK,LookPic,LookPicture,OtherPicw,OtherPich,EnableSiteManageCode,SiteManageCode,IsSqlDataBase,DEF_FSOname,DEF_ShopDatabase,DEF_QShopWebKey,DEF_KeyID,epay_key,epay_v_mid,alipay_key,alipay_email,alipay_yck,alipay_partner,HDFKcity,HDFKcityAll"
-
     ''' <summary>
     ''' The start of a new shop: a form for the site settings and the first administrator.
     ''' Posting it writes HtmlShop.config, creates the tables of App_Data/schema.sql and stores the
     ''' administrator with the MD5 of the password.
     ''' </summary>
     Public Sub HtmlShop_Page_Init()
-        Dim current, settingName, settingText, adminName, adminPassword, conn, cmd
+        Dim current, adminName, adminPassword, conn, cmd
         current = New _System_Const()
         current.HtmlShop_InitIncludeFiles()
         Response.Write("<html><head><meta charset=""utf-8""><title>安装 " & Str_Soft_Version & "</title></head><body><h3>安装 " & Str_Soft_Version & "</h3>")
@@ -267,11 +264,7 @@ Partial Public Class _Install
             If adminName = "" Or adminPassword = "" Then
                 Call New _System_Function().MessageError("请填写管理员名称和密码。")
             End If
-            settingText = ""
-            For Each settingName In Split(SettingNames, ",")
-                settingText = settingText & settingName & "=" & Replace(Replace(Request.Form(settingName), vbCr, ""), vbLf, "") & vbLf
-            Next
-            System.IO.File.WriteAllText(Server.MapPath("~/HtmlShop.config"), settingText, New System.Text.UTF8Encoding(False))
+            current.SaveSettings(Request.Form)
             conn = New MySqlConnector.MySqlConnection("Server=" & Request.Form("DEF_SQLserver") & ";Database=" & Request.Form("DEF_SQLdatabase") & ";User ID=" & Request.Form("DEF_SQLusername") & ";Password=" & Request.Form("DEF_SQLpassword") & ";CharSet=utf8mb4")
             conn.Open()
             cmd = New MySqlConnector.MySqlCommand(System.IO.File.ReadAllText(Server.MapPath("~/App_Data/schema.sql")), conn)
@@ -284,12 +277,7 @@ Partial Public Class _Install
             Response.Write("<p class=""msg"">安装完成。<a href=""_System_CheckLogin.aspx"">管理员登录</a></p></body></html>")
             Exit Sub
         End If
-        Response.Write("<form method=""post"" action=""Install.aspx""><input type=""hidden"" name=""Action"" value=""Install""><table>")
-        For Each settingName In Split(SettingNames, ",")
-            settingText = CallByName(current, settingName, CallType.Get)
-            If IsArray(settingText) Then settingText = Join(settingText, "|")
-            Response.Write("<tr><td>" & settingName & "</td><td><input name=""" & settingName & """ value=""" & Server.HtmlEncode(settingText) & """ size=""40""></td></tr>")
-        Next
+        Response.Write("<form method=""post"" action=""Install.aspx""><input type=""hidden"" name=""Action"" value=""Install""><table>" & current.SettingsRows())
         Response.Write("<tr><td>管理员</td><td><input name=""AdminName""></td></tr><tr><td>密码</td><td><input type=""password"" name=""AdminPassword""></td></tr>" & _
             "</table><p><input type=""submit"" value=""安装""></p></form></body></html>")
     End Sub

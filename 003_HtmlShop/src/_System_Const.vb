@@ -153,6 +153,36 @@ Public Class _System_Const
 
     Public Sub HtmlShop_UnloadIncludeFiles()
     End Sub
+
+    ''' <summary>
+    ''' The settings that HtmlShop.config holds, in the order Install and shop_set write them.
+    ''' </summary>
+    Public Const SettingNames = "DEF_SQLserver,DEF_SQLdatabase,DEF_SQLusername,DEF_SQLpassword,weburl,HomePage,HTMLname,TemplateON,GradeName,PriceName,Magazine,Discount0,PriceNo0,PriceShow0,SP,epaymin,DepositOutMin,lookpage,looknewspage,PnoNews,ClassSeoFolder,ProductFolder,NewFolder,OtherHtmlName,NewProHtmlName,ClassSeoISPY,ClassSeoOK,LookPic,LookPicture,OtherPicw,OtherPich,EnableSiteManageCode,SiteManageCode,IsSqlDataBase,DEF_FSOname,DEF_ShopDatabase,DEF_QShopWebKey,DEF_KeyID,epay_key,epay_v_mid,alipay_key,alipay_email,alipay_yck,alipay_partner,HDFKcity,HDFKcityAll"
+
+    ''' <summary>
+    ''' Writes HtmlShop.config from values (a posted form), one "Name=Value" line each.
+    ''' </summary>
+    Public Sub SaveSettings(ByVal values)
+        Dim settingName, settingText
+        settingText = ""
+        For Each settingName In Split(SettingNames, ",")
+            settingText = settingText & settingName & "=" & Replace(Replace(values(settingName), vbCr, ""), vbLf, "") & vbLf
+        Next
+        System.IO.File.WriteAllText(CurrentServer.MapPath("~/HtmlShop.config"), settingText, New System.Text.UTF8Encoding(False))
+    End Sub
+
+    ''' <summary>
+    ''' The form rows of the settings with their present values (lists joined by "|").
+    ''' </summary>
+    Public Function SettingsRows()
+        Dim settingName, settingText
+        SettingsRows = ""
+        For Each settingName In Split(SettingNames, ",")
+            settingText = CallByName(Me, settingName, CallType.Get)
+            If IsArray(settingText) Then settingText = Join(settingText, "|")
+            SettingsRows = SettingsRows & "<tr><td>" & settingName & "</td><td><input name=""" & settingName & """ value=""" & CurrentServer.HtmlEncode(settingText) & """ size=""40""></td></tr>"
+        Next
+    End Function
     ''' <summary>
     ''' Build only while a request is running. Outside one, HttpContext.Current is Nothing and the
     ''' first line throws NullReferenceException.

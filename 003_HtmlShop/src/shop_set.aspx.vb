@@ -1090,32 +1090,17 @@ Partial Public Class _System_SetSite
     End Sub
 
     ''' <summary>
-    ''' The keys of the settings file, in the order Install writes them.
-    ''' </summary>
-    Const SettingNames = "DEF_SQLserver,DEF_SQLdatabase,DEF_SQLusername,DEF_SQLpassword,weburl,HomePage,HTMLname,TemplateON,GradeName,PriceName,Magazine,Discount0,PriceNo0,PriceShow0,SP,epaymin,DepositOutMin,lookpage,looknewspage,PnoNews,ClassSeoFolder,ProductFolder,NewFolder,OtherHtmlName,NewProHtmlName,ClassSeoISPY,ClassSeoOK,LookPic,LookPicture,OtherPicw,OtherPich,EnableSiteManageCode,SiteManageCode,IsSqlDataBase,DEF_FSOname,DEF_ShopDatabase,DEF_QShopWebKey,DEF_KeyID,epay_key,epay_v_mid,alipay_key,alipay_email,alipay_yck,alipay_partner,HDFKcity,HDFKcityAll"
-
-    ''' <summary>
     ''' The site settings form. Saving writes HtmlShop.config as Install does: one Name=Value line
     ''' a setting (GradeName, PriceName and Magazine with their entries joined by "|"), UTF-8.
     ''' </summary>
     Public Sub HtmlShop_Page_Init()
-        Dim settingName, settingText
         Response.Write("<html><head><meta charset=""utf-8""><title>站点设置</title></head><body><h3>站点设置</h3>")
         If Request.Form("Action") = "Save" Then
-            settingText = ""
-            For Each settingName In Split(SettingNames, ",")
-                settingText = settingText & settingName & "=" & Replace(Replace(Request.Form(settingName), vbCr, ""), vbLf, "") & vbLf
-            Next
-            System.IO.File.WriteAllText(Server.MapPath("~/HtmlShop.config"), settingText, New System.Text.UTF8Encoding(False))
+            ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.SaveSettings(Request.Form)
             ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.HtmlShop_InitIncludeFiles()
             Response.Write("<p class=""msg"">站点设置已保存。</p>")
         End If
-        Response.Write("<form method=""post"" action=""shop_set.aspx""><input type=""hidden"" name=""Action"" value=""Save""><table>")
-        For Each settingName In Split(SettingNames, ",")
-            settingText = CallByName(ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const, settingName, CallType.Get)
-            If IsArray(settingText) Then settingText = Join(settingText, "|")
-            Response.Write("<tr><td>" & settingName & "</td><td><input name=""" & settingName & """ value=""" & Server.HtmlEncode(settingText) & """ size=""40""></td></tr>")
-        Next
+        Response.Write("<form method=""post"" action=""shop_set.aspx""><input type=""hidden"" name=""Action"" value=""Save""><table>" & ASPX_System_Conn.ASPX_System_Function.ASPX_System_Const.SettingsRows())
         Response.Write("</table><p><input type=""submit"" value=""保存""></p></form></body></html>")
     End Sub
 
