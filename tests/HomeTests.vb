@@ -18,7 +18,7 @@ Public Class HomeTests
     Public Sub OrdersSentLongAgoAreConfirmedAndTheRecommenderEarnsPoints()
         Dim site = AdminTests.LoggedIn()
         Dim tag = "h" & DateTime.Now.Ticks Mod 100000000
-        Db.Exec("INSERT INTO HtmlShop_Config (Name, Value) VALUES ('OtherSet', '7'), ('RecScore', '10') ON DUPLICATE KEY UPDATE Value=VALUES(Value)")
+        Db.Exec("INSERT INTO HtmlShop_Config (Name, Value) VALUES ('OtherSet', '7'), ('RecScore', '10'), ('MsgSet5', '1|||{$UserName}，订单已完成||||||') ON DUPLICATE KEY UPDATE Value=VALUES(Value)")
         Db.Exec("INSERT INTO HtmlShop_User (username, Point) VALUES (@p0, 0)", tag & "r")
         Db.Exec("INSERT INTO HtmlShop_User (username, Recommender) VALUES (@p0, @p1)", tag & "b", tag & "r")
         Dim pro = Db.Exec("INSERT INTO HtmlShop_Product (ProName, ProNo, Score) VALUES ('home', @p0, 5)", tag)
@@ -30,11 +30,12 @@ Public Class HomeTests
             Assert.Equal(3, CInt(Db.Exec("SELECT state FROM HtmlShop_Order WHERE sid=@p0", tag & "new")))
             Assert.Equal(10, CInt(Db.Exec("SELECT Score FROM HtmlShop_User WHERE username=@p0", tag & "b")))
             Assert.Equal(20, CInt(Db.Exec("SELECT Point FROM HtmlShop_User WHERE username=@p0", tag & "r")))
+            Assert.Equal(tag & "b，订单已完成", Db.Exec("SELECT title FROM HtmlShop_Message WHERE owner=@p0", tag & "b"))
             ' The award is given once.
             site.GetPage("/_System_First.aspx")
             Assert.Equal(20, CInt(Db.Exec("SELECT Point FROM HtmlShop_User WHERE username=@p0", tag & "r")))
         Finally
-            Db.Exec("DELETE FROM HtmlShop_Config WHERE Name IN ('OtherSet', 'RecScore')")
+            Db.Exec("DELETE FROM HtmlShop_Config WHERE Name IN ('OtherSet', 'RecScore', 'MsgSet5')")
         End Try
     End Sub
 End Class

@@ -96,11 +96,17 @@ Public Class MemberTests
         Dim id = CStr(Db.Exec("INSERT INTO HtmlShop_Message (owner, mtype, title, content) VALUES (@p0, 1, @p1, @p2)", name, "发货时间", "什么时候发货？"))
         Assert.Contains("ReplyMessage.aspx?reviewid=" & id, site.GetPage("/UserMessage.aspx?owner=" & name))
         Assert.Contains("什么时候发货？", site.GetPage("/ReplyMessage.aspx?reviewid=" & id))
-        Dim view = site.Post("/_System_SaveMessage.aspx", "HtmlShop_Action", "Reply", "reviewid", id, "title", "回复：发货时间", "content", "明天发货。")
-        Assert.Equal("/ReplyView.aspx", site.LastUrl)
-        Assert.Contains("什么时候发货？", view)
-        Assert.Contains("明天发货。", view)
-        Assert.Equal(name, Db.Exec("SELECT owner FROM HtmlShop_Message WHERE reviewid=@p0", id))
+        Db.Exec("INSERT INTO HtmlShop_Config (Name, Value) VALUES ('MsgSet9', '1|||{$UserName}，您的留言有回复||||||') ON DUPLICATE KEY UPDATE Value=VALUES(Value)")
+        Try
+            Dim view = site.Post("/ReplyMessage.aspx", "HtmlShop_Action", "Reply", "reviewid", id, "title", "回复：发货时间", "content", "明天发货。")
+            Assert.Equal("/ReplyView.aspx", site.LastUrl)
+            Assert.Contains("什么时候发货？", view)
+            Assert.Contains("明天发货。", view)
+            Assert.Equal(name, Db.Exec("SELECT owner FROM HtmlShop_Message WHERE reviewid=@p0", id))
+            Assert.Equal(1L, CLng(Db.Exec("SELECT COUNT(*) FROM HtmlShop_Message WHERE owner=@p0 AND title=@p1", name, name & "，您的留言有回复")))
+        Finally
+            Db.Exec("DELETE FROM HtmlShop_Config WHERE Name='MsgSet9'")
+        End Try
     End Sub
 
     <Fact>

@@ -86,6 +86,51 @@ Public Class OrderTests
     End Sub
 
     <Fact>
+    Public Sub AnOrderEventSendsItsMessageAndMailOnlyWhenSwitchedOn()
+        Dim site = AdminTests.LoggedIn()
+        Dim user = Member(0)
+        Db.Exec("UPDATE HtmlShop_User SET email=@p1 WHERE username=@p0", user, user & "@example.com")
+        Dim mail = IO.Path.Combine(IO.Path.GetTempPath(), Unique("mail"))
+        Db.Exec("INSERT INTO HtmlShop_Config (Name, Value) VALUES ('MailSMTP', @p0), ('MsgSet3', '1|||{$UserName}，订单已付款|||谢谢。|||1'), ('MsgSet4', '0|||订单已发货|||请查收。|||1') ON DUPLICATE KEY UPDATE Value=VALUES(Value)", mail)
+        Try
+            Dim sid = Order(user, 1, 0, "Pen", 1, 5, 0, 0)
+            site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "2")
+            Assert.Equal(user & "，订单已付款", Db.Exec("SELECT title FROM HtmlShop_Message WHERE owner=@p0", user))
+            Assert.Contains("订单 " & sid, CStr(Db.Exec("SELECT content FROM HtmlShop_Message WHERE owner=@p0", user)))
+            Assert.Contains(user & "@example.com", IO.File.ReadAllText(Assert.Single(IO.Directory.GetFiles(mail))))
+            ' 订单发货 is off: its mail flag alone sends nothing.
+            site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "3")
+            Assert.Equal(1L, CLng(Db.Exec("SELECT COUNT(*) FROM HtmlShop_Message WHERE owner=@p0", user)))
+            Assert.Single(IO.Directory.GetFiles(mail))
+        Finally
+            Db.Exec("DELETE FROM HtmlShop_Config WHERE Name IN ('MailSMTP', 'MsgSet3', 'MsgSet4')")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GoodsCountAsSoldOnlyWhenTheOrderBecomesDone()
+        Dim site = AdminTests.LoggedIn()
+        Dim proId = Product(Unique("Desk"), 10, 0)
+        Dim sid = Order(Member(0), 3, proId, "Desk", 2, 50, 0, 0)
+        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
+        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
+        Assert.Equal(2, CInt(Db.Exec("SELECT Sold FROM HtmlShop_Product WHERE pro_id=@p0", proId)))
+    End Sub
+
+    <Fact>
+    Public Sub GoodsSentBackEarnNoScore()
+        Dim site = AdminTests.LoggedIn()
+        Dim user = Member(0)
+        Dim kept = Product(Unique("Kept"), 10, 0), back = Product(Unique("Back"), 10, 0)
+        Db.Exec("UPDATE HtmlShop_Product SET Score=5 WHERE pro_id IN (@p0, @p1)", kept, back)
+        Dim sid = Order(user, 4, kept, "Kept", 1, 10, 0, 0)
+        Dim line = Db.Exec("INSERT INTO HtmlShop_OrderGoods (sid, ProID, ProNo, ProName, ProNum, YourPrice) VALUES (@p0, @p1, 'P2', 'Back', 2, 10)", sid, back)
+        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "Drawback", "goods", CStr(line))
+        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "Award", "addscore", "0", "RecPoint", "0")
+        Assert.Equal(5, CInt(Db.Exec("SELECT Score FROM HtmlShop_User WHERE username=@p0", user)))
+    End Sub
+
+    <Fact>
     Public Sub ACardOrderGetsUnsoldCards()
         Dim site = AdminTests.LoggedIn()
         Dim proId = Product(Unique("Card"), 3, 1)

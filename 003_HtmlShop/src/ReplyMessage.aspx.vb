@@ -1401,8 +1401,9 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
 End Sub
 
 ''' <summary>
-''' The member message reviewid and the form of the shop's reply to it, posting to
-''' _System_SaveMessage.
+''' The member message reviewid and the form of the shop's reply to it. Posted (HtmlShop_Action
+''' Reply), it leaves the reply for the message's member, tells the member with the automatic
+''' message MsgSet(9) (留言回复) and goes to ReplyView.
 ''' </summary>
 Public Sub HtmlShop_Page_Init()
     Dim cmd, k
@@ -1413,11 +1414,30 @@ Public Sub HtmlShop_Page_Init()
     cmd.Parameters.AddWithValue("@id", CLng(reviewid))
     rs = New System.Data.DataTable()
     rs.Load(cmd.ExecuteReader())
-    CloseConn()
-    If rs.Rows.Count = 0 Then MessageError("消息不存在。")
+    If rs.Rows.Count = 0 Then CloseConn() : MessageError("消息不存在。")
     k = rs.Rows(0)
+    HtmlShop_Action = Request.Form("HtmlShop_Action")
+    If HtmlShop_Action = "Reply" Then
+        If Trim(Request.Form("content")) = "" Then CloseConn() : MessageError("请填写回复内容。")
+        cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, reviewid, FromName) VALUES (@owner, 0, @title, @content, @reviewid, @from)", conn)
+        cmd.Parameters.AddWithValue("@owner", k("owner"))
+        cmd.Parameters.AddWithValue("@title", "" & Request.Form("title"))
+        cmd.Parameters.AddWithValue("@content", "" & Request.Form("content"))
+        cmd.Parameters.AddWithValue("@reviewid", CLng(reviewid))
+        cmd.Parameters.AddWithValue("@from", AdminUserName)
+        cmd.ExecuteNonQuery()
+        If MsgSet(9, 0) = "1" Then
+            temp = MsgReplaceGlobal(MsgSet(9, 2), k("owner")) & vbCrLf & Request.Form("content")
+            ShopSendMsg(k("owner"), MsgReplaceGlobal(MsgSet(9, 1), k("owner")), temp, 0, AdminUserName)
+            t = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(k("owner")) & "'", "email")
+            If MsgSet(9, 3) = "1" And t <> "" Then ShopSendEmail(t, MsgReplaceGlobal(MsgSet(9, 1), k("owner")), temp)
+        End If
+        CloseConn()
+        Response.Redirect("ReplyView.aspx?reviewid=" & CLng(reviewid))
+    End If
+    CloseConn()
     Response.Write("<html><head><meta charset=""utf-8""><title>回复消息</title></head><body><h3>回复消息</h3><p>" & Server.HtmlEncode(k("owner")) & " " & k("AddTime").ToString() & "：<b>" & Server.HtmlEncode(k("title")) & "</b></p><p>" & HTMLEncode2(k("content")) & "</p>" & _
-        "<form method=""post"" action=""_System_SaveMessage.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Reply""><input type=""hidden"" name=""reviewid"" value=""" & CLng(reviewid) & """>" & _
+        "<form method=""post"" action=""ReplyMessage.aspx""><input type=""hidden"" name=""HtmlShop_Action"" value=""Reply""><input type=""hidden"" name=""reviewid"" value=""" & CLng(reviewid) & """>" & _
         "<p>标题 <input name=""title"" size=""50"" value=""" & Server.HtmlEncode("回复：" & k("title")) & """></p><p><textarea name=""content"" rows=""6"" cols=""60""></textarea></p><p><input type=""submit"" value=""回复""></p></form></body></html>")
 End Sub
 End Class 

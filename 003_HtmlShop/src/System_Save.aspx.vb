@@ -1219,6 +1219,7 @@ Partial Public Class _System_Save
   ''' products get their cards), Award (score to the member, points to who brought the buyer),
   ''' Drawback (the goods lines chosen), Cancel, and Msg (a site message to the member, and an
   ''' e-mail where asked). PayAll becomes SumPay + dfee + adjust and the action goes in the log.
+  ''' A state from 已确认 to 已取消 is told to the member as the automatic message MsgSet(state + 1).
   ''' </summary>
   Public Sub HtmlShop_Page_Init()
     HtmlShop_Action = Request.Form("HtmlShop_Action")
@@ -1235,7 +1236,7 @@ Partial Public Class _System_Save
       Case "State"
         state = Val(Request.Form("state"))
         temp = "state=@state" & IIf(state = 3, ", SendTime=NOW()", "") & IIf(state = 4, ", DoneTime=NOW()", "")
-        If state = 4 Then UpdateOrderSold(sid)
+        If state = 4 And rs.Rows(0)("state") <> 4 Then UpdateOrderSold(sid)
         t = "状态改为 " & Split("新订单|已确认|已付款|已发货|已完成|已取消|已退货", "|")(state)
       Case "Delivery"
         dway = Val(Request.Form("dway")) : dfee = Val(Request.Form("dfee"))
@@ -1270,6 +1271,7 @@ Partial Public Class _System_Save
         t = "退货 " & FormatNumber(msg, 2)
       Case "Cancel"
         OrderCancel("", sid)
+        state = 5
         t = "取消订单"
       Case "Msg"
         msg1 = Request.Form("msg1") : msg2 = MsgReplaceGlobal(CStr(Request.Form("msg2")), username) : msg3 = Request.Form("msg3")
@@ -1295,6 +1297,13 @@ Partial Public Class _System_Save
     End If
     PayAll = rs.Rows(0)("SumPay") + dfee + adjust
     UPorderPayAll(sid, PayAll, 0, 0, AdminUserName & " " & t)
+    i = state + 1
+    If (HtmlShop_Action = "State" Or HtmlShop_Action = "Cancel") And i >= 2 And i <= 6 AndAlso MsgSet(i, 0) = "1" Then
+      msg2 = MsgReplaceGlobal(MsgSet(i, 2), username) & vbCrLf & "订单 " & sid
+      ShopSendMsg(username, MsgReplaceGlobal(MsgSet(i, 1), username), msg2, 0, AdminUserName)
+      msg = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "email")
+      If MsgSet(i, 3) = "1" And msg <> "" Then ShopSendEmail(msg, MsgReplaceGlobal(MsgSet(i, 1), username), msg2)
+    End If
     CloseConn()
     Response.Redirect("ViewOrder.aspx?sid=" & Server.UrlEncode(sid))
   End Sub

@@ -1320,7 +1320,8 @@ Partial Public Class _System_First
     ''' number the shop setting OtherSet starts with; 0 or none leaves orders alone), giving each
     ''' order its award: the buyer's score, and to the member who brought the buyer RecPoint
     ''' points, RecPointAG (the shop setting RecScore) percent of what the order came to. Then it
-    ''' shows the counts of the shop's records.
+    ''' tells each buyer with the automatic message MsgSet(5) (订单完成), and shows the counts of the
+    ''' shop's records.
     ''' </summary>
     Public Sub HtmlShop_Page_Init()
         Dim row, names, k
@@ -1328,7 +1329,7 @@ Partial Public Class _System_First
         Response.Write("<html><head><meta charset=""utf-8""><title>管理首页</title></head><body><h3>管理首页</h3>")
         OverDays = Val(OtherSet)
         If OverDays > 0 Then
-            m_SQL = New MySqlConnector.MySqlCommand("SELECT o.sid, o.username, o.PayAll, o.AwardSet, IF(o.POPer<>'', o.POPer, IFNULL(u.Recommender, '')) AS Recommender, IFNULL(r.GradeName, '') AS RecGroupName, " & _
+            m_SQL = New MySqlConnector.MySqlCommand("SELECT o.sid, o.username, IFNULL(u.email, '') AS email, o.PayAll, o.AwardSet, IF(o.POPer<>'', o.POPer, IFNULL(u.Recommender, '')) AS Recommender, IFNULL(r.GradeName, '') AS RecGroupName, " & _
                 "(SELECT GROUP_CONCAT(g.id) FROM HtmlShop_OrderGoods g WHERE g.sid=o.sid) AS goods FROM HtmlShop_Order o LEFT JOIN HtmlShop_User u ON u.username=o.username " & _
                 "LEFT JOIN HtmlShop_User ru ON ru.username=IF(o.POPer<>'', o.POPer, u.Recommender) LEFT JOIN HtmlShop_Grade r ON r.id=ru.grade " & _
                 "WHERE o.state=3 AND o.SendTime < NOW() - INTERVAL @days DAY", conn)
@@ -1341,6 +1342,10 @@ Partial Public Class _System_First
                 Recommender = row("Recommender") : RecGroupName = row("RecGroupName")
                 RecPoint = Int(PayAll * RecPointAG / 100)
                 If OrderSorePOP() And Recommender <> "" Then Response.Write("<p>订单 " & row("sid") & "：推荐人 " & Server.HtmlEncode(Recommender) & IIf(RecGroupName <> "", "（" & Server.HtmlEncode(RecGroupName) & "）", "") & " 得 " & RecPoint & " 点。</p>")
+                If MsgSet(5, 0) = "1" Then
+                    ShopSendMsg(username, MsgReplaceGlobal(MsgSet(5, 1), username), MsgReplaceGlobal(MsgSet(5, 2), username) & vbCrLf & "订单 " & row("sid"), 0, AdminUserName)
+                    If MsgSet(5, 3) = "1" And row("email") <> "" Then ShopSendEmail(CStr(row("email")), MsgReplaceGlobal(MsgSet(5, 1), username), MsgReplaceGlobal(MsgSet(5, 2), username) & vbCrLf & "订单 " & row("sid"))
+                End If
             Next
             ACnum = AutoConfirm(OverDays)
             Response.Write("<p class=""msg"">已自动确认 " & ACnum & " 个发货超过 " & OverDays & " 天的订单。</p>")

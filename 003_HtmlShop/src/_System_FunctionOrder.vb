@@ -78,14 +78,14 @@ Public Class _System_FunctionOrder
   ''' <summary>
   ''' The award of an order, given once, from the host page's fields: goods (the ids of the order's
   ''' goods lines, separated by commas), username, AwardSet, Recommender and RecPoint. The buyer
-  ''' gets the Score of the products times their counts, and the Recommender (where there is one)
+  ''' gets the Score of the products times their counts (lines sent back earn nothing), and the Recommender (where there is one)
   ''' RecPoint points. False when the order was awarded before.
   ''' </summary>
   Public Function OrderSorePOP()
     Dim cmd, rs
     OrderSorePOP = False
     If HtmlShop_Host_Class_Object.AwardSet = 1 Then Exit Function
-    cmd = New MySqlConnector.MySqlCommand("SELECT g.sid, SUM(IFNULL(p.Score, 0) * g.ProNum) AS score FROM HtmlShop_OrderGoods g LEFT JOIN HtmlShop_Product p ON p.pro_id=g.ProID WHERE FIND_IN_SET(g.id, @ids) GROUP BY g.sid", HtmlShop_Host_Class_Object.conn)
+    cmd = New MySqlConnector.MySqlCommand("SELECT g.sid, SUM(IF(g.ProDrawBack=0, IFNULL(p.Score, 0) * g.ProNum, 0)) AS score FROM HtmlShop_OrderGoods g LEFT JOIN HtmlShop_Product p ON p.pro_id=g.ProID WHERE FIND_IN_SET(g.id, @ids) GROUP BY g.sid", HtmlShop_Host_Class_Object.conn)
     cmd.Parameters.AddWithValue("@ids", Replace(HtmlShop_Host_Class_Object.goods, " ", ""))
     rs = New System.Data.DataTable()
     rs.Load(cmd.ExecuteReader())

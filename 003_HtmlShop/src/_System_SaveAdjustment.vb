@@ -1313,7 +1313,7 @@ End Property
             cmd.ExecuteNonQuery()
             temp = Split("预存款|积分|点数", "|")(t) & " " & IIf(amount > 0, "+", "") & amount & "（" & IIf(amount > 0, StrInKind, StrOutKind)(CLng(kind)) & "） " & remark
             If MsgSet(7, 0) = "1" Then ShopSendMsg(username, MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp, 0, AdminUserName)
-            If MsgSet(7, 3) = "1" And rs.Rows(0)("email") <> "" Then ShopSendEmail(CStr(rs.Rows(0)("email")), MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp)
+            If MsgSet(7, 0) = "1" And MsgSet(7, 3) = "1" And rs.Rows(0)("email") <> "" Then ShopSendEmail(CStr(rs.Rows(0)("email")), MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp)
             CloseConn()
             Response.Redirect("_System_SaveAdjustment.aspx?userid=" & CLng(userid))
         End If

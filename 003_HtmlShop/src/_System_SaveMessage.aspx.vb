@@ -1313,29 +1313,14 @@ End Function
 '//////////////////////////////////////////////////////////////
 
 	''' <summary>
-	''' Per HtmlShop_Action: Reply leaves the shop's reply to the message reviewid for its member,
-	''' Del deletes the messages selected in UserMessage, DelDays those older than theday days.
+	''' Per HtmlShop_Action: Del deletes the messages selected in UserMessage, DelDays those older
+	''' than theday days.
 	''' </summary>
 	Public Sub HtmlShop_Page_Init()
-		Dim cmd, reviewid, owner
+		Dim cmd
 		HtmlShop_Action = Request.Form("HtmlShop_Action")
 		OpenConn()
 		Select Case HtmlShop_Action
-			Case "Reply"
-				reviewid = Request.Form("reviewid")
-				If Not IsNumeric(reviewid) Then reviewid = 0
-				owner = GetTabField("HtmlShop_Message", "WHERE id=" & CLng(reviewid), "owner")
-				If owner = "" Then CloseConn() : MessageError("消息不存在。")
-				If Trim(Request.Form("content")) = "" Then CloseConn() : MessageError("请填写回复内容。")
-				cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Message (owner, mtype, title, content, reviewid, FromName) VALUES (@owner, 0, @title, @content, @reviewid, @from)", conn)
-				cmd.Parameters.AddWithValue("@owner", owner)
-				cmd.Parameters.AddWithValue("@title", "" & Request.Form("title"))
-				cmd.Parameters.AddWithValue("@content", "" & Request.Form("content"))
-				cmd.Parameters.AddWithValue("@reviewid", CLng(reviewid))
-				cmd.Parameters.AddWithValue("@from", AdminUserName)
-				cmd.ExecuteNonQuery()
-				CloseConn()
-				Response.Redirect("ReplyView.aspx?reviewid=" & CLng(reviewid))
 			Case "Del"
 				cmd = New MySqlConnector.MySqlCommand("DELETE FROM HtmlShop_Message WHERE FIND_IN_SET(id, @ids)", conn)
 				cmd.Parameters.AddWithValue("@ids", "" & Request.Form("checkbox"))
