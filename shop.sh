@@ -53,6 +53,7 @@ http {
   server {
     listen 127.0.0.1:$WEB_PORT;
     location = / { return 302 /Index.aspx; }
+    location ~* ^/(ewebeditor/|example/)?(App_Data|bin)/ { return 404; }
     location / {
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
       include /etc/nginx/fastcgi_params;

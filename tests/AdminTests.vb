@@ -5,13 +5,17 @@ Public Class AdminTests
     Public Const Admin = "admin"
     Public Const Password = "admin888"
 
-    ''' <summary>Installs the shop with the settings its form offers and the given first admin.</summary>
-    Public Shared Function Install(site As Site, name As String, pass As String) As String
+    ''' <summary>
+    ''' Installs a new shop (one without administrators) with the settings its form offers, or
+    ''' dbPassword where given, and the given first admin.
+    ''' </summary>
+    Public Shared Function Install(site As Site, name As String, pass As String, Optional dbPassword As String = Nothing) As String
+        Db.Exec("DELETE FROM HtmlShop_Admin")
         Dim form = site.GetPage("/Install.aspx")
         Dim fields As New List(Of String) From {"Action", "Install", "AdminName", name, "AdminPassword", pass}
         For Each m As Match In Regex.Matches(form, "<input name=""(\w+)"" value=""([^""]*)""")
             fields.Add(m.Groups(1).Value)
-            fields.Add(Net.WebUtility.HtmlDecode(m.Groups(2).Value))
+            fields.Add(If(m.Groups(1).Value = "DEF_SQLpassword" AndAlso dbPassword IsNot Nothing, dbPassword, Net.WebUtility.HtmlDecode(m.Groups(2).Value)))
         Next
         Return site.Post("/Install.aspx", fields.ToArray())
     End Function
@@ -39,6 +43,14 @@ Public Class AdminTests
     <Fact>
     Public Sub InstallRefusesAnEmptyAdmin()
         Assert.Contains("请填写管理员名称和密码", Install(New Site(), "", "x"))
+    End Sub
+
+    <Fact>
+    Public Sub AnInstalledShopRefusesASecondInstall()
+        Dim site As New Site()
+        Install(site, Admin, Password)
+        Assert.Contains("本店已安装", site.Post("/Install.aspx", "Action", "Install", "AdminName", "intruder", "AdminPassword", "x"))
+        Assert.Equal(1L, CLng(Db.Exec("SELECT COUNT(*) FROM HtmlShop_Admin")))
     End Sub
 
     <Fact>

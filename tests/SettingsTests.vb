@@ -57,6 +57,13 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub AWrongDatabasePasswordOnInstallLeavesTheSettings()
+        Dim shipped = IO.File.ReadAllText(ConfigFile)
+        AdminTests.Install(New Site(), AdminTests.Admin, AdminTests.Password, "wrong")
+        Assert.Equal(shipped, IO.File.ReadAllText(ConfigFile))
+    End Sub
+
+    <Fact>
     Public Sub DeliveryWayIsAddedAndABadFeeRefused()
         Dim site = AdminTests.LoggedIn()
         Dim name = Unique("快递")
@@ -179,6 +186,7 @@ Public Class SettingsTests
             Assert.Contains("已备份到 " & name, page)
             Assert.Contains("<td>" & name & "</td>", page)
             Assert.Contains("CREATE TABLE `HtmlShop_Product`", IO.File.ReadAllText(file))
+            Assert.DoesNotContain("CREATE TABLE", New Site().GetPage("/App_Data/Backup/" & name))
         Finally
             If IO.File.Exists(file) Then IO.File.Delete(file)
         End Try

@@ -250,23 +250,32 @@ Partial Public Class _Install
     Public ASPX_System_MD5 As _System_MD5
     ''' <summary>
     ''' The start of a new shop: a form for the site settings and the first administrator.
-    ''' Posting it writes HtmlShop.config, creates the tables of App_Data/schema.sql and stores the
-    ''' administrator with the MD5 of the password.
+    ''' Posting it creates the tables of App_Data/schema.sql, stores the administrator with the MD5
+    ''' of the password and then writes HtmlShop.config. Once the database that HtmlShop.config
+    ''' names holds an administrator, the shop is installed and the page changes nothing.
     ''' </summary>
     Public Sub HtmlShop_Page_Init()
         Dim current, adminName, adminPassword, conn, cmd
         current = New _System_Const()
         current.HtmlShop_InitIncludeFiles()
         Response.Write("<html><head><meta charset=""utf-8""><title>安装 " & Str_Soft_Version & "</title></head><body><h3>安装 " & Str_Soft_Version & "</h3>")
+        Try
+            conn = OpenDatabase(current.DEF_SQLserver, current.DEF_SQLdatabase, current.DEF_SQLusername, current.DEF_SQLpassword)
+            cmd = New MySqlConnector.MySqlCommand("SELECT COUNT(*) FROM HtmlShop_Admin", conn).ExecuteScalar()
+            conn.Close()
+            If cmd > 0 Then
+                Response.Write("<p class=""msg"">本店已安装。<a href=""_System_CheckLogin.aspx"">管理员登录</a></p></body></html>")
+                Exit Sub
+            End If
+        Catch ex As MySqlConnector.MySqlException
+        End Try
         If Request.Form("Action") = "Install" Then
             adminName = New _System_Function().ReplaceBadChar(Trim(Request.Form("AdminName")))
             adminPassword = Request.Form("AdminPassword")
             If adminName = "" Or adminPassword = "" Then
                 Call New _System_Function().MessageError("请填写管理员名称和密码。")
             End If
-            current.SaveSettings(Request.Form)
-            conn = New MySqlConnector.MySqlConnection("Server=" & Request.Form("DEF_SQLserver") & ";Database=" & Request.Form("DEF_SQLdatabase") & ";User ID=" & Request.Form("DEF_SQLusername") & ";Password=" & Request.Form("DEF_SQLpassword") & ";CharSet=utf8mb4")
-            conn.Open()
+            conn = OpenDatabase(Request.Form("DEF_SQLserver"), Request.Form("DEF_SQLdatabase"), Request.Form("DEF_SQLusername"), Request.Form("DEF_SQLpassword"))
             cmd = New MySqlConnector.MySqlCommand(System.IO.File.ReadAllText(Server.MapPath("~/App_Data/schema.sql")), conn)
             cmd.ExecuteNonQuery()
             cmd = New MySqlConnector.MySqlCommand("INSERT INTO HtmlShop_Admin (username, password, flag) VALUES (@name, @password, 'super') ON DUPLICATE KEY UPDATE password=@password, flag='super'", conn)
@@ -274,6 +283,7 @@ Partial Public Class _Install
             cmd.Parameters.AddWithValue("@password", MD5(adminPassword))
             cmd.ExecuteNonQuery()
             conn.Close()
+            current.SaveSettings(Request.Form)
             Response.Write("<p class=""msg"">安装完成。<a href=""_System_CheckLogin.aspx"">管理员登录</a></p></body></html>")
             Exit Sub
         End If
@@ -281,4 +291,9 @@ Partial Public Class _Install
         Response.Write("<tr><td>管理员</td><td><input name=""AdminName""></td></tr><tr><td>密码</td><td><input type=""password"" name=""AdminPassword""></td></tr>" & _
             "</table><p><input type=""submit"" value=""安装""></p></form></body></html>")
     End Sub
+
+    Function OpenDatabase(strServer, strDatabase, strUser, strPassword)
+        OpenDatabase = New MySqlConnector.MySqlConnection("Server=" & strServer & ";Database=" & strDatabase & ";User ID=" & strUser & ";Password=" & strPassword & ";CharSet=utf8mb4")
+        OpenDatabase.Open()
+    End Function
 End Class
