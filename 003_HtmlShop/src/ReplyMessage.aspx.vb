@@ -1383,6 +1383,9 @@ End Function
 Public Function ShopSendEmail(ByRef strToEmail , ByRef strTitle , ByRef strSubject ) As Object
         ShopSendEmail = ASPX_System_FunctionMessage.ShopSendEmail(strToEmail , strTitle , strSubject )
 End Function
+Public Function ShopSendAutoMsg(ByRef intMsgID , ByRef strToUname , ByRef strText ) As Object
+        ShopSendAutoMsg = ASPX_System_FunctionMessage.ShopSendAutoMsg(intMsgID , strToUname , strText )
+End Function
 
 ''' <summary>
 ''' ASP.NET creates a new page instance per request, so the helpers and the forwarded instance state
@@ -1426,12 +1429,7 @@ Public Sub HtmlShop_Page_Init()
         cmd.Parameters.AddWithValue("@reviewid", CLng(reviewid))
         cmd.Parameters.AddWithValue("@from", AdminUserName)
         cmd.ExecuteNonQuery()
-        If MsgSet(9, 0) = "1" Then
-            temp = MsgReplaceGlobal(MsgSet(9, 2), k("owner")) & vbCrLf & Request.Form("content")
-            ShopSendMsg(k("owner"), MsgReplaceGlobal(MsgSet(9, 1), k("owner")), temp, 0, AdminUserName)
-            t = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(k("owner")) & "'", "email")
-            If MsgSet(9, 3) = "1" And t <> "" Then ShopSendEmail(t, MsgReplaceGlobal(MsgSet(9, 1), k("owner")), temp)
-        End If
+        ShopSendAutoMsg(9, CStr(k("owner")), CStr(Request.Form("content")))
         CloseConn()
         Response.Redirect("ReplyView.aspx?reviewid=" & CLng(reviewid))
     End If

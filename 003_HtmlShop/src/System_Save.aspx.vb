@@ -1213,6 +1213,9 @@ Partial Public Class _System_Save
   Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
     Return ASPX_System_FunctionMessage.ShopSendEmail(strToEmail, strTitle, strSubject)
   End Function
+  Public Function ShopSendAutoMsg(ByRef intMsgID, ByRef strToUname, ByRef strText)
+    Return ASPX_System_FunctionMessage.ShopSendAutoMsg(intMsgID, strToUname, strText)
+  End Function
   ''' <summary>
   ''' Saves the admin's action (HtmlShop_Action) on an order (sid) and goes back to the order: State,
   ''' Delivery (way and fee), Adjust, AdminSay, Consignee, Stock (the goods leave stock, card
@@ -1297,13 +1300,7 @@ Partial Public Class _System_Save
     End If
     PayAll = rs.Rows(0)("SumPay") + dfee + adjust
     UPorderPayAll(sid, PayAll, 0, 0, AdminUserName & " " & t)
-    i = state + 1
-    If (HtmlShop_Action = "State" Or HtmlShop_Action = "Cancel") And i >= 2 And i <= 6 AndAlso MsgSet(i, 0) = "1" Then
-      msg2 = MsgReplaceGlobal(MsgSet(i, 2), username) & vbCrLf & "订单 " & sid
-      ShopSendMsg(username, MsgReplaceGlobal(MsgSet(i, 1), username), msg2, 0, AdminUserName)
-      msg = GetTabField("HtmlShop_User", "WHERE username='" & FormatSQL(username) & "'", "email")
-      If MsgSet(i, 3) = "1" And msg <> "" Then ShopSendEmail(msg, MsgReplaceGlobal(MsgSet(i, 1), username), msg2)
-    End If
+    If (HtmlShop_Action = "State" Or HtmlShop_Action = "Cancel") And state >= 1 And state <= 5 Then ShopSendAutoMsg(state + 1, username, "订单 " & sid)
     CloseConn()
     Response.Redirect("ViewOrder.aspx?sid=" & Server.UrlEncode(sid))
   End Sub

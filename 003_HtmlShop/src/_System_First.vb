@@ -1235,6 +1235,9 @@ Partial Public Class _System_First
     Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
         ShopSendEmail = Me.ASPX_System_FunctionMessage.ShopSendEmail(strToEmail, strTitle, strSubject)
     End Function
+    Public Function ShopSendAutoMsg(ByRef intMsgID, ByRef strToUname, ByRef strText)
+        ShopSendAutoMsg = Me.ASPX_System_FunctionMessage.ShopSendAutoMsg(intMsgID, strToUname, strText)
+    End Function
     ''' <summary>
     ''' This property reads and writes ASPX_System_Version, the last helper built in
     ''' HtmlShop_InitIncludeFiles.
@@ -1329,7 +1332,7 @@ Partial Public Class _System_First
         Response.Write("<html><head><meta charset=""utf-8""><title>管理首页</title></head><body><h3>管理首页</h3>")
         OverDays = Val(OtherSet)
         If OverDays > 0 Then
-            m_SQL = New MySqlConnector.MySqlCommand("SELECT o.sid, o.username, IFNULL(u.email, '') AS email, o.PayAll, o.AwardSet, IF(o.POPer<>'', o.POPer, IFNULL(u.Recommender, '')) AS Recommender, IFNULL(r.GradeName, '') AS RecGroupName, " & _
+            m_SQL = New MySqlConnector.MySqlCommand("SELECT o.sid, o.username, o.PayAll, o.AwardSet, IF(o.POPer<>'', o.POPer, IFNULL(u.Recommender, '')) AS Recommender, IFNULL(r.GradeName, '') AS RecGroupName, " & _
                 "(SELECT GROUP_CONCAT(g.id) FROM HtmlShop_OrderGoods g WHERE g.sid=o.sid) AS goods FROM HtmlShop_Order o LEFT JOIN HtmlShop_User u ON u.username=o.username " & _
                 "LEFT JOIN HtmlShop_User ru ON ru.username=IF(o.POPer<>'', o.POPer, u.Recommender) LEFT JOIN HtmlShop_Grade r ON r.id=ru.grade " & _
                 "WHERE o.state=3 AND o.SendTime < NOW() - INTERVAL @days DAY", conn)
@@ -1342,10 +1345,7 @@ Partial Public Class _System_First
                 Recommender = row("Recommender") : RecGroupName = row("RecGroupName")
                 RecPoint = Int(PayAll * RecPointAG / 100)
                 If OrderSorePOP() And Recommender <> "" Then Response.Write("<p>订单 " & row("sid") & "：推荐人 " & Server.HtmlEncode(Recommender) & IIf(RecGroupName <> "", "（" & Server.HtmlEncode(RecGroupName) & "）", "") & " 得 " & RecPoint & " 点。</p>")
-                If MsgSet(5, 0) = "1" Then
-                    ShopSendMsg(username, MsgReplaceGlobal(MsgSet(5, 1), username), MsgReplaceGlobal(MsgSet(5, 2), username) & vbCrLf & "订单 " & row("sid"), 0, AdminUserName)
-                    If MsgSet(5, 3) = "1" And row("email") <> "" Then ShopSendEmail(CStr(row("email")), MsgReplaceGlobal(MsgSet(5, 1), username), MsgReplaceGlobal(MsgSet(5, 2), username) & vbCrLf & "订单 " & row("sid"))
-                End If
+                ShopSendAutoMsg(5, username, "订单 " & row("sid"))
             Next
             ACnum = AutoConfirm(OverDays)
             Response.Write("<p class=""msg"">已自动确认 " & ACnum & " 个发货超过 " & OverDays & " 天的订单。</p>")

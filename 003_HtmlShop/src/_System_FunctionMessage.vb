@@ -51,6 +51,26 @@ Public Class _System_FunctionMessage
     End Function
 
     ''' <summary>
+    ''' Sends the automatic message MsgSet(intMsgID) (MessageSet's events) to the member strToUname
+    ''' with strText below its text, when it is on; by e-mail too where it asks for that and the
+    ''' member has an address.
+    ''' </summary>
+    Public Function ShopSendAutoMsg(ByRef intMsgID, ByRef strToUname, ByRef strText)
+        Dim msgSet, title, body, cmd, email
+        msgSet = HtmlShop_Host_Class_Object.MsgSet
+        ShopSendAutoMsg = False
+        If msgSet(intMsgID, 0) <> "1" Then Exit Function
+        title = MsgReplaceGlobal(msgSet(intMsgID, 1), strToUname)
+        body = MsgReplaceGlobal(msgSet(intMsgID, 2), strToUname) & vbCrLf & strText
+        ShopSendAutoMsg = ShopSendMsg(strToUname, title, body, 0, HtmlShop_Host_Class_Object.AdminUserName)
+        If msgSet(intMsgID, 3) <> "1" Then Exit Function
+        cmd = New MySqlConnector.MySqlCommand("SELECT email FROM HtmlShop_User WHERE username=@name", HtmlShop_Host_Class_Object.conn)
+        cmd.Parameters.AddWithValue("@name", strToUname)
+        email = "" & cmd.ExecuteScalar()
+        If email <> "" Then ShopSendEmail(email, title, body)
+    End Function
+
+    ''' <summary>
     ''' Create only while an ASP.NET request is running, because HttpContext.Current is Nothing
     ''' otherwise and this constructor throws.
     ''' </summary>

@@ -1241,6 +1241,9 @@ End Property
     Public Function ShopSendEmail(ByRef strToEmail, ByRef strTitle, ByRef strSubject)
         ShopSendEmail = ASPX_System_FunctionMessage.ShopSendEmail(strToEmail, strTitle, strSubject)
     End Function
+    Public Function ShopSendAutoMsg(ByRef intMsgID, ByRef strToUname, ByRef strText)
+        ShopSendAutoMsg = ASPX_System_FunctionMessage.ShopSendAutoMsg(intMsgID, strToUname, strText)
+    End Function
 
 ''' <summary>
 ''' These values are held by ASPX_System_PayType. Writing one replaces that helper's value for this
@@ -1275,7 +1278,7 @@ End Property
         userid = Request("userid")
         If Not IsNumeric(userid) Then userid = 0
         OpenConn()
-        cmd = New MySqlConnector.MySqlCommand("SELECT username, email, Score, Point, Deposit FROM HtmlShop_User WHERE userid=@id", conn)
+        cmd = New MySqlConnector.MySqlCommand("SELECT username, Score, Point, Deposit FROM HtmlShop_User WHERE userid=@id", conn)
         cmd.Parameters.AddWithValue("@id", CLng(userid))
         rs = New System.Data.DataTable()
         rs.Load(cmd.ExecuteReader())
@@ -1312,8 +1315,7 @@ End Property
             cmd.Parameters.AddWithValue("@remark", "" & remark)
             cmd.ExecuteNonQuery()
             temp = Split("预存款|积分|点数", "|")(t) & " " & IIf(amount > 0, "+", "") & amount & "（" & IIf(amount > 0, StrInKind, StrOutKind)(CLng(kind)) & "） " & remark
-            If MsgSet(7, 0) = "1" Then ShopSendMsg(username, MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp, 0, AdminUserName)
-            If MsgSet(7, 0) = "1" And MsgSet(7, 3) = "1" And rs.Rows(0)("email") <> "" Then ShopSendEmail(CStr(rs.Rows(0)("email")), MsgReplaceGlobal(MsgSet(7, 1), username), MsgReplaceGlobal(MsgSet(7, 2), username) & vbCrLf & temp)
+            ShopSendAutoMsg(7, username, temp)
             CloseConn()
             Response.Redirect("_System_SaveAdjustment.aspx?userid=" & CLng(userid))
         End If
