@@ -31,9 +31,10 @@ Public Class HomeTests
             Assert.Equal(10, CInt(Db.Exec("SELECT Score FROM HtmlShop_User WHERE username=@p0", tag & "b")))
             Assert.Equal(20, CInt(Db.Exec("SELECT Point FROM HtmlShop_User WHERE username=@p0", tag & "r")))
             Assert.Equal(tag & "b，订单已完成", Db.Exec("SELECT title FROM HtmlShop_Message WHERE owner=@p0", tag & "b"))
-            ' The award is given once.
+            ' The award is given, and the goods count as sold, once.
             site.GetPage("/_System_First.aspx")
             Assert.Equal(20, CInt(Db.Exec("SELECT Point FROM HtmlShop_User WHERE username=@p0", tag & "r")))
+            Assert.Equal(2, CInt(Db.Exec("SELECT Sold FROM HtmlShop_Product WHERE pro_id=@p0", pro)))
         Finally
             Db.Exec("DELETE FROM HtmlShop_Config WHERE Name IN ('OtherSet', 'RecScore', 'MsgSet5')")
         End Try

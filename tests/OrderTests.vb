@@ -108,13 +108,19 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub GoodsCountAsSoldOnlyWhenTheOrderBecomesDone()
+    Public Sub GoodsCountAsSoldAndTheMemberIsToldOnlyWhenTheOrderBecomesDone()
         Dim site = AdminTests.LoggedIn()
-        Dim proId = Product(Unique("Desk"), 10, 0)
-        Dim sid = Order(Member(0), 3, proId, "Desk", 2, 50, 0, 0)
-        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
-        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
+        Dim proId = Product(Unique("Desk"), 10, 0), user = Member(0)
+        Dim sid = Order(user, 3, proId, "Desk", 2, 50, 0, 0)
+        Db.Exec("INSERT INTO HtmlShop_Config (Name, Value) VALUES ('MsgSet5', '1|||订单已完成||||||') ON DUPLICATE KEY UPDATE Value=VALUES(Value)")
+        Try
+            site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
+            site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "State", "state", "4")
+        Finally
+            Db.Exec("DELETE FROM HtmlShop_Config WHERE Name='MsgSet5'")
+        End Try
         Assert.Equal(2, CInt(Db.Exec("SELECT Sold FROM HtmlShop_Product WHERE pro_id=@p0", proId)))
+        Assert.Equal(1L, CLng(Db.Exec("SELECT COUNT(*) FROM HtmlShop_Message WHERE owner=@p0", user)))
     End Sub
 
     <Fact>
@@ -126,7 +132,8 @@ Public Class OrderTests
         Dim sid = Order(user, 4, kept, "Kept", 1, 10, 0, 0)
         Dim line = Db.Exec("INSERT INTO HtmlShop_OrderGoods (sid, ProID, ProNo, ProName, ProNum, YourPrice) VALUES (@p0, @p1, 'P2', 'Back', 2, 10)", sid, back)
         site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "Drawback", "goods", CStr(line))
-        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "Award", "addscore", "0", "RecPoint", "0")
+        Assert.Contains("会员积分 5<input type=""hidden"" name=""addscore"" value=""5"">", site.GetPage("/ViewOrder.aspx?sid=" & sid))
+        site.Post("/System_Save.aspx", "sid", sid, "HtmlShop_Action", "Award", "addscore", "5", "RecPoint", "0")
         Assert.Equal(5, CInt(Db.Exec("SELECT Score FROM HtmlShop_User WHERE username=@p0", user)))
     End Sub
 

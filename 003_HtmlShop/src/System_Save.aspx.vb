@@ -1222,7 +1222,7 @@ Partial Public Class _System_Save
   ''' products get their cards), Award (score to the member, points to who brought the buyer),
   ''' Drawback (the goods lines chosen), Cancel, and Msg (a site message to the member, and an
   ''' e-mail where asked). PayAll becomes SumPay + dfee + adjust and the action goes in the log.
-  ''' A state from 已确认 to 已取消 is told to the member as the automatic message MsgSet(state + 1).
+  ''' A change into a state from 已确认 to 已取消 is told to the member as the automatic message MsgSet(state + 1).
   ''' </summary>
   Public Sub HtmlShop_Page_Init()
     HtmlShop_Action = Request.Form("HtmlShop_Action")
@@ -1300,7 +1300,7 @@ Partial Public Class _System_Save
     End If
     PayAll = rs.Rows(0)("SumPay") + dfee + adjust
     UPorderPayAll(sid, PayAll, 0, 0, AdminUserName & " " & t)
-    If (HtmlShop_Action = "State" Or HtmlShop_Action = "Cancel") And state >= 1 And state <= 5 Then ShopSendAutoMsg(state + 1, username, "订单 " & sid)
+    If (HtmlShop_Action = "State" Or HtmlShop_Action = "Cancel") And state >= 1 And state <= 5 And state <> rs.Rows(0)("state") Then ShopSendAutoMsg(state + 1, username, "订单 " & sid)
     CloseConn()
     Response.Redirect("ViewOrder.aspx?sid=" & Server.UrlEncode(sid))
   End Sub

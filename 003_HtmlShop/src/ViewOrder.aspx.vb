@@ -1089,7 +1089,7 @@ Partial Public Class _System_ViewOrder
         For Each g In rs1.Rows
             YourPrice = g("YourPrice") : ProNum = g("ProNum") : ProSecret = g("ProSecret") : ProSendType = g("ProSendType") : ProDrawBack = g("ProDrawBack")
             sum1 = YourPrice * ProNum
-            sums1 = sums1 + g("Score") * ProNum
+            If ProDrawBack = 0 Then sums1 = sums1 + g("Score") * ProNum
             Response.Write("<tr><td>" & IIf(ProDrawBack = 1, "已退货", "<input type=""checkbox"" name=""goods"" value=""" & g("id") & """>") & "</td><td>" & Server.HtmlEncode(g("ProNo")) & "</td><td>" & Server.HtmlEncode(g("ProName")) & "</td>" & _
                 "<td>" & SP & FormatNumber(YourPrice, 2) & "</td><td>" & ProNum & "</td><td>" & SP & FormatNumber(sum1, 2) & "</td><td>" & dvHTMLEncode(g("ProNeedInfo")) & " " & dvHTMLEncode(g("ProAddInfo")) & "</td>" & _
                 "<td class=""cards"">" & dvHTMLEncode(ProSecret) & "</td><td>" & IIf(ProSendType = 1, "已发货", "未发货") & "</td></tr>")

@@ -1324,7 +1324,7 @@ Partial Public Class _System_First
     ''' order its award: the buyer's score, and to the member who brought the buyer RecPoint
     ''' points, RecPointAG (the shop setting RecScore) percent of what the order came to. Then it
     ''' tells each buyer with the automatic message MsgSet(5) (订单完成), and shows the counts of the
-    ''' shop's records.
+    ''' shop's records. The goods of each order it confirms count as sold.
     ''' </summary>
     Public Sub HtmlShop_Page_Init()
         Dim row, names, k
@@ -1345,6 +1345,7 @@ Partial Public Class _System_First
                 Recommender = row("Recommender") : RecGroupName = row("RecGroupName")
                 RecPoint = Int(PayAll * RecPointAG / 100)
                 If OrderSorePOP() And Recommender <> "" Then Response.Write("<p>订单 " & row("sid") & "：推荐人 " & Server.HtmlEncode(Recommender) & IIf(RecGroupName <> "", "（" & Server.HtmlEncode(RecGroupName) & "）", "") & " 得 " & RecPoint & " 点。</p>")
+                UpdateOrderSold(CStr(row("sid")))
                 ShopSendAutoMsg(5, username, "订单 " & row("sid"))
             Next
             ACnum = AutoConfirm(OverDays)
