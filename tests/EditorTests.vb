@@ -8,6 +8,8 @@ Public Class EditorTests
         Assert.Contains("<TEXTAREA name=""Content""", page)
         Dim back = site.Post("/example/Default.aspx", "__VIEWSTATE", Site.Hidden(page, "__VIEWSTATE"), "Content", "<b>hello & bye</b>")
         Assert.Contains(">&lt;b&gt;hello &amp; bye&lt;/b&gt;</TEXTAREA>", back)
+        Dim cleared = site.Post("/example/Default.aspx", "__VIEWSTATE", Site.Hidden(back, "__VIEWSTATE"), "Content", "")
+        Assert.Contains("rows=18></TEXTAREA>", cleared)
     End Sub
 
     <Fact>

@@ -137,7 +137,7 @@ namespace eWebEditorControl
         /// </summary>
         protected override void OnLoad(EventArgs e)
         {
-            if(Page.Request.Form[UniqueID] != null && Page.Request.Form[UniqueID].Trim().ToString()!=string.Empty)
+            if(Page.Request.Form[UniqueID] != null)
             {
                 Value = Page.Request.Form[UniqueID];
             }
