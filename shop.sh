@@ -63,7 +63,7 @@ http {
   }
 }
 CONF
-  fastcgi-mono-server4 --applications="/:$ROOT/003_HtmlShop/src,/ewebeditor/:$ROOT/002_eWebEditorServer/src,/example/:$ROOT/001_eWebEditorControl/example" \
+  fastcgi-mono-server4 --applications="/:$ROOT/HtmlShop/src,/ewebeditor/:$ROOT/eWebEditorServer/src,/example/:$ROOT/eWebEditorControl/example" \
     --socket=tcp:127.0.0.1:$FCGI_PORT >"$RUN/fastcgi.log" 2>&1 &
   echo $! >"$RUN/fastcgi.pid"
   nginx -c "$RUN/nginx.conf" -p "$RUN"

@@ -17,7 +17,7 @@ Public Class ConfigTests
         Dim here = AppDomain.CurrentDomain.BaseDirectory
         Dim web = Path.Combine(Path.GetTempPath(), "ewebeditor-config-test")
         Directory.CreateDirectory(Path.Combine(web, "bin"))
-        File.Copy(Path.Combine(here, "..", "..", "002_eWebEditorServer", "src", "config.asp"), Path.Combine(web, "config.asp"), True)
+        File.Copy(Path.Combine(here, "..", "..", "eWebEditorServer", "src", "config.asp"), Path.Combine(web, "config.asp"), True)
         For Each dll In {"App.dll", "HtmlShop.Tests.dll"}
             File.Copy(Path.Combine(here, dll), Path.Combine(web, "bin", dll), True)
         Next

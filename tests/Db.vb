@@ -10,7 +10,7 @@ Public Module Db
         Using conn As New MySqlConnection(ConnStr)
             conn.Open()
             If Not schemaLoaded Then
-                Dim schema = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "003_HtmlShop", "src", "App_Data", "schema.sql"))
+                Dim schema = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "HtmlShop", "src", "App_Data", "schema.sql"))
                 Call New MySqlCommand(schema, conn).ExecuteNonQuery()
                 schemaLoaded = True
             End If

@@ -28,7 +28,7 @@ Public Class ProductTests
         Assert.Equal("0," & parent, Db.Exec("SELECT ParentStr FROM HtmlShop_Class WHERE classid=@p0", child))
         ' The settings have ClassSeoISPY on: the SEO folder is the pinyin initials of the name.
         Assert.Equal("sj" & n, Db.Exec("SELECT ClassSeo FROM HtmlShop_Class WHERE classid=@p0", child))
-        Assert.True(IO.Directory.Exists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "003_HtmlShop", "src", "class", "sj" & n)))
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "HtmlShop", "src", "class", "sj" & n)))
         Assert.Contains("Category.aspx", site.GetPage("/left.aspx"))
     End Sub
 

@@ -4,7 +4,7 @@
 ''' settings file back.
 ''' </summary>
 Public Class SettingsTests
-    Private Shared ReadOnly WebRoot As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "003_HtmlShop", "src")
+    Private Shared ReadOnly WebRoot As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "HtmlShop", "src")
     Private Shared ReadOnly ConfigFile As String = IO.Path.Combine(WebRoot, "HtmlShop.config")
 
     Private Shared Function Unique(prefix As String) As String

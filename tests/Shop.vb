@@ -16,7 +16,7 @@ Public Class Shop
             Dim here = AppDomain.CurrentDomain.BaseDirectory
             Dim web = Path.Combine(Path.GetTempPath(), "htmlshop-tests")
             Directory.CreateDirectory(Path.Combine(web, "bin"))
-            File.Copy(Path.Combine(here, "..", "..", "003_HtmlShop", "src", "HtmlShop.config"), Path.Combine(web, "HtmlShop.config"), True)
+            File.Copy(Path.Combine(here, "..", "..", "HtmlShop", "src", "HtmlShop.config"), Path.Combine(web, "HtmlShop.config"), True)
             For Each dll In Directory.GetFiles(here, "*.dll")
                 File.Copy(dll, Path.Combine(web, "bin", Path.GetFileName(dll)), True)
             Next
