@@ -12,8 +12,6 @@ Public Class _System_MD5
     Public m_lOnBits(30) As Object
     Public m_l2Power(30) As Object
 #Region "VB to C# defines"
-    Dim b3771 As Object
-    Dim b3772 As Object
     Dim Response As System.Web.HttpResponse
     Dim Request As System.Web.HttpRequest
     Dim Application As System.Web.HttpApplicationState

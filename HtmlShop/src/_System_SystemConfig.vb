@@ -101,7 +101,7 @@ Partial Public Class _System_SystemConfig
     ''' </summary>
     Dim Response As HttpResponse
     Dim Request As HttpRequest
-    Dim AppLiciation As HttpApplicationState
+    Dim Application As HttpApplicationState
     Dim Server As HttpServerUtility
     Dim Session As System.Web.SessionState.HttpSessionState
 
@@ -112,7 +112,7 @@ Partial Public Class _System_SystemConfig
         ' throws.
         Response = HttpContext.Current.Response
         Request = HttpContext.Current.Request
-        AppLiciation = HttpContext.Current.Application
+        Application = HttpContext.Current.Application
         Server = HttpContext.Current.Server
         ' Session is Nothing when the current handler does not use session state.
         Session = HttpContext.Current.Session
