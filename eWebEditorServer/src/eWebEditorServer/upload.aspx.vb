@@ -112,14 +112,14 @@ Public Class upload
             ApplyWaterMark(sUploadDir, sThumbFileName)
             ApplyWaterMark(sUploadDir, sSaveFileName)
             sThumbPathFileName = sContentPath & sThumbFileName
-            sThumbScript = StringTable.StringLookup.TNLcrSFTa(298) & sOriginalFileName & StringTable.StringLookup.TNLcrSFTa(348) & sThumbFileName & StringTable.StringLookup.TNLcrSFTa(360) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(372)
+            sThumbScript = StringTable.StringLookup.TNLcrSFTa(298) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(348) & sThumbFileName & StringTable.StringLookup.TNLcrSFTa(360) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(372)
         Else
             sThumbFileName = ""
             ApplyWaterMark(sUploadDir, sSaveFileName)
         End If
         sPathFileName = sContentPath & sSaveFileName
 
-        OutScript(StringTable.StringLookup.TNLcrSFTa(408) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(452) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(462) & sOriginalFileName & StringTable.StringLookup.TNLcrSFTa(832) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(844) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(856) & sThumbScript)
+        OutScript(StringTable.StringLookup.TNLcrSFTa(408) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(452) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(462) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(832) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(844) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(856) & sThumbScript)
     End Sub
 
     Private Sub DoUploadPath()
@@ -159,6 +159,7 @@ Public Class upload
         Dim oColorMatrix As ColorMatrix
         Dim oMarkImage As Image
         Dim oImageAttributes As ImageAttributes
+        Dim oFormat As ImageFormat
         Dim oJpeg, oMarkJpeg As Object
         Dim oRect As Rectangle
         Dim aMatrix As Single()()
@@ -169,11 +170,15 @@ Public Class upload
                 nWidth = oImage.Width
                 nHeight = oImage.Height
                 oBitmap = New Bitmap(oImage.Width, oImage.Height, PixelFormat.Format32bppArgb)
+                oFormat = oImage.RawFormat
                 oGraphics = Graphics.FromImage(oBitmap)
                 oGraphics.DrawImage(oImage, 0, 0, oImage.Width, oImage.Height)
 
                 If nTextMarkFlag = 1 Then
                     If nWidth < nTextMarkMinWidth Or nHeight < nTextMarkMinHeight Then
+                        oGraphics.Dispose()
+                        oImage.Dispose()
+                        oBitmap.Dispose()
                         Exit Sub
                     End If
                     nPosX = GetMarkX(nTextMarkPosition, nWidth, nTextMarkWidth + nTextMarkShadowOffset, nTextMarkPaddingH)
@@ -187,6 +192,9 @@ Public Class upload
 
                 If nPicMarkFlag = 1 Then
                     If nWidth < nPicMarkMinWidth Or nHeight < nPicMarkMinHeight Then
+                        oGraphics.Dispose()
+                        oImage.Dispose()
+                        oBitmap.Dispose()
                         Exit Sub
                     End If
                     nPosX = GetMarkX(nPicMarkPosition, nWidth, nPicMarkWidth, nPicMarkPaddingH)
@@ -208,7 +216,7 @@ Public Class upload
 
                 oGraphics.Dispose()
                 oImage.Dispose()
-                oBitmap.Save(sPath & sFileName)
+                oBitmap.Save(sPath & sFileName, oFormat)
                 oBitmap.Dispose()
 
             Case Else
@@ -305,6 +313,7 @@ Public Class upload
                 nWidth = oImage.Width
                 nHeight = oImage.Height
                 If nWidth < nThumbMinSize And nHeight < nThumbMinSize Then
+                    oImage.Dispose()
                     Exit Function
                 End If
                 If nWidth > nHeight Then
@@ -363,7 +372,7 @@ Public Class upload
                 oJpeg = Nothing
         End Select
 
-        MakeThumbnail = True
+        MakeThumbnail = (Err.Number = 0)
     End Function
 
     Private Function GetEncoderInfo(ByVal sMimeType As String) As Object
@@ -404,7 +413,7 @@ Public Class upload
             sContent = ReplaceRemoteUrl(sContent, sAllowExt)
         End If
         Response.Write(StringTable.StringLookup.TNLcrSFTa(1970) & InHTML(sContent) & StringTable.StringLookup.TNLcrSFTa(2290))
-        OutScript(StringTable.StringLookup.TNLcrSFTa(2326) & sOriginalFileName & StringTable.StringLookup.TNLcrSFTa(2448) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(2460) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(2472))
+        OutScript(StringTable.StringLookup.TNLcrSFTa(2326) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(2448) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(2460) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(2472))
     End Sub
 
     Private Sub InitUploadDir()
@@ -552,6 +561,9 @@ Public Class upload
             Exit Function
         End If
         oFile.SaveAs(sSavePath)
+        If Err.Number <> 0 Then
+            Exit Function
+        End If
         oFiles = Nothing
         UploadByDotNet = True
     End Function
@@ -568,6 +580,21 @@ Public Class upload
         End If
         Response.End()
     End Sub
+
+    Private Function JsEncode(ByVal sText As String) As String
+        If sText Is Nothing Then
+            Return ""
+        End If
+        Dim oBuilder As New System.Text.StringBuilder()
+        For Each c As Char In sText
+            If AscW(c) < 32 Or InStr("\'""<>&", c) > 0 Then
+                oBuilder.Append("\u" & AscW(c).ToString("x4"))
+            Else
+                oBuilder.Append(c)
+            End If
+        Next
+        Return oBuilder.ToString()
+    End Function
 
     Private Function CheckValidExt(ByVal sExt As Object) As Boolean
         Dim i, j As Object
