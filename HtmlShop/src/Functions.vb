@@ -13,7 +13,7 @@ Module Functions
 
     'Output functions
     Sub Output(ByVal a As Object)
-        Dim b() As Byte
+        Dim b() As Byte = New Byte() {}
         Dim c As Long
         ' Clear drops anything already buffered, so this payload is the whole response body.
         ' Flush at the end sends it at once.
@@ -151,11 +151,13 @@ Module Functions
     End Function
 
     Function GetRequest(ByVal a As Object, ByVal b As Object) As String
-        ' A non-empty form value wins over the query string. Otherwise the key must exist in
-        ' the query string, because GetValues returns Nothing for an absent key. b picks among
-        ' repeated values of the same key.
+        ' A non-empty form value wins over the query string. Otherwise a key absent from the
+        ' query string yields "", because GetValues returns Nothing for an absent key. b picks
+        ' among repeated values of the same key.
         If HttpContext.Current.Request.Form(a) <> "" Then
             Return HttpContext.Current.Request.Form.GetValues(a)(b)
+        ElseIf HttpContext.Current.Request.QueryString.GetValues(a) Is Nothing Then
+            Return ""
         Else
             Return HttpContext.Current.Request.QueryString.GetValues(a)(b)
         End If
@@ -270,10 +272,10 @@ Module Functions
 
     Function ServerVariables(Optional ByVal a As String = "") As Object
         ' A variable the request does not have yields "" instead of Nothing.
-        If HttpContext.Current.Request.ServerVariables(a) Is Nothing Then
-            Return ""
-        ElseIf a = "" Then
+        If a = "" Then
             Return HttpContext.Current.Request.ServerVariables
+        ElseIf HttpContext.Current.Request.ServerVariables(a) Is Nothing Then
+            Return ""
         Else
             Return HttpContext.Current.Request.ServerVariables(a).ToString
         End If
