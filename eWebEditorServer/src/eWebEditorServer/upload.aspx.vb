@@ -765,17 +765,16 @@ Public Class upload
     End Function
 
     Private Function RelativePath2RootPath(ByVal sUrl As Object) As Object
-        Dim sTempUrl As Object = sUrl
-        If Left(sTempUrl, 1) = StringTable.StringLookup.TNLcrSFTa(4614) Then
-            Return sTempUrl
+        If Left(sUrl, 1) = StringTable.StringLookup.TNLcrSFTa(4614) Then
+            Return sUrl
         Else
             Dim sWebEditorPath As Object = Request.ServerVariables(StringTable.StringLookup.TNLcrSFTa(4620))
             sWebEditorPath = Left(sWebEditorPath, InStrRev(sWebEditorPath, StringTable.StringLookup.TNLcrSFTa(4646)) - 1)
-            Do While Left(sTempUrl, 3) = StringTable.StringLookup.TNLcrSFTa(4658)
-                sTempUrl = Mid(sTempUrl, 4)
+            Do While Left(sUrl, 3) = StringTable.StringLookup.TNLcrSFTa(4658)
+                sUrl = Mid(sUrl, 4)
                 sWebEditorPath = Left(sWebEditorPath, InStrRev(sWebEditorPath, StringTable.StringLookup.TNLcrSFTa(4652)) - 1)
             Loop
-            Return sWebEditorPath & StringTable.StringLookup.TNLcrSFTa(4668) & sTempUrl
+            Return sWebEditorPath & StringTable.StringLookup.TNLcrSFTa(4668) & sUrl
         End If
     End Function
 
@@ -788,13 +787,12 @@ Public Class upload
         Return sHost & sUrl
     End Function
 
-    Private Function ReplaceRemoteUrl(ByVal sHTML As Object, ByVal sExt As Object) As Object
+    Private Function ReplaceRemoteUrl(ByVal sContent As Object, ByVal sExt As Object) As Object
         Dim aRemoteFile() As Object
         Dim bRepeat, n, nFileNum As Object
         Dim oMatches As MatchCollection
         Dim oMatch As Match
         Dim sResult As Object
-        Dim sContent As Object = sHTML
         Dim sLocalName, sRemoteExt As Object
         Dim sPattern As String
 
@@ -894,14 +892,13 @@ Public Class upload
 
     Private Function InHTML(ByVal sHTML As Object) As Object
         Dim sResult As Object
-        Dim sTemp As Object = sHTML
         sResult = ""
-        If Not IsDBNull(sTemp) Then
-            sTemp = Replace(sTemp, StringTable.StringLookup.TNLcrSFTa(5332), StringTable.StringLookup.TNLcrSFTa(5338))
-            sTemp = Replace(sTemp, StringTable.StringLookup.TNLcrSFTa(5352), StringTable.StringLookup.TNLcrSFTa(5358))
-            sTemp = Replace(sTemp, StringTable.StringLookup.TNLcrSFTa(5370), StringTable.StringLookup.TNLcrSFTa(5376))
-            sTemp = Replace(sTemp, StringTable.StringLookup.TNLcrSFTa(5388), StringTable.StringLookup.TNLcrSFTa(5394))
-            sResult = sTemp
+        If Not IsDBNull(sHTML) Then
+            sHTML = Replace(sHTML, StringTable.StringLookup.TNLcrSFTa(5332), StringTable.StringLookup.TNLcrSFTa(5338))
+            sHTML = Replace(sHTML, StringTable.StringLookup.TNLcrSFTa(5352), StringTable.StringLookup.TNLcrSFTa(5358))
+            sHTML = Replace(sHTML, StringTable.StringLookup.TNLcrSFTa(5370), StringTable.StringLookup.TNLcrSFTa(5376))
+            sHTML = Replace(sHTML, StringTable.StringLookup.TNLcrSFTa(5388), StringTable.StringLookup.TNLcrSFTa(5394))
+            sResult = sHTML
         End If
         Return sResult
     End Function
