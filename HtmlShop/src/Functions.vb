@@ -12,22 +12,22 @@ Module Functions
     Public Tag As Object
 
     'Output functions
-    Sub Output(ByVal a As Object)
-        Dim b() As Byte = New Byte() {}
-        Dim c As Long
+    Sub Output(ByVal data As Object)
+        Dim bytes() As Byte = New Byte() {}
+        Dim i As Long
         ' Clear drops anything already buffered, so this payload is the whole response body.
         ' Flush at the end sends it at once.
         HttpContext.Current.Response.Clear()
-        If IsArray(a) Then
-            HttpContext.Current.Response.BinaryWrite(a)
+        If IsArray(data) Then
+            HttpContext.Current.Response.BinaryWrite(data)
         Else
             ' Each character becomes exactly one byte through Asc, so text is written in the
             ' ANSI code page and not as UTF-8.
-            For c = 1 To Len(a.ToString)
-                ReDim Preserve b(c - 1)
-                b(c - 1) = CByte(Asc(Mid(a.ToString, c, 1)))
+            For i = 1 To Len(data.ToString)
+                ReDim Preserve bytes(i - 1)
+                bytes(i - 1) = CByte(Asc(Mid(data.ToString, i, 1)))
             Next
-            HttpContext.Current.Response.BinaryWrite(b)
+            HttpContext.Current.Response.BinaryWrite(bytes)
         End If
         HttpContext.Current.Response.Flush()
     End Sub
@@ -39,85 +39,85 @@ Module Functions
         HttpContext.Current.Response.Redirect(CStr(a))
     End Sub
 
-    Function [Split](ByVal a As Object, Optional ByVal b As Object = "", Optional ByVal c As Object = -1, Optional ByVal d As Object = 0) As Object
-        Dim i As Object
-        Dim o() As Object
+    Function [Split](ByVal expression As Object, Optional ByVal delimiter As Object = "", Optional ByVal limit As Object = -1, Optional ByVal compare As Object = 0) As Object
+        Dim pieces As Object
+        Dim result() As Object
         ' Empty input returns a zero-length array before Strings.Split runs, so callers can
         ' loop over the result without a special case.
-        If a = "" Then
-            i = New Object() {}
-            Return i
+        If expression = "" Then
+            pieces = New Object() {}
+            Return pieces
         End If
         ' A limit of -1 keeps every piece and compare mode 0 is binary, so the match is
         ' case-sensitive. The pieces are copied into an Object array so callers always get
         ' Object elements.
-        i = Strings.Split(CStr(a), CStr(b), CInt(c), CInt(d))
-        ReDim o(UBound(i, 1))
-        For j As Long = 0 To UBound(i, 1)
-            o(j) = i(j)
+        pieces = Strings.Split(CStr(expression), CStr(delimiter), CInt(limit), CInt(compare))
+        ReDim result(UBound(pieces, 1))
+        For j As Long = 0 To UBound(pieces, 1)
+            result(j) = pieces(j)
         Next
-        Return o
+        Return result
     End Function
 
-    Function IsTypeName(ByVal a As Object) As Object
-        If VarType(a).ToString = "" Then
+    Function IsTypeName(ByVal value As Object) As Object
+        If VarType(value).ToString = "" Then
             Return True
         Else
             Return False
         End If
     End Function
 
-    Function GetStringNull(ByVal a As Object) As Object
-        If VarType(a).ToString = "" Or VarType(a).ToString = "" Or a Is Nothing Then
+    Function GetStringNull(ByVal value As Object) As Object
+        If VarType(value).ToString = "" Or VarType(value).ToString = "" Or value Is Nothing Then
             Return Nothing
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            Return a
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            Return value
         Else
-            Return CStr(a)
+            Return CStr(value)
         End If
     End Function
 
-    Function GetStringNullSafe(ByVal a As Object) As Object
-        If VarType(a).ToString = "" Or VarType(a).ToString = "" Or a Is Nothing Then
+    Function GetStringNullSafe(ByVal value As Object) As Object
+        If VarType(value).ToString = "" Or VarType(value).ToString = "" Or value Is Nothing Then
             Return ""
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            Return a.ToString
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            Return value.ToString
         Else
-            Return CStr(a)
+            Return CStr(value)
         End If
     End Function
 
-    Function GetNumericNullSafe(ByVal a As Object) As Object
-        If VarType(a).ToString = "" Or VarType(a).ToString = "" Then
+    Function GetNumericNullSafe(ByVal value As Object) As Object
+        If VarType(value).ToString = "" Or VarType(value).ToString = "" Then
             Return 0
-        ElseIf VarType(a).ToString = "" Then
-            If IsNumeric(a) Then
-                Return a
+        ElseIf VarType(value).ToString = "" Then
+            If IsNumeric(value) Then
+                Return value
             Else
                 Return 0
             End If
         Else
-            Return a
+            Return value
         End If
     End Function
 
-    Function GetNumberNullSafe(ByVal a As Object) As Object
-        If VarType(a).ToString = "" Or VarType(a).ToString = "" Then
+    Function GetNumberNullSafe(ByVal value As Object) As Object
+        If VarType(value).ToString = "" Or VarType(value).ToString = "" Then
             Return 0
-        ElseIf VarType(a).ToString = "" Then
-            If IsNumeric(a) Then
-                Return a
+        ElseIf VarType(value).ToString = "" Then
+            If IsNumeric(value) Then
+                Return value
             Else
                 Return 0
             End If
         Else
-            Return a
+            Return value
         End If
     End Function
 
-    Function IsAssigned(ByVal a As Object) As Boolean
-        If VarType(a).ToString = "" Then
-            If a Is Nothing Then
+    Function IsAssigned(ByVal value As Object) As Boolean
+        If VarType(value).ToString = "" Then
+            If value Is Nothing Then
                 Return False
             Else
                 Return True
@@ -132,242 +132,242 @@ Module Functions
         Return HttpContext.Current.Request.Cookies
     End Function
 
-    Function GetCookie(ByVal a As Object, ByVal b As Object) As String
+    Function GetCookie(ByVal name As Object, ByVal key As Object) As String
         ' A missing cookie yields "" instead of Nothing, so callers can compare without a null
         ' check.
-        If HttpContext.Current.Request.Cookies(a) Is Nothing Then
+        If HttpContext.Current.Request.Cookies(name) Is Nothing Then
             Return ""
         Else
-            Return HttpContext.Current.Request.Cookies(a).Values(b)
+            Return HttpContext.Current.Request.Cookies(name).Values(key)
         End If
     End Function
 
-    Function GetCookie(ByVal a As Object) As String
-        If HttpContext.Current.Request.Cookies(a) Is Nothing Then
+    Function GetCookie(ByVal name As Object) As String
+        If HttpContext.Current.Request.Cookies(name) Is Nothing Then
             Return ""
         Else
-            Return HttpContext.Current.Request.Cookies(a).Value
+            Return HttpContext.Current.Request.Cookies(name).Value
         End If
     End Function
 
-    Function GetRequest(ByVal a As Object, ByVal b As Object) As String
+    Function GetRequest(ByVal name As Object, ByVal index As Object) As String
         ' A non-empty form value wins over the query string. Otherwise a key absent from the
-        ' query string yields "", because GetValues returns Nothing for an absent key. b picks
-        ' among repeated values of the same key.
-        If HttpContext.Current.Request.Form(a) <> "" Then
-            Return HttpContext.Current.Request.Form.GetValues(a)(b)
-        ElseIf HttpContext.Current.Request.QueryString.GetValues(a) Is Nothing Then
+        ' query string yields "", because GetValues returns Nothing for an absent key. index
+        ' picks among repeated values of the same key.
+        If HttpContext.Current.Request.Form(name) <> "" Then
+            Return HttpContext.Current.Request.Form.GetValues(name)(index)
+        ElseIf HttpContext.Current.Request.QueryString.GetValues(name) Is Nothing Then
             Return ""
         Else
-            Return HttpContext.Current.Request.QueryString.GetValues(a)(b)
+            Return HttpContext.Current.Request.QueryString.GetValues(name)(index)
         End If
     End Function
 
-    Function GetRandom(Optional ByVal a As Object = 1) As Double
+    Function GetRandom(Optional ByVal seed As Object = 1) As Double
         ' Dates are turned into their OLE Automation number so they can seed Rnd like any
         ' other number. Rnd semantics apply: a negative argument repeats a fixed value, 0
         ' repeats the last one, and the default 1 gives the next one.
-        If VarType(a) = VariantType.Date Then
-            Return Rnd(CSng(a.ToOADate))
+        If VarType(seed) = VariantType.Date Then
+            Return Rnd(CSng(seed.ToOADate))
         Else
-            Return Rnd(CSng(a))
+            Return Rnd(CSng(seed))
         End If
     End Function
 
     'Date functions
-    Function GetDay(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Day
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
+    Function GetDay(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Day
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
             ' Numbers are read as OLE Automation dates, counted in days from 1899-12-30. For
             ' example, 2.5 becomes 1900-01-01 12:00, so the day is 1. The other date-part
             ' helpers below use the same rule.
-            c = Date.FromOADate(CDbl(a))
-            Return c.Day
-        ElseIf VarType(a).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Day
+        ElseIf VarType(value).ToString = "" Then
             ' Strings are parsed with the current culture, so "03/04/2020" can give a
             ' different day on a server with another culture.
-            c = Date.Parse(CStr(a))
-            Return c.Day
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Day
         Else
-            Return a.Day
+            Return value.Day
         End If
     End Function
 
-    Function GetMonth(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Month
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            c = Date.FromOADate(CDbl(a))
-            Return c.Month
-        ElseIf VarType(a).ToString = "" Then
-            c = Date.Parse(CStr(a))
-            Return c.Month
+    Function GetMonth(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Month
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Month
+        ElseIf VarType(value).ToString = "" Then
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Month
         Else
-            Return a.Month
+            Return value.Month
         End If
     End Function
 
-    Function GetYear(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Year
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            c = Date.FromOADate(CDbl(a))
-            Return c.Year
-        ElseIf VarType(a).ToString = "" Then
-            c = Date.Parse(CStr(a))
-            Return c.Year
+    Function GetYear(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Year
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Year
+        ElseIf VarType(value).ToString = "" Then
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Year
         Else
-            Return a.Year
+            Return value.Year
         End If
     End Function
 
-    Function GetHour(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Hour
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            c = Date.FromOADate(CDbl(a))
-            Return c.Hour
-        ElseIf VarType(a).ToString = "" Then
-            c = Date.Parse(CStr(a))
-            Return c.Hour
+    Function GetHour(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Hour
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Hour
+        ElseIf VarType(value).ToString = "" Then
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Hour
         Else
-            Return a.Hour
+            Return value.Hour
         End If
     End Function
 
-    Function GetMinute(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Minute
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            c = Date.FromOADate(CDbl(a))
-            Return c.Minute
-        ElseIf VarType(a).ToString = "" Then
-            c = Date.Parse(CStr(a))
-            Return c.Minute
+    Function GetMinute(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Minute
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Minute
+        ElseIf VarType(value).ToString = "" Then
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Minute
         Else
-            Return a.Minute
+            Return value.Minute
         End If
     End Function
 
-    Function GetSecond(ByVal a As Object) As Integer
-        Dim c As Date
-        If VarType(a).ToString = "" Then
-            Return a.Second
-        ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
-            c = Date.FromOADate(CDbl(a))
-            Return c.Second
-        ElseIf VarType(a).ToString = "" Then
-            c = Date.Parse(CStr(a))
-            Return c.Second
+    Function GetSecond(ByVal value As Object) As Integer
+        Dim dateValue As Date
+        If VarType(value).ToString = "" Then
+            Return value.Second
+        ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
+            dateValue = Date.FromOADate(CDbl(value))
+            Return dateValue.Second
+        ElseIf VarType(value).ToString = "" Then
+            dateValue = Date.Parse(CStr(value))
+            Return dateValue.Second
         Else
-            Return a.Second
+            Return value.Second
         End If
     End Function
 
-    Function ServerVariables(Optional ByVal a As String = "") As Object
+    Function ServerVariables(Optional ByVal name As String = "") As Object
         ' A variable the request does not have yields "" instead of Nothing.
-        If a = "" Then
+        If name = "" Then
             Return HttpContext.Current.Request.ServerVariables
-        ElseIf HttpContext.Current.Request.ServerVariables(a) Is Nothing Then
+        ElseIf HttpContext.Current.Request.ServerVariables(name) Is Nothing Then
             Return ""
         Else
-            Return HttpContext.Current.Request.ServerVariables(a).ToString
+            Return HttpContext.Current.Request.ServerVariables(name).ToString
         End If
     End Function
 
-    Function Escape(ByVal a As Object) As String
-        Dim c As Integer
-        Dim d As Char
-        Dim e As String
-        Dim i As StringBuilder
-        If VarType(a).ToString = "" Then
-            e = CStr(a)
-        ElseIf a Is Nothing Then
+    Function Escape(ByVal value As Object) As String
+        Dim index As Integer
+        Dim ch As Char
+        Dim text As String
+        Dim result As StringBuilder
+        If VarType(value).ToString = "" Then
+            text = CStr(value)
+        ElseIf value Is Nothing Then
             Return ""
         Else
-            e = a.ToString
+            text = value.ToString
         End If
-        i = New StringBuilder
-        For c = 0 To e.Length - 1
-            d = e.Chars(c)
+        result = New StringBuilder
+        For index = 0 To text.Length - 1
+            ch = text.Chars(index)
             ' Char.IsLower and Char.IsUpper accept non-ASCII letters too, so a letter such as
             ' é passes through unencoded.
-            If Char.IsDigit(d) Or Char.IsLower(d) Or Char.IsUpper(d) Then
-                i.Append(d)
-            ElseIf AscW(d) < 256 Then
-                i.Append("")
+            If Char.IsDigit(ch) Or Char.IsLower(ch) Or Char.IsUpper(ch) Then
+                result.Append(ch)
+            ElseIf AscW(ch) < 256 Then
+                result.Append("")
                 ' Hex writes no leading zeros. This padding keeps codes below 256 at two hex
                 ' digits, so a tab (9) becomes "09".
-                If AscW(d) < 16 Then
-                    i.Append("")
+                If AscW(ch) < 16 Then
+                    result.Append("")
                 End If
-                i.Append(Hex(AscW(d)))
+                result.Append(Hex(AscW(ch)))
             Else
-                i.Append("")
+                result.Append("")
                 ' Codes of 256 and above are padded to four hex digits, so 0x3A9 becomes
                 ' "03A9".
-                If AscW(d) < 4096 Then
-                    i.Append("")
+                If AscW(ch) < 4096 Then
+                    result.Append("")
                 End If
-                i.Append(Hex(AscW(d)))
+                result.Append(Hex(AscW(ch)))
             End If
         Next
-        Return i.ToString
+        Return result.ToString
     End Function
 
     'Xml functions
-    Function ReadXml(ByRef a As Stream) As String
-        Dim c As String
-        Dim d As New XmlDocument
+    Function ReadXml(ByRef stream As Stream) As String
+        Dim xml As String
+        Dim document As New XmlDocument
         ' Without a resolver, external DTDs and entities are not fetched while the stream is
         ' loaded.
-        d.XmlResolver = Nothing
-        d.Load(a)
-        c = d.OuterXml
-        d = Nothing
-        Return c
+        document.XmlResolver = Nothing
+        document.Load(stream)
+        xml = document.OuterXml
+        document = Nothing
+        Return xml
     End Function
 
-    Function [Length](ByVal a As Object) As Integer
-        If VarType(a).ToString = "" Then
-            Return a.Length
-        ElseIf VarType(a).ToString = "" Then
-            Return UBound(a, 1) + 1
-        ElseIf a Is Nothing Or VarType(a).ToString = "" Then
+    Function [Length](ByVal value As Object) As Integer
+        If VarType(value).ToString = "" Then
+            Return value.Length
+        ElseIf VarType(value).ToString = "" Then
+            Return UBound(value, 1) + 1
+        ElseIf value Is Nothing Or VarType(value).ToString = "" Then
             Return 0
         Else
-            Return CStr(a).Length
+            Return CStr(value).Length
         End If
     End Function
 
-    Function GetVarType(ByVal a As Object) As Integer
-        If a Is Nothing Then
+    Function GetVarType(ByVal value As Object) As Integer
+        If value Is Nothing Then
             ' Nothing maps to 0, the VariantType.Empty code, instead of the Object code
             ' VarType would report.
             Return 0
         Else
-            Return VarType(a)
+            Return VarType(value)
         End If
     End Function
 
-    Function Abs(ByVal a As Object) As Object
+    Function Abs(ByVal value As Object) As Object
         ' Val reads only the leading numeric part, so "-12abc" gives 12 and text with no
         ' number gives 0.
-        Return Math.Abs(Val(a))
+        Return Math.Abs(Val(value))
     End Function
 
-    Function DateDiff(ByVal a As Object, ByVal b As Date, ByVal c As Object) As Date
-        Return DateAndTime.DateAdd(CStr(a), CDbl(c), b)
+    Function DateDiff(ByVal interval As Object, ByVal dateValue As Date, ByVal number As Object) As Date
+        Return DateAndTime.DateAdd(CStr(interval), CDbl(number), dateValue)
     End Function
 
-    Function DateAdd(ByVal a As Object, ByVal b As Double, ByVal c As Object) As Date
-        Return DateAndTime.DateAdd(CStr(a), b, c)
+    Function DateAdd(ByVal interval As Object, ByVal number As Double, ByVal dateValue As Object) As Date
+        Return DateAndTime.DateAdd(CStr(interval), number, dateValue)
     End Function
 
     Function [object](ByVal obj As Object) As Object
@@ -420,17 +420,17 @@ Module Functions
             Return Not IsBlank(a)
         End Operator
 
-        Private Shared Function IsBlank(ByVal a As Object) As Boolean
-            If VarType(a).ToString = "" Then
+        Private Shared Function IsBlank(ByVal value As Object) As Boolean
+            If VarType(value).ToString = "" Then
                 Return True
-            ElseIf VarType(a).ToString = "" Then
-                Return a = ""
-            ElseIf VarType(a).ToString = "" Or VarType(a).ToString = "" Or VarType(a).ToString = "" Then
+            ElseIf VarType(value).ToString = "" Then
+                Return value = ""
+            ElseIf VarType(value).ToString = "" Or VarType(value).ToString = "" Or VarType(value).ToString = "" Then
                 ' For numeric types, blank means zero, as it does for an uninitialised classic
                 ' variant.
-                Return a = 0
-            ElseIf VarType(a).ToString = "" Then
-                Return a Is Nothing
+                Return value = 0
+            ElseIf VarType(value).ToString = "" Then
+                Return value Is Nothing
             Else
                 Return False
             End If
