@@ -112,14 +112,14 @@ Public Class upload
             ApplyWaterMark(sUploadDir, sThumbFileName)
             ApplyWaterMark(sUploadDir, sSaveFileName)
             sThumbPathFileName = sContentPath & sThumbFileName
-            sThumbScript = StringTable.StringLookup.TNLcrSFTa(298) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(348) & sThumbFileName & StringTable.StringLookup.TNLcrSFTa(360) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(372)
+            sThumbScript = StringTable.StringLookup.TNLcrSFTa(298) & HttpUtility.JavaScriptStringEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(348) & sThumbFileName & StringTable.StringLookup.TNLcrSFTa(360) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(372)
         Else
             sThumbFileName = ""
             ApplyWaterMark(sUploadDir, sSaveFileName)
         End If
         sPathFileName = sContentPath & sSaveFileName
 
-        OutScript(StringTable.StringLookup.TNLcrSFTa(408) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(452) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(462) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(832) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(844) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(856) & sThumbScript)
+        OutScript(StringTable.StringLookup.TNLcrSFTa(408) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(452) & sThumbPathFileName & StringTable.StringLookup.TNLcrSFTa(462) & HttpUtility.JavaScriptStringEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(832) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(844) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(856) & sThumbScript)
     End Sub
 
     Private Sub DoUploadPath()
@@ -413,7 +413,7 @@ Public Class upload
             sContent = ReplaceRemoteUrl(sContent, sAllowExt)
         End If
         Response.Write(StringTable.StringLookup.TNLcrSFTa(1970) & InHTML(sContent) & StringTable.StringLookup.TNLcrSFTa(2290))
-        OutScript(StringTable.StringLookup.TNLcrSFTa(2326) & JsEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(2448) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(2460) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(2472))
+        OutScript(StringTable.StringLookup.TNLcrSFTa(2326) & HttpUtility.JavaScriptStringEncode(sOriginalFileName) & StringTable.StringLookup.TNLcrSFTa(2448) & sSaveFileName & StringTable.StringLookup.TNLcrSFTa(2460) & sPathFileName & StringTable.StringLookup.TNLcrSFTa(2472))
     End Sub
 
     Private Sub InitUploadDir()
@@ -580,21 +580,6 @@ Public Class upload
         End If
         Response.End()
     End Sub
-
-    Private Function JsEncode(ByVal sText As String) As String
-        If sText Is Nothing Then
-            Return ""
-        End If
-        Dim oBuilder As New System.Text.StringBuilder()
-        For Each c As Char In sText
-            If AscW(c) < 32 Or InStr("\'""<>&", c) > 0 Then
-                oBuilder.Append("\u" & AscW(c).ToString("x4"))
-            Else
-                oBuilder.Append(c)
-            End If
-        Next
-        Return oBuilder.ToString()
-    End Function
 
     Private Function CheckValidExt(ByVal sExt As Object) As Boolean
         Dim i, j As Object
