@@ -28,5 +28,11 @@ Public Class ConfigTests
         Assert.Equal({Nothing, "coolblue", "standard"}, styles)
         ' Of two lines with the same key, the string getter keeps the last.
         Assert.Equal(" (peArr:standard)", result(2))
+
+        ' The same file saved with Windows line endings reads the same.
+        File.WriteAllText(Path.Combine(web, "config.asp"), File.ReadAllText(Path.Combine(web, "config.asp")).Replace(vbLf, vbCrLf))
+        Dim crlf = host.Read()
+        Assert.Equal("eWebEditor", crlf(0))
+        Assert.Equal(styles, CType(crlf(1), Object()))
     End Sub
 End Class

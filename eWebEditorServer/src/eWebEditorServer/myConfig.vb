@@ -12,7 +12,7 @@ Namespace eWebEditorServer
         Public Function getConfigString(ByVal s_Key As String) As String
             ' Multiline makes ^ and $ match per line. Spaces around the key before "=" are
             ' skipped, and the value runs to the end of the line.
-            Dim reg As String = "^\s*" & s_Key & "\s*\=(.+?)$"
+            Dim reg As String = "^\s*" & s_Key & "\s*\=(.+?)\r?$"
             Dim c As MatchCollection = Regex.Matches(configText, reg, RegexOptions.Multiline)
             Dim p_Value As String = ""
             ' If a key appears on several lines, the last one wins. With no match the result is an
@@ -26,7 +26,7 @@ Namespace eWebEditorServer
         Public Function getConfigArray(ByVal s_Key As String)
             ' Only lines shaped like key= (peArr:...), with a space before the parenthesis and it
             ' closing the line, match.
-            Dim reg As String = "^\s*" & s_Key & "\s*\=\s* \(peArr\:(.+?)\)$"
+            Dim reg As String = "^\s*" & s_Key & "\s*\=\s* \(peArr\:(.+?)\)\r?$"
             Dim c As MatchCollection = Regex.Matches(configText, reg, RegexOptions.Multiline)
             Dim p_Value(), i
             i = 0
