@@ -362,8 +362,8 @@ Module Functions
         Return Math.Abs(Val(value))
     End Function
 
-    Function DateDiff(ByVal interval As Object, ByVal dateValue As Date, ByVal number As Object) As Date
-        Return DateAndTime.DateAdd(CStr(interval), CDbl(number), dateValue)
+    Function DateDiff(ByVal interval As Object, ByVal date1 As Date, ByVal date2 As Object) As Long
+        Return DateAndTime.DateDiff(CStr(interval), date1, CDate(date2))
     End Function
 
     Function DateAdd(ByVal interval As Object, ByVal number As Double, ByVal dateValue As Object) As Date
